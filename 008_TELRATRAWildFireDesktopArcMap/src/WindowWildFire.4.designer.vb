@@ -1,0 +1,5 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class WindowWildFire
+    Inherits System.Windows.Forms.UserControl
+
+End Class
