@@ -7,6 +7,8 @@ Public Interface IOpportunity
     ReadOnly Property Licensee() As String
     ReadOnly Property LifeTime() As Date
     Sub Load()
+    Sub Refresh()
+    ReadOnly Property CatalogTELRATRA() As String
     Sub Query(nameUser As String, filename As String)
     Sub Answer(filename As String)
     Function IsRightSystem(system As TELRATRA.WildFire.Desktop.[Interface].ESystem) As Boolean

@@ -1,4 +1,5 @@
 Public Interface IResourceSource
+    Inherits TELRATRA.WildFire.Desktop.[Interface].IElementSystem
     ReadOnly Property ExistsSetting() As Boolean
     ReadOnly Property CanRead() As Boolean
     Sub MasterSetup()
