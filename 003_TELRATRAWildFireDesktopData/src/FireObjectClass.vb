@@ -10,10 +10,10 @@ Public Class FireObjectClass
     Implements TELRATRA.WildFire.Desktop.Interface.IFireObject
 
     ' координата объекта и зоны
-    Public Property ShapeObj As IGeometry
+    Public Property ShapeObj As IGeometry Implements TELRATRA.WildFire.Desktop.Interface.IFireObject.ShapeObj
 
     ' координата зоны пожара
-    Public Property ShapeZone As IPolygon
+    Public Property ShapeZone As IPolygon Implements TELRATRA.WildFire.Desktop.Interface.IFireObject.ShapeZone
 
     ' идентификатор объекта
     Public Property ObjectOID As Integer Implements TELRATRA.WildFire.Desktop.Interface.IFireObject.ObjectOID
