@@ -162,7 +162,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
             Set(value As Object)
                 For Each c In Each_(True)
-                    If value Is Nothing Then
+                    If value Is Nothing OrElse "".Equals(value) Then
                         c.SetBlank()
                     ElseIf TypeOf value Is String Then
                         c.SetCellValue(CStr(value))
