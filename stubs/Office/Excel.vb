@@ -161,7 +161,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Return Nothing
             End Get
             Set(value As Object)
-                For Each c In Each_(True)
+                For Each c In All()
                     If value Is Nothing OrElse "".Equals(value) Then
                         c.SetBlank()
                     ElseIf TypeOf value Is String Then
@@ -185,10 +185,10 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Private Iterator Function Each_(create As Boolean) As IEnumerable(Of ICell)
+        Private Iterator Function All() As IEnumerable(Of ICell)
             For r = R1 To R2
                 For c = C1 To C2
-                    Yield S.Cell(r, c, create)
+                    Yield S.Cell(r, c, True)
                 Next
             Next
         End Function
@@ -196,7 +196,7 @@ Namespace Microsoft.Office.Interop.Excel
         ' Gives every cell a style like its own with one change; styles are shared per (old style, change).
         Friend Sub Restyle(key As String, change As Action(Of ICellStyle))
             Dim w = S.W
-            For Each c In Each_(True)
+            For Each c In All()
                 Dim st As ICellStyle = Nothing
                 Dim k = c.CellStyle.Index & key
                 If Not w.Styles.TryGetValue(k, st) Then
