@@ -72,10 +72,10 @@ Namespace ESRI.ArcGIS.Geodatabase
                 CInt(If(g Is Nothing, 0, g.GeometryType)).ToString(), If(sr Is Nothing, "0", sr.Code.ToString()), If(sr Is Nothing OrElse sr.Code > 0, "", Esc(sr.Wkt))})
         End Function
         Private Sub Append(name As String, line As String)
-            File.AppendAllText(FileOf(name), line & vbLf, Text.Encoding.UTF8)
+            File.AppendAllText(FileOf(name), line & vbLf)
         End Sub
         Friend Overrides Sub Created(t As GdbTable)
-            File.WriteAllText(FileOf(t.Nm), "", Text.Encoding.UTF8)
+            File.WriteAllText(FileOf(t.Nm), "")
             For Each f In t.Flds.List : Append(t.Nm, FieldLine(f)) : Next
         End Sub
         Friend Overrides Sub FieldAdded(t As GdbTable, f As IField)
@@ -126,7 +126,7 @@ Namespace ESRI.ArcGIS.Geodatabase
                 Next
             End SyncLock
         End Sub
-        Private Shared Function Bare(name As String) As String
+        Friend Overrides Function Key(name As String) As String
             Return If(name.EndsWith(".shp", StringComparison.OrdinalIgnoreCase), name.Substring(0, name.Length - 4), name)
         End Function
         Friend Overrides Function Names() As List(Of String)
@@ -136,11 +136,8 @@ Namespace ESRI.ArcGIS.Geodatabase
         Friend Overrides Function Kind(name As String) As esriDatasetType
             Return esriDatasetType.esriDTFeatureClass
         End Function
-        Friend Function Has(name As String) As Boolean
-            Return Names().Contains(Bare(name), StringComparer.OrdinalIgnoreCase)
-        End Function
         Friend Overrides Function Load(name As String) As GdbTable
-            Dim fn = IO.Path.Combine(Path, Bare(name) & ".shp")
+            Dim fn = IO.Path.Combine(Path, name & ".shp")
             Using r = NetTopologySuite.IO.Esri.Shapefile.OpenRead(fn)
                 Dim prj = IO.Path.ChangeExtension(fn, ".prj")
                 Dim sr = If(File.Exists(prj), SRKit.FromWkt(File.ReadAllText(prj)), Nothing)
@@ -160,7 +157,7 @@ Namespace ESRI.ArcGIS.Geodatabase
                     End Select
                     fs.AddField(New Field With {.Name = d.Name, .Type = ft, .Length = d.Length})
                 Next
-                Dim t As New GdbTable(Bare(name), fs, Nothing)
+                Dim t As New GdbTable(name, fs, Nothing)
                 Dim del As Boolean
                 While r.Read(del)
                     If del Then Continue While

@@ -403,6 +403,9 @@ Namespace ESRI.ArcGIS.Geodatabase
         End Sub
         Friend Overridable Sub FieldAdded(t As GdbTable, f As IField)
         End Sub
+        Friend Overridable Function Key(name As String) As String
+            Return name
+        End Function
         Friend Overridable Function Kind(name As String) As esriDatasetType
             Return CType(OpenTable(name), IDataset).Type
         End Function
@@ -423,10 +426,11 @@ Namespace ESRI.ArcGIS.Geodatabase
         End Property
         Public ReadOnly Property NameExists(Type As esriDatasetType, Name As String) As Boolean Implements IWorkspace2.NameExists
             Get
-                Return Names().Contains(Name, StringComparer.OrdinalIgnoreCase)
+                Return Names().Contains(Key(Name), StringComparer.OrdinalIgnoreCase)
             End Get
         End Property
         Public Function OpenTable(Name As String) As ITable Implements IFeatureWorkspace.OpenTable
+            Name = Key(Name)
             SyncLock Cache
                 If Not Cache.ContainsKey(Name) Then Cache(Name) = Load(Name)
                 Return Cache(Name)

@@ -145,7 +145,7 @@ Namespace ESRI.ArcGIS.Geometry
         Private Function O(other As IGeometry) As N.Geometry
             Dim osr = other.SpatialReference
             If _sr IsNot Nothing AndAlso osr IsNot Nothing AndAlso osr.Name <> _sr.Name Then
-                Dim cp = DirectCast(other, GeometryBase).Copy()
+                Dim cp = DirectCast(DirectCast(other, IClone).Clone(), GeometryBase)
                 cp.Project(_sr)
                 Return cp.G()
             End If
