@@ -1,0 +1,104 @@
+Imports ESRI.ArcGIS.Geometry
+Imports ESRI.ArcGIS.Geodatabase
+Imports ESRI.ArcGIS.DataSourcesGDB
+Imports ESRI.ArcGIS.Carto
+
+''' <summary>
+''' Test data made through the ArcObjects stand-in: folders, file geodatabases, classes, features.
+''' </summary>
+Public Module World
+    Public Function TempDir() As String
+        Dim d As String = IO.Path.Combine(IO.Path.GetTempPath(), "wf-" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        IO.Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    Public Function SR(code As Integer) As ISpatialReference
+        Dim f As ISpatialReferenceFactory = New SpatialReferenceEnvironmentClass
+        If code = 4326 Then Return f.CreateGeographicCoordinateSystem(code)
+        Return f.CreateProjectedCoordinateSystem(code)
+    End Function
+
+    Public Function OpenGdb(path As String) As IFeatureWorkspace
+        Return New FileGDBWorkspaceFactoryClass().OpenFromFile(path, 0)
+    End Function
+
+    Public Function NewGdb(folder As String, name As String) As IFeatureWorkspace
+        Call New FileGDBWorkspaceFactoryClass().Create(folder, name, Nothing, 0)
+        Return OpenGdb(IO.Path.Combine(folder, name))
+    End Function
+
+    ''' <summary>Fields as "Name:type" with type one of s (string), d (double), i (integer), t (date).</summary>
+    Private Function MakeFields(geom As esriGeometryType, sr As ISpatialReference, fieldSpecs As String()) As IFields
+        Dim fs As IFieldsEdit = New FieldsClass
+        Dim oid As IFieldEdit = New FieldClass With {.Name = "OBJECTID", .Type = esriFieldType.esriFieldTypeOID}
+        fs.AddField(oid)
+        If sr IsNot Nothing Then
+            Dim gd As IGeometryDefEdit = New GeometryDefClass With {.GeometryType = geom, .SpatialReference = sr}
+            fs.AddField(New FieldClass With {.Name = "SHAPE", .Type = esriFieldType.esriFieldTypeGeometry, .GeometryDef = gd})
+        End If
+        For Each spec In fieldSpecs
+            Dim p = spec.Split(":"c)
+            Dim t As esriFieldType = esriFieldType.esriFieldTypeString
+            Select Case p(1)
+                Case "d" : t = esriFieldType.esriFieldTypeDouble
+                Case "i" : t = esriFieldType.esriFieldTypeInteger
+                Case "t" : t = esriFieldType.esriFieldTypeDate
+            End Select
+            fs.AddField(New FieldClass With {.Name = p(0), .Type = t, .Length = 100})
+        Next
+        Return fs
+    End Function
+
+    Public Function NewClass(ws As IFeatureWorkspace, name As String, geom As esriGeometryType, sr As ISpatialReference, ParamArray fieldSpecs As String()) As IFeatureClass
+        Return ws.CreateFeatureClass(name, MakeFields(geom, sr, fieldSpecs), Nothing, Nothing, esriFeatureType.esriFTSimple, "SHAPE", "")
+    End Function
+
+    Public Function NewTable(ws As IFeatureWorkspace, name As String, ParamArray fieldSpecs As String()) As ITable
+        Return ws.CreateTable(name, MakeFields(esriGeometryType.esriGeometryNull, Nothing, fieldSpecs), Nothing, Nothing, "")
+    End Function
+
+    ''' <summary>Adds a feature; values as name, value pairs.</summary>
+    Public Function AddFeature(fc As IFeatureClass, shape As IGeometry, ParamArray values As Object()) As IFeature
+        Dim f As IFeature = fc.CreateFeature()
+        f.Shape = shape
+        For i As Integer = 0 To values.Length - 1 Step 2
+            f.Value(f.Fields.FindField(CStr(values(i)))) = values(i + 1)
+        Next
+        f.Store()
+        Return f
+    End Function
+
+    Public Function AddRow(t As ITable, ParamArray values As Object()) As IRow
+        Dim r As IRow = t.CreateRow()
+        For i As Integer = 0 To values.Length - 1 Step 2
+            r.Value(r.Fields.FindField(CStr(values(i)))) = values(i + 1)
+        Next
+        r.Store()
+        Return r
+    End Function
+
+    Public Function Pt(x As Double, y As Double, sr As ISpatialReference) As IPoint
+        Dim p As IPoint = New PointClass
+        p.PutCoords(x, y)
+        p.SpatialReference = sr
+        Return p
+    End Function
+
+    ''' <summary>An axis-parallel square polygon around (x, y).</summary>
+    Public Function Square(x As Double, y As Double, half As Double, sr As ISpatialReference) As IPolygon
+        Dim pc As IPointCollection = New PolygonClass
+        pc.AddPoint(Pt(x - half, y - half, sr))
+        pc.AddPoint(Pt(x - half, y + half, sr))
+        pc.AddPoint(Pt(x + half, y + half, sr))
+        pc.AddPoint(Pt(x + half, y - half, sr))
+        pc.AddPoint(Pt(x - half, y - half, sr))
+        Dim pg As IPolygon = pc
+        pg.SpatialReference = sr
+        Return pg
+    End Function
+
+    Public Function Layer(fc As IFeatureClass, name As String) As IFeatureLayer
+        Return New FeatureLayerClass With {.FeatureClass = fc, .Name = name}
+    End Function
+End Module
