@@ -45,9 +45,19 @@ Namespace Telerik.WinControls.UI
                 CheckState = CType(value, CheckState)
             End Set
         End Property
+        Private _last As ToggleState
         Protected Overrides Sub OnCheckStateChanged(e As EventArgs)
             MyBase.OnCheckStateChanged(e)
-            RaiseEvent ToggleStateChanged(Me, New StateChangedEventArgs(ToggleState))
+            Toggled()
+        End Sub
+        Protected Overrides Sub OnCheckedChanged(e As EventArgs)
+            MyBase.OnCheckedChanged(e)
+            Toggled()
+        End Sub
+        Private Sub Toggled()
+            If ToggleState = _last Then Return
+            _last = ToggleState
+            RaiseEvent ToggleStateChanged(Me, New StateChangedEventArgs(_last))
         End Sub
         Private Sub Init() Implements ISupportInitialize.BeginInit, ISupportInitialize.EndInit
         End Sub
@@ -124,6 +134,16 @@ Namespace Telerik.WinControls.UI
         Inherits DateTimePicker
         Implements ISupportInitialize
         Public Property ThemeName As String
+        ' Text set by a designer is taken as a date when it reads as one.
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(value As String)
+                Dim d As Date
+                If Date.TryParse(value, d) Then Me.Value = d
+            End Set
+        End Property
         Private Sub Init() Implements ISupportInitialize.BeginInit, ISupportInitialize.EndInit
         End Sub
     End Class

@@ -65,10 +65,17 @@ Namespace Telerik.WinControls.UI
             End Get
             Set(value As RadPageViewPage)
                 SelectedTab = value
+                Changed()
             End Set
         End Property
         Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
+            Changed()
+        End Sub
+        Private _last As TabPage
+        Private Sub Changed()
+            If SelectedTab Is _last Then Return
+            _last = SelectedTab
             RaiseEvent SelectedPageChanged(Me, EventArgs.Empty)
         End Sub
         Private Sub Init() Implements ISupportInitialize.BeginInit, ISupportInitialize.EndInit
