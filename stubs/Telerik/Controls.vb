@@ -134,6 +134,20 @@ Namespace Telerik.WinControls.UI
         Inherits DateTimePicker
         Implements ISupportInitialize
         Public Property ThemeName As String
+        ' Custom format with no pattern shows the culture's short date and time.
+        Public Shadows Property Format As DateTimePickerFormat
+            Get
+                Return MyBase.Format
+            End Get
+            Set(value As DateTimePickerFormat)
+                MyBase.Format = value
+                If value = DateTimePickerFormat.Custom AndAlso String.IsNullOrEmpty(CustomFormat) Then
+                    With Globalization.CultureInfo.CurrentCulture.DateTimeFormat
+                        CustomFormat = .ShortDatePattern & " " & .ShortTimePattern
+                    End With
+                End If
+            End Set
+        End Property
         ' Text set by a designer is taken as a date when it reads as one.
         Public Overrides Property Text As String
             Get
