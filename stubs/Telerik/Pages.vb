@@ -98,7 +98,8 @@ Namespace Telerik.WinControls.UI
         End Function
     End Class
 
-    ' A wizard button: a real Button whose caption comes from the current wizard localization provider.
+    ' A wizard button: a real Button whose caption comes from the current wizard localization provider
+    ' (html-like tags in it are dropped).
     Public Class WizardButton
         Inherits Button
         Private ReadOnly _id As String
@@ -109,7 +110,7 @@ Namespace Telerik.WinControls.UI
         End Sub
         Public Overrides Property Text As String
             Get
-                Return LocalizationProvider(Of RadWizardLocalizationProvider).CurrentProvider.GetLocalizedString(_id)
+                Return System.Text.RegularExpressions.Regex.Replace(LocalizationProvider(Of RadWizardLocalizationProvider).CurrentProvider.GetLocalizedString(_id), "<[^>]*>", "")
             End Get
             Set(value As String)
             End Set
