@@ -152,10 +152,8 @@ Namespace Telerik.WinControls.UI
     Public Class GridCellElement
         Inherits RadItem
         Public ReadOnly Property RowIndex As Integer
-        Public ReadOnly Property ColumnIndex As Integer
-        Friend Sub New(row As Integer, col As Integer, rect As Rectangle)
+        Friend Sub New(row As Integer, rect As Rectangle)
             RowIndex = row
-            ColumnIndex = col
             Bounds = rect
         End Sub
     End Class
@@ -303,10 +301,10 @@ Namespace Telerik.WinControls.UI
                     rc = New Rectangle(c.X, y, c.W, RH)
                     If Rows(r) Is _current Then g.FillRectangle(SystemBrushes.Highlight, rc)
                     g.DrawRectangle(SystemPens.ControlLight, rc)
-                    Dim cell As New GridCellElement(r, c.Col, rc)
+                    Dim cell As New GridCellElement(r, rc)
                     RaiseEvent CellFormatting(Me, New CellFormattingEventArgs(cell))
                     _cells.Add(cell)
-                    Dim img = If(TryCast(col, GridViewCommandColumn)?.Image, Nothing)
+                    Dim img = TryCast(col, GridViewCommandColumn)?.Image
                     If TypeOf col Is GridViewCommandColumn Then
                         If img IsNot Nothing Then g.DrawImage(img, rc.X + (rc.Width - img.Width) \ 2, rc.Y + (rc.Height - img.Height) \ 2) _
                         Else ControlPaint.DrawButton(g, Rectangle.Inflate(rc, -2, -2), ButtonState.Normal)

@@ -6,7 +6,6 @@ Imports Telerik.WinControls.UI.Data
 
 Namespace Telerik.WinControls.UI
     Public Class RadListDataItem
-        Private _value As Object
         Public Property Text As String
         Public Property Tag As Object
         Public Property Image As Image
@@ -17,14 +16,11 @@ Namespace Telerik.WinControls.UI
         Public Sub New(text As String)
             Me.Text = text
         End Sub
-        ' An unbound item's value is its text unless one was set.
-        Public Property Value As Object
+        ' An unbound item's value is its text.
+        Public ReadOnly Property Value As Object
             Get
-                Return If(_value, Text)
+                Return Text
             End Get
-            Set(value As Object)
-                _value = value
-            End Set
         End Property
         Public Overrides Function ToString() As String
             Return Text
