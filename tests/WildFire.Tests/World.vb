@@ -98,6 +98,22 @@ Public Module World
         Return pg
     End Function
 
+    ''' <summary>
+    ''' Drives the next modal dialog of type T as a user would: once it is shown, act sets its
+    ''' controls and presses its button. Call before the code that shows the dialog.
+    ''' </summary>
+    Public Sub WhenShown(Of T As Windows.Forms.Form)(act As Action(Of T))
+        Dim tm As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Windows.Forms.Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                If f Is Nothing Then Return
+                                tm.Stop()
+                                tm.Dispose()
+                                act(f)
+                            End Sub
+        tm.Start()
+    End Sub
+
     Public Function Layer(fc As IFeatureClass, name As String) As IFeatureLayer
         Return New FeatureLayerClass With {.FeatureClass = fc, .Name = name}
     End Function
