@@ -7,16 +7,11 @@ Namespace ESRI.ArcGIS.ADF.BaseClasses
         Implements ICommand
         Protected m_bitmap As System.Drawing.Bitmap
         Protected m_caption As String = "", m_category As String = "", m_message As String = "", m_toolTip As String = "", m_name As String = ""
-        Protected m_enabled As Boolean = True, m_checked As Boolean
+        Protected m_enabled As Boolean = True
         ''' <summary>The command's image (m_bitmap).</summary>
         Public ReadOnly Property Image As System.Drawing.Bitmap
             Get
                 Return m_bitmap
-            End Get
-        End Property
-        Public Overridable ReadOnly Property Bitmap As Integer Implements ICommand.Bitmap
-            Get
-                Return 0
             End Get
         End Property
         Public Overridable ReadOnly Property Caption As String Implements ICommand.Caption
@@ -27,11 +22,6 @@ Namespace ESRI.ArcGIS.ADF.BaseClasses
         Public Overridable ReadOnly Property Category As String Implements ICommand.Category
             Get
                 Return m_category
-            End Get
-        End Property
-        Public Overridable ReadOnly Property Checked As Boolean Implements ICommand.Checked
-            Get
-                Return m_checked
             End Get
         End Property
         Public Overridable ReadOnly Property Enabled As Boolean Implements ICommand.Enabled

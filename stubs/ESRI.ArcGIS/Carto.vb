@@ -15,7 +15,6 @@ Namespace ESRI.ArcGIS.Carto
     End Enum
     Public Interface ILayer
         Property Name As String
-        Property Visible As Boolean
     End Interface
     Public Interface IFeatureLayer : Inherits ILayer
         Property FeatureClass As IFeatureClass
@@ -24,7 +23,6 @@ Namespace ESRI.ArcGIS.Carto
     Public Interface IFeatureRenderer : End Interface
     Public Interface IAnnotateLayerProperties : End Interface
     Public Interface IAnnotateLayerPropertiesCollection
-        ReadOnly Property Count As Integer
         Sub Add(item As IAnnotateLayerProperties)
         Sub Clear()
     End Interface
@@ -39,7 +37,6 @@ Namespace ESRI.ArcGIS.Carto
     Public Interface IFeatureSelection
         Property SelectionSet As ISelectionSet
         Sub Add(Feature As IFeature)
-        Sub Clear()
     End Interface
     Public Interface ILayerEffects
         Property Transparency As Short
@@ -61,7 +58,6 @@ Namespace ESRI.ArcGIS.Carto
     End Interface
     Public Interface IGroupLayer : Inherits ILayer
         Sub Add(Layer As ILayer)
-        Sub Delete(Layer As ILayer)
     End Interface
     Public Interface IRasterLayer : Inherits ILayer
         Property Raster As IRaster
@@ -69,33 +65,26 @@ Namespace ESRI.ArcGIS.Carto
     End Interface
     Public Interface IEnumLayer
         Function [Next]() As ILayer
-        Sub Reset()
     End Interface
     Public Interface IElement
         Property Geometry As IGeometry
     End Interface
     Public Interface IGraphicsContainer
         Sub AddElement(Element As IElement, zorder As Integer)
-        Sub DeleteAllElements()
     End Interface
     Public Interface IGraphicsContainerSelect
         ReadOnly Property ElementSelectionCount As Integer
         ReadOnly Property SelectedElement(Index As Integer) As IElement
         Sub SelectElement(Element As IElement)
-        Sub UnselectAllElements()
     End Interface
     Public Interface IActiveView
         Property Extent As IEnvelope
-        ReadOnly Property FocusMap As IMap
         ReadOnly Property ScreenDisplay As IScreenDisplay
         Sub Refresh()
         Sub PartialRefresh(phase As esriViewDrawPhase, Data As Object, envelope As IEnvelope)
     End Interface
     Public Interface IMap
-        Property Name As String
         Property SpatialReference As ISpatialReference
-        ReadOnly Property LayerCount As Integer
-        ReadOnly Property Layer(Index As Integer) As ILayer
         ReadOnly Property Layers(uid As UID, recursive As Boolean) As IEnumLayer
         ReadOnly Property ActiveGraphicsLayer As ILayer
         Sub AddLayer(Layer As ILayer)
@@ -111,12 +100,10 @@ Namespace ESRI.ArcGIS.Carto
 
     Public Interface ISimpleRenderer : Inherits IFeatureRenderer
         Property Symbol As ISymbol
-        Property Label As String
     End Interface
     Public Class SimpleRenderer
         Implements ISimpleRenderer
         Public Property Symbol As ISymbol = New SimpleFillSymbol Implements ISimpleRenderer.Symbol
-        Public Property Label As String = "" Implements ISimpleRenderer.Label
     End Class
     Public Class SimpleRendererClass : Inherits SimpleRenderer : End Class
     Public Interface IUniqueValueRenderer : Inherits IFeatureRenderer
@@ -126,7 +113,6 @@ Namespace ESRI.ArcGIS.Carto
         Property UseDefaultSymbol As Boolean
         Property ColorScheme As String
         ReadOnly Property ValueCount As Integer
-        ReadOnly Property Value(Index As Integer) As String
         Property Label(sValue As String) As String
         Property Symbol(sValue As String) As ISymbol
         Sub AddValue(Value As String, Heading As String, Symbol As ISymbol)
@@ -151,11 +137,6 @@ Namespace ESRI.ArcGIS.Carto
         Public ReadOnly Property ValueCount As Integer Implements IUniqueValueRenderer.ValueCount
             Get
                 Return vals.Count
-            End Get
-        End Property
-        Public ReadOnly Property Value(Index As Integer) As String Implements IUniqueValueRenderer.Value
-            Get
-                Return vals(Index)
             End Get
         End Property
         Public Property Label(sValue As String) As String Implements IUniqueValueRenderer.Label
@@ -189,11 +170,6 @@ Namespace ESRI.ArcGIS.Carto
     Public Class AnnotateLayerPropertiesCollection
         Implements IAnnotateLayerPropertiesCollection
         Public ReadOnly Items As New List(Of IAnnotateLayerProperties)
-        Public ReadOnly Property Count As Integer Implements IAnnotateLayerPropertiesCollection.Count
-            Get
-                Return Items.Count
-            End Get
-        End Property
         Public Sub Add(item As IAnnotateLayerProperties) Implements IAnnotateLayerPropertiesCollection.Add
             Items.Add(item)
         End Sub
@@ -206,7 +182,6 @@ Namespace ESRI.ArcGIS.Carto
         Implements IGeoFeatureLayer, IFeatureSelection, ILayerEffects, ITimeData, ITimeDataDisplay, ILayerGeneralProperties, IGeoDataset
         Private fc As IFeatureClass, sel As ISelectionSet, disp As String
         Public Property Name As String = "" Implements ILayer.Name
-        Public Property Visible As Boolean = True Implements ILayer.Visible
         Public Property FeatureClass As IFeatureClass Implements IFeatureLayer.FeatureClass
             Get
                 Return fc
@@ -242,10 +217,7 @@ Namespace ESRI.ArcGIS.Carto
             End Set
         End Property
         Public Sub Add(Feature As IFeature) Implements IFeatureSelection.Add
-            sel.Add(Feature.OID)
-        End Sub
-        Public Sub Clear() Implements IFeatureSelection.Clear
-            sel = New SelectionSet With {.T = TryCast(fc, GdbTable)}
+            CType(sel, SelectionSet).Add(Feature.OID)
         End Sub
         Public Property Transparency As Short Implements ILayerEffects.Transparency
         Public Property UseTime As Boolean Implements ITimeData.UseTime
@@ -270,12 +242,8 @@ Namespace ESRI.ArcGIS.Carto
         Implements IGroupLayer, ICompositeLayer
         Public ReadOnly Items As New List(Of ILayer)
         Public Property Name As String = "" Implements ILayer.Name
-        Public Property Visible As Boolean = True Implements ILayer.Visible
         Public Sub Add(Layer As ILayer) Implements IGroupLayer.Add
             Items.Add(Layer)
-        End Sub
-        Public Sub Delete(Layer As ILayer) Implements IGroupLayer.Delete
-            Items.Remove(Layer)
         End Sub
         Public ReadOnly Property Count As Integer Implements ICompositeLayer.Count
             Get
@@ -293,7 +261,6 @@ Namespace ESRI.ArcGIS.Carto
     Public Class RasterLayer
         Implements IRasterLayer, IGeoDataset
         Public Property Name As String = "" Implements ILayer.Name
-        Public Property Visible As Boolean = True Implements ILayer.Visible
         Public Property Raster As IRaster Implements IRasterLayer.Raster
         ''' <summary>Loads an ESRI ASCII grid (.asc).</summary>
         Public Sub CreateFromFilePath(sPath As String) Implements IRasterLayer.CreateFromFilePath
@@ -320,9 +287,6 @@ Namespace ESRI.ArcGIS.Carto
             Pos += 1
             Return If(Pos <= Items.Count, Items(Pos - 1), Nothing)
         End Function
-        Public Sub Reset() Implements IEnumLayer.Reset
-            Pos = 0
-        End Sub
     End Class
 
     Public MustInherit Class ElementBase
@@ -340,12 +304,8 @@ Namespace ESRI.ArcGIS.Carto
         Implements ILayer, IGraphicsContainer, IGraphicsContainerSelect
         Public ReadOnly Elements As New List(Of IElement), Selected As New List(Of IElement)
         Public Property Name As String = "<Default>" Implements ILayer.Name
-        Public Property Visible As Boolean = True Implements ILayer.Visible
         Public Sub AddElement(Element As IElement, zorder As Integer) Implements IGraphicsContainer.AddElement
             Elements.Add(Element)
-        End Sub
-        Public Sub DeleteAllElements() Implements IGraphicsContainer.DeleteAllElements
-            Elements.Clear() : Selected.Clear()
         End Sub
         Public ReadOnly Property ElementSelectionCount As Integer Implements IGraphicsContainerSelect.ElementSelectionCount
             Get
@@ -360,9 +320,6 @@ Namespace ESRI.ArcGIS.Carto
         Public Sub SelectElement(Element As IElement) Implements IGraphicsContainerSelect.SelectElement
             If Not Selected.Contains(Element) Then Selected.Add(Element)
         End Sub
-        Public Sub UnselectAllElements() Implements IGraphicsContainerSelect.UnselectAllElements
-            Selected.Clear()
-        End Sub
     End Class
 
     ''' <summary>A map: layers (top first), graphics, spatial reference, view extent; refreshes are counted.</summary>
@@ -374,18 +331,8 @@ Namespace ESRI.ArcGIS.Carto
         Public Property RefreshCount As Integer
         Public Event ItemAdded As IActiveViewEvents_ItemAddedEventHandler Implements IActiveViewEvents_Event.ItemAdded
         Public Event ItemDeleted As IActiveViewEvents_ItemDeletedEventHandler Implements IActiveViewEvents_Event.ItemDeleted
-        Public Property Name As String = "Layers" Implements IMap.Name
+        Public Property Name As String = "Layers"
         Public Property SpatialReference As ISpatialReference Implements IMap.SpatialReference
-        Public ReadOnly Property LayerCount As Integer Implements IMap.LayerCount
-            Get
-                Return Items.Count
-            End Get
-        End Property
-        Public ReadOnly Property Layer(Index As Integer) As ILayer Implements IMap.Layer
-            Get
-                Return Items(Index)
-            End Get
-        End Property
         Private Shared Function Guids(l As ILayer) As String()
             Dim r As New List(Of String) From {"{34C20002-4D3C-11D0-92D8-00805F7C28B0}"}
             If TypeOf l Is IFeatureLayer Then r.AddRange({"{40A9E885-5533-11D0-98BE-00805F7CED21}", "{E156D7E5-22AF-11D3-9F99-00C04F6BC78E}"})
@@ -446,11 +393,6 @@ Namespace ESRI.ArcGIS.Carto
             Set(v As IEnvelope)
                 ext = CType(v, IClone).Clone()
             End Set
-        End Property
-        Public ReadOnly Property FocusMap As IMap Implements IActiveView.FocusMap
-            Get
-                Return Me
-            End Get
         End Property
         Public ReadOnly Property ScreenDisplay As IScreenDisplay Implements IActiveView.ScreenDisplay
             Get

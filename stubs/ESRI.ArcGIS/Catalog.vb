@@ -5,15 +5,11 @@ Imports System.Windows.Forms
 Namespace ESRI.ArcGIS.Catalog
     Public Interface IGxObject
         ReadOnly Property FullName As String
-        ReadOnly Property Name As String
     End Interface
     Public Interface IEnumGxObject
         Function [Next]() As IGxObject
-        Sub Reset()
     End Interface
-    Public Interface IGxObjectFilter
-        ReadOnly Property Description As String
-    End Interface
+    Public Interface IGxObjectFilter : End Interface
     ''' <summary>A catalog object for a path: GxDatabase (a .gdb folder), GxShapefileDataset (a .shp file) or GxFolder.</summary>
     Public MustInherit Class GxObject
         Implements IGxObject
@@ -21,11 +17,6 @@ Namespace ESRI.ArcGIS.Catalog
         Public ReadOnly Property FullName As String Implements IGxObject.FullName
             Get
                 Return Path
-            End Get
-        End Property
-        Public ReadOnly Property Name As String Implements IGxObject.Name
-            Get
-                Return IO.Path.GetFileName(Path.TrimEnd("/"c, "\"c).Replace("\"c, "/"c))
             End Get
         End Property
         Friend Shared Function ForPath(p As String) As GxObject
@@ -45,18 +36,13 @@ Namespace ESRI.ArcGIS.Catalog
             Pos += 1
             Return If(Pos <= Items.Count, Items(Pos - 1), Nothing)
         End Function
-        Public Sub Reset() Implements IEnumGxObject.Reset
-            Pos = 0
-        End Sub
     End Class
     Public Class GxFilterFileGeodatabases
         Implements IGxObjectFilter
-        Public ReadOnly Property Description As String = "File Geodatabases" Implements IGxObjectFilter.Description
     End Class
     Public Class GxFilterFileGeodatabasesClass : Inherits GxFilterFileGeodatabases : End Class
     Public Class GxFilterFeatureClasses
         Implements IGxObjectFilter
-        Public ReadOnly Property Description As String = "Feature classes" Implements IGxObjectFilter.Description
     End Class
     Public Class GxFilterFeatureClassesClass : Inherits GxFilterFeatureClasses : End Class
 End Namespace

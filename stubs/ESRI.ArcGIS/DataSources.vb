@@ -31,8 +31,8 @@ Namespace ESRI.ArcGIS.Geodatabase
     End Module
 
     ''' <summary>File geodatabase: a folder X.gdb with a marker file "gdb" and one text file per table, "NAME.txt":
-    ''' FIELD lines (name, alias, type, length, nullable, required, default, geometry type, SR code, SR WKT), then
-    ''' ROW lines (OID and values; dates ISO 8601, geometry as WKB hex) and DEL lines (OID), replayed in order.</summary>
+    ''' FIELD lines (name, alias, type, length, nullable, required, default, geometry type, SR code, SR WKT) and
+    ''' ROW lines (OID and values; dates ISO 8601, geometry as WKB hex), replayed in order: a later row replaces an earlier one.</summary>
     Public Class FgdbWorkspace
         Inherits GdbWorkspace
         Private Function FileOf(name As String) As String
@@ -82,7 +82,7 @@ Namespace ESRI.ArcGIS.Geodatabase
             Append(t.Nm, FieldLine(f))
         End Sub
         Friend Overrides Sub Saved(t As GdbTable, id As Integer, v As Object())
-            Append(t.Nm, If(v Is Nothing, "DEL" & vbTab & id, "ROW" & vbTab & id & vbTab & String.Join(vbTab, v.Select(Function(x) Enc(x)))))
+            Append(t.Nm, "ROW" & vbTab & id & vbTab & String.Join(vbTab, v.Select(Function(x) Enc(x))))
         End Sub
         Friend Overrides Function Load(name As String) As GdbTable
             If Not File.Exists(FileOf(name)) Then Throw New Runtime.InteropServices.COMException("Cannot open table " & name, &H80040351)
@@ -101,9 +101,6 @@ Namespace ESRI.ArcGIS.Geodatabase
                         Dim id = CInt(p(1))
                         t.Rows(id) = t.Flds.List.Select(Function(f, i) If(i + 2 < p.Length, Dec(p(i + 2), f, t), DBNull.Value)).ToArray()
                         t.NextOid = Math.Max(t.NextOid, id + 1)
-                    Case "DEL"
-                        t.Rows.Remove(CInt(p(1)))
-                        t.NextOid = Math.Max(t.NextOid, CInt(p(1)) + 1)
                 End Select
             Next
             t.Ws = Me
@@ -257,7 +254,7 @@ Namespace ESRI.ArcGIS.DataSourcesGDB
             File.WriteAllText(IO.Path.Combine(p, "gdb"), "ESRI.ArcGIS stand-in file geodatabase" & vbLf)
             Return New WorkspaceName With {.Path = p, .Factory = Me}
         End Function
-        Public Function IsWorkspace(fileName As String) As Boolean Implements IWorkspaceFactory.IsWorkspace
+        Private Function IsWorkspace(fileName As String) As Boolean
             Return File.Exists(IO.Path.Combine(Norm(fileName), "gdb"))
         End Function
     End Class
@@ -279,9 +276,6 @@ Namespace ESRI.ArcGIS.DataSourcesFile
             Directory.CreateDirectory(p)
             Return New WorkspaceName With {.Path = p, .Factory = Me}
         End Function
-        Public Function IsWorkspace(fileName As String) As Boolean Implements IWorkspaceFactory.IsWorkspace
-            Return Directory.Exists(Norm(fileName))
-        End Function
     End Class
     Public Class ShapefileWorkspaceFactoryClass : Inherits ShapefileWorkspaceFactory : End Class
 End Namespace
@@ -296,9 +290,6 @@ Namespace ESRI.ArcGIS.DataSourcesOleDB
         End Function
         Public Function Create(parentDirectory As String, Name As String, ConnectionProperties As IPropertySet, hWnd As Integer) As IWorkspaceName Implements IWorkspaceFactory.Create
             Throw New NotSupportedException()
-        End Function
-        Public Function IsWorkspace(fileName As String) As Boolean Implements IWorkspaceFactory.IsWorkspace
-            Return File.Exists(Norm(fileName))
         End Function
     End Class
     Public Class ExcelWorkspaceFactoryClass : Inherits ExcelWorkspaceFactory : End Class

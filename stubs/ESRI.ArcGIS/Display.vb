@@ -17,20 +17,15 @@ End Namespace
 Namespace ESRI.ArcGIS.Display
     Public Enum esriSimpleFillStyle
         esriSFSSolid = 0
-        esriSFSNull = 1
-        esriSFSHollow = 1
     End Enum
     Public Enum esriSimpleLineStyle
         esriSLSSolid = 0
-        esriSLSNull = 5
     End Enum
     Public Enum esriSimpleMarkerStyle
         esriSMSCircle = 0
-        esriSMSSquare = 1
     End Enum
     Public Enum esriColorRampAlgorithm
         esriHSVAlgorithm = 0
-        esriCIELabAlgorithm = 1
         esriLabLChAlgorithm = 2
     End Enum
     Public Enum esriRasterOpCode
@@ -39,7 +34,6 @@ Namespace ESRI.ArcGIS.Display
     End Enum
     Public Enum esriScreenCache
         esriNoScreenCache = -1
-        esriAllScreenCaches = -2
     End Enum
 
     Public Interface IColor

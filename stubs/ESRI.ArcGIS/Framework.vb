@@ -5,19 +5,15 @@ Imports ESRI.ArcGIS.esriSystem
 Imports ESRI.ArcGIS.Carto
 
 Namespace ESRI.ArcGIS.Framework
-    Public Interface IDocument
-        ReadOnly Property Title As String
-    End Interface
+    Public Interface IDocument : End Interface
     Public Interface IStatusBar
         ReadOnly Property ProgressBar As IStepProgressor
     End Interface
     Public Interface IApplication
         ReadOnly Property Document As IDocument
         ReadOnly Property StatusBar As IStatusBar
-        ReadOnly Property hWnd As Integer
     End Interface
     Public Interface IDockableWindow
-        ReadOnly Property Caption As String
         Sub Show(Show As Boolean)
         Function IsVisible() As Boolean
     End Interface
@@ -33,10 +29,8 @@ Namespace ESRI.ArcGIS.Framework
         Sub OnDestroy()
     End Interface
     Public Interface ICommand
-        ReadOnly Property Bitmap As Integer
         ReadOnly Property Caption As String
         ReadOnly Property Category As String
-        ReadOnly Property Checked As Boolean
         ReadOnly Property Enabled As Boolean
         ReadOnly Property Message As String
         ReadOnly Property Name As String
@@ -65,15 +59,10 @@ Namespace ESRI.ArcGIS.Framework
     ''' <summary>The status bar's progressor: holds range, position, message and whether it is shown.</summary>
     Public Class StepProgressor
         Implements IStepProgressor, IStatusBar
-        Public Property MinRange As Integer Implements IStepProgressor.MinRange
         Public Property MaxRange As Integer = 100 Implements IStepProgressor.MaxRange
-        Public Property StepValue As Integer = 1 Implements IStepProgressor.StepValue
         Public Property Position As Integer Implements IStepProgressor.Position
         Public Property Message As String = "" Implements IStepProgressor.Message
         Public Property Visible As Boolean
-        Public Sub [Step]() Implements IStepProgressor.Step
-            Position += StepValue
-        End Sub
         Public Sub Show() Implements IStepProgressor.Show
             Visible = True
         End Sub
@@ -101,11 +90,6 @@ Namespace ESRI.ArcGIS.Framework
                                              If e.CloseReason = CloseReason.UserClosing Then e.Cancel = True : Host.Hide()
                                          End Sub
         End Sub
-        Public ReadOnly Property Caption As String Implements IDockableWindow.Caption
-            Get
-                Return Def.Caption
-            End Get
-        End Property
         Public Sub Show(Show As Boolean) Implements IDockableWindow.Show
             Host.Visible = Show
         End Sub
@@ -136,7 +120,7 @@ Namespace ESRI.ArcGIS.ArcMapUI
     Public Class MxDocument
         Implements Framework.IDocument, IMxDocument, IDocumentEvents_Event
         Private map As IMap = New Map
-        Public Property Title As String = "Untitled" Implements Framework.IDocument.Title
+        Public Property Title As String = "Untitled"
         Public Property ContentsUpdates As Integer
         Public Event NewDocumentEvent As IDocumentEvents_NewDocumentEventHandler Implements IDocumentEvents_Event.NewDocument
         Public Event OpenDocumentEvent As IDocumentEvents_OpenDocumentEventHandler Implements IDocumentEvents_Event.OpenDocument
@@ -176,11 +160,6 @@ Namespace ESRI.ArcGIS.ArcMapUI
         Public ReadOnly Property StatusBar As Framework.IStatusBar Implements Framework.IApplication.StatusBar
             Get
                 Return bar
-            End Get
-        End Property
-        Public ReadOnly Property hWnd As Integer Implements Framework.IApplication.hWnd
-            Get
-                Return 0
             End Get
         End Property
         ' The class whose COM class id (ComClass or Guid attribute) is the uid, created once, given the

@@ -4,7 +4,7 @@ Imports ESRI.ArcGIS.Geometry
 Imports ESRI.ArcGIS.esriSystem
 
 Namespace ESRI.ArcGIS.Geodatabase
-    ''' <summary>A table or feature class held in memory; a workspace keeps it in files.</summary>
+    ''' <summary>A table or feature class held in memory; a workspace keeps it in files. Spatial filters select by intersection.</summary>
     Public Class GdbTable
         Implements ITable, IFeatureClass, IDataset, IGeoDataset
         Friend Flds As New Fields, Rows As New SortedDictionary(Of Integer, Object()), NextOid As Integer = 1
@@ -67,10 +67,6 @@ Namespace ESRI.ArcGIS.Geodatabase
             Rows(r.Id) = v
             If Ws IsNot Nothing Then Ws.Saved(Me, r.Id, v)
         End Sub
-        Friend Sub DeleteRow(id As Integer)
-            Rows.Remove(id)
-            If Ws IsNot Nothing Then Ws.Saved(Me, id, Nothing)
-        End Sub
         Friend Function Fetch(id As Integer, Optional outSR As ISpatialReference = Nothing) As GdbRow
             Dim r As New GdbRow With {.T = Me, .V = Copy(Rows(id)), .Id = id}
             Dim s = ShapeIdx
@@ -91,26 +87,15 @@ Namespace ESRI.ArcGIS.Geodatabase
                 If pred IsNot Nothing AndAlso Not pred(kv.Value) Then Continue For
                 If fg IsNot Nothing Then
                     Dim g = TryCast(kv.Value(s), GeometryBase)
-                    If g Is Nothing OrElse Not Relate(fg, g, sf.SpatialRel) Then Continue For
+                    If g Is Nothing OrElse Not fg.Intersects(g) Then Continue For
                 End If
                 res.Add(kv.Key)
             Next
             Return res
         End Function
-        Private Shared Function Relate(f As GeometryBase, g As IGeometry, rel As esriSpatialRelEnum) As Boolean
-            Select Case rel
-                Case esriSpatialRelEnum.esriSpatialRelContains : Return f.Contains(g)
-                Case esriSpatialRelEnum.esriSpatialRelWithin : Return f.Within(g)
-                Case esriSpatialRelEnum.esriSpatialRelTouches : Return f.Touches(g)
-                Case esriSpatialRelEnum.esriSpatialRelOverlaps : Return f.Overlaps(g)
-                Case esriSpatialRelEnum.esriSpatialRelCrosses : Return f.Crosses(g)
-                Case esriSpatialRelEnum.esriSpatialRelEnvelopeIntersects : Return Not CType(f.Envelope, GeometryBase).Disjoint(g.Envelope)
-                Case Else : Return f.Intersects(g)
-            End Select
-        End Function
-        Friend Function Cursor(filter As IQueryFilter, mode As Integer) As GdbCursor
+        Friend Function Cursor(filter As IQueryFilter) As GdbCursor
             Dim q = TryCast(filter, QueryFilter)
-            Return New GdbCursor With {.T = Me, .Ids = If(mode = 2, New List(Of Integer), Select_(filter)), .Mode = mode, .OutSR = If(q Is Nothing, Nothing, q.AnyOutputSR)}
+            Return New GdbCursor With {.T = Me, .Ids = Select_(filter), .OutSR = If(q Is Nothing, Nothing, q.AnyOutputSR)}
         End Function
 
         Public ReadOnly Property Fields As IFields Implements IClass.Fields
@@ -118,19 +103,6 @@ Namespace ESRI.ArcGIS.Geodatabase
                 Return Flds
             End Get
         End Property
-        Public ReadOnly Property HasOID As Boolean Implements IClass.HasOID
-            Get
-                Return OIDFieldName <> ""
-            End Get
-        End Property
-        Public ReadOnly Property OIDFieldName As String Implements IClass.OIDFieldName
-            Get
-                Return If(Flds.List.FirstOrDefault(Function(f) f.Type = esriFieldType.esriFieldTypeOID)?.Name, "")
-            End Get
-        End Property
-        Public Function FindField(Name As String) As Integer Implements IClass.FindField
-            Return Flds.FindField(Name)
-        End Function
         Public Sub AddField(Field As IField) Implements IClass.AddField
             AddFieldCore(Field)
             If Ws IsNot Nothing Then Ws.FieldAdded(Me, Field)
@@ -140,65 +112,31 @@ Namespace ESRI.ArcGIS.Geodatabase
             StoreRow(r)
             Return r
         End Function
-        Private Function CreateRowBuffer() As IRowBuffer Implements ITable.CreateRowBuffer
-            Return NewRow()
-        End Function
-        Public Function GetRow(OID As Integer) As IRow Implements ITable.GetRow
-            If Not Rows.ContainsKey(OID) Then Throw New Runtime.InteropServices.COMException("A requested row object could not be located.", &H80040952)
-            Return Fetch(OID)
-        End Function
-        Private Function GetFeature(ID As Integer) As IFeature Implements IFeatureClass.GetFeature
-            Return GetRow(ID)
+        Public Function GetFeature(ID As Integer) As IFeature Implements IFeatureClass.GetFeature
+            If Not Rows.ContainsKey(ID) Then Throw New Runtime.InteropServices.COMException("A requested row object could not be located.", &H80040952)
+            Return Fetch(ID)
         End Function
         Public Function Search(QueryFilter As IQueryFilter, Recycling As Boolean) As ICursor Implements ITable.Search
-            Return Cursor(QueryFilter, 0)
+            Return Cursor(QueryFilter)
         End Function
         Private Function FSearch(QueryFilter As IQueryFilter, Recycling As Boolean) As IFeatureCursor Implements IFeatureClass.Search
-            Return Cursor(QueryFilter, 0)
+            Return Cursor(QueryFilter)
         End Function
-        Public Function Update(QueryFilter As IQueryFilter, Recycling As Boolean) As ICursor Implements ITable.Update
-            Return Cursor(QueryFilter, 1)
+        Public Function Update(QueryFilter As IQueryFilter, Recycling As Boolean) As IFeatureCursor Implements IFeatureClass.Update
+            Return Cursor(QueryFilter)
         End Function
-        Private Function FUpdate(QueryFilter As IQueryFilter, Recycling As Boolean) As IFeatureCursor Implements IFeatureClass.Update
-            Return Cursor(QueryFilter, 1)
-        End Function
-        Public Function Insert(useBuffering As Boolean) As ICursor Implements ITable.Insert
-            Return Cursor(Nothing, 2)
-        End Function
-        Private Function FInsert(useBuffering As Boolean) As IFeatureCursor Implements IFeatureClass.Insert
-            Return Cursor(Nothing, 2)
-        End Function
-        Public Function RowCount(QueryFilter As IQueryFilter) As Integer Implements ITable.RowCount, IFeatureClass.FeatureCount
+        Public Function FeatureCount(QueryFilter As IQueryFilter) As Integer Implements IFeatureClass.FeatureCount
             Return If(QueryFilter Is Nothing, Rows.Count, Select_(QueryFilter).Count)
         End Function
-        Public ReadOnly Property AliasName As String Implements IObjectClass.AliasName
-            Get
-                Return Nm
-            End Get
-        End Property
         Public ReadOnly Property ShapeType As esriGeometryType Implements IFeatureClass.ShapeType
             Get
                 Return Geo
             End Get
         End Property
-        Public ReadOnly Property ShapeFieldName As String Implements IFeatureClass.ShapeFieldName
-            Get
-                Dim s = ShapeIdx
-                Return If(s < 0, "", Flds.List(s).Name)
-            End Get
-        End Property
-        Public ReadOnly Property FeatureType As esriFeatureType Implements IFeatureClass.FeatureType
-            Get
-                Return esriFeatureType.esriFTSimple
-            End Get
-        End Property
         Public Function CreateFeature() As IFeature Implements IFeatureClass.CreateFeature
             Return CreateRow()
         End Function
-        Public Function CreateFeatureBuffer() As IFeatureBuffer Implements IFeatureClass.CreateFeatureBuffer
-            Return NewRow()
-        End Function
-        Public ReadOnly Property Name As String Implements IDataset.Name, IDataset.BrowseName
+        Public ReadOnly Property Name As String Implements IDataset.Name
             Get
                 Return Nm
             End Get
@@ -208,7 +146,7 @@ Namespace ESRI.ArcGIS.Geodatabase
                 Return Ws
             End Get
         End Property
-        Public ReadOnly Property Type As esriDatasetType Implements IDataset.Type
+        Friend ReadOnly Property Type As esriDatasetType
             Get
                 Return If(ShapeIdx < 0, esriDatasetType.esriDTTable, esriDatasetType.esriDTFeatureClass)
             End Get
@@ -232,9 +170,9 @@ Namespace ESRI.ArcGIS.Geodatabase
         End Property
     End Class
 
-    ''' <summary>A row, feature or buffer: a copy of the stored values until Store.</summary>
+    ''' <summary>A row or feature: a copy of the stored values until Store.</summary>
     Public Class GdbRow
-        Implements IFeature, IFeatureBuffer
+        Implements IFeature
         Friend T As GdbTable, V As Object(), Id As Integer
         Public Property Value(Index As Integer) As Object Implements IRowBuffer.Value
             Get
@@ -254,28 +192,10 @@ Namespace ESRI.ArcGIS.Geodatabase
                 Return Id
             End Get
         End Property
-        Public ReadOnly Property HasOID As Boolean Implements IRow.HasOID
-            Get
-                Return T.HasOID
-            End Get
-        End Property
-        Public ReadOnly Property Table As ITable Implements IRow.Table
-            Get
-                Return T
-            End Get
-        End Property
-        Public ReadOnly Property [Class] As IObjectClass Implements IObject.Class
-            Get
-                Return T
-            End Get
-        End Property
         Public Sub Store() Implements IRow.Store
             T.StoreRow(Me)
         End Sub
-        Public Sub Delete() Implements IRow.Delete
-            T.DeleteRow(Id)
-        End Sub
-        Public Property Shape As IGeometry Implements IFeature.Shape, IFeatureBuffer.Shape
+        Public Property Shape As IGeometry Implements IFeature.Shape
             Get
                 Dim s = T.ShapeIdx
                 Return If(s < 0, Nothing, TryCast(V(s), IGeometry))
@@ -284,57 +204,19 @@ Namespace ESRI.ArcGIS.Geodatabase
                 V(T.ShapeIdx) = If(g, CObj(DBNull.Value))
             End Set
         End Property
-        Public ReadOnly Property ShapeCopy As IGeometry Implements IFeature.ShapeCopy
-            Get
-                Return If(Shape Is Nothing, Nothing, CType(Shape, IClone).Clone())
-            End Get
-        End Property
-        Public ReadOnly Property Extent As IEnvelope Implements IFeature.Extent
-            Get
-                Return Shape?.Envelope
-            End Get
-        End Property
     End Class
 
-    ''' <summary>Search (0), update (1) and insert (2) cursors over a snapshot of OIDs.</summary>
+    ''' <summary>A cursor over a snapshot of OIDs (search and update cursors alike: rows are stored by Store).</summary>
     Public Class GdbCursor
         Implements ICursor, IFeatureCursor
-        Friend T As GdbTable, Ids As List(Of Integer), Mode As Integer, OutSR As ISpatialReference, Pos As Integer = -1
-        Public ReadOnly Property Fields As IFields Implements ICursor.Fields, IFeatureCursor.Fields
-            Get
-                Return T.Flds
-            End Get
-        End Property
+        Friend T As GdbTable, Ids As List(Of Integer), OutSR As ISpatialReference, Pos As Integer = -1
         Private Function NextFeature() As IFeature Implements IFeatureCursor.NextFeature
             Return NextRow()
         End Function
-        Private Sub UpdateFeature(f As IFeature) Implements IFeatureCursor.UpdateFeature
-            T.StoreRow(f)
-        End Sub
-        Private Function InsertFeature(buffer As IFeatureBuffer) As Object Implements IFeatureCursor.InsertFeature
-            Return InsertRow(buffer)
-        End Function
         Public Function NextRow() As IRow Implements ICursor.NextRow
-            Do
-                Pos += 1
-                If Pos >= Ids.Count Then Return Nothing
-            Loop Until T.Rows.ContainsKey(Ids(Pos))
-            Return T.Fetch(Ids(Pos), OutSR)
+            Pos += 1
+            Return If(Pos < Ids.Count, T.Fetch(Ids(Pos), OutSR), Nothing)
         End Function
-        Public Sub UpdateRow(Row As IRow) Implements ICursor.UpdateRow
-            T.StoreRow(Row)
-        End Sub
-        Public Sub DeleteRow() Implements ICursor.DeleteRow, IFeatureCursor.DeleteFeature
-            T.DeleteRow(Ids(Pos))
-        End Sub
-        Public Function InsertRow(buffer As IRowBuffer) As Object Implements ICursor.InsertRow
-            Dim b = DirectCast(buffer, GdbRow)
-            Dim r As New GdbRow With {.T = T, .V = CType(b.V.Clone(), Object()), .Id = -1}
-            T.StoreRow(r)
-            Return r.Id
-        End Function
-        Public Sub Flush() Implements ICursor.Flush, IFeatureCursor.Flush
-        End Sub
     End Class
 
     ''' <summary>Selected OIDs of a layer's feature class.</summary>
@@ -346,16 +228,11 @@ Namespace ESRI.ArcGIS.Geodatabase
                 Return Ids.Count
             End Get
         End Property
-        Public ReadOnly Property Target As ITable Implements ISelectionSet.Target
-            Get
-                Return T
-            End Get
-        End Property
-        Public Sub Add(OID As Integer) Implements ISelectionSet.Add
+        Friend Sub Add(OID As Integer)
             If Not Ids.Contains(OID) Then Ids.Add(OID)
         End Sub
         Public Sub Search(QueryFilter As IQueryFilter, Recycling As Boolean, ByRef Cursor As ICursor) Implements ISelectionSet.Search
-            Dim c = T.Cursor(QueryFilter, 0)
+            Dim c = T.Cursor(QueryFilter)
             c.Ids = c.Ids.Where(Function(i) Ids.Contains(i)).ToList()
             Cursor = c
         End Sub
@@ -363,8 +240,8 @@ Namespace ESRI.ArcGIS.Geodatabase
 
     Public Class NamedDataset
         Implements IDataset
-        Friend Nm As String, Ws As IWorkspace, Kind As esriDatasetType
-        Public ReadOnly Property Name As String Implements IDataset.Name, IDataset.BrowseName
+        Friend Nm As String, Ws As IWorkspace
+        Public ReadOnly Property Name As String Implements IDataset.Name
             Get
                 Return Nm
             End Get
@@ -372,11 +249,6 @@ Namespace ESRI.ArcGIS.Geodatabase
         Public ReadOnly Property Workspace As IWorkspace Implements IDataset.Workspace
             Get
                 Return Ws
-            End Get
-        End Property
-        Public ReadOnly Property Type As esriDatasetType Implements IDataset.Type
-            Get
-                Return Kind
             End Get
         End Property
     End Class
@@ -387,9 +259,6 @@ Namespace ESRI.ArcGIS.Geodatabase
             Pos += 1
             Return If(Pos <= Items.Count, Items(Pos - 1), Nothing)
         End Function
-        Public Sub Reset() Implements IEnumDataset.Reset
-            Pos = 0
-        End Sub
     End Class
 
     ''' <summary>A workspace: a folder of shapefiles, a file geodatabase folder, or an Excel workbook.</summary>
@@ -407,19 +276,14 @@ Namespace ESRI.ArcGIS.Geodatabase
             Return name
         End Function
         Friend Overridable Function Kind(name As String) As esriDatasetType
-            Return CType(OpenTable(name), IDataset).Type
+            Return CType(OpenTable(name), GdbTable).Type
         End Function
-        Public ReadOnly Property PathName As String Implements IWorkspace.PathName
-            Get
-                Return Path
-            End Get
-        End Property
         Public ReadOnly Property Datasets(DatasetType As esriDatasetType) As IEnumDataset Implements IWorkspace.Datasets
             Get
                 Dim e As New EnumDataset
                 For Each n In Names()
                     Dim k = Kind(n)
-                    If DatasetType = esriDatasetType.esriDTAny OrElse k = DatasetType Then e.Items.Add(New NamedDataset With {.Nm = n, .Ws = Me, .Kind = k})
+                    If DatasetType = esriDatasetType.esriDTAny OrElse k = DatasetType Then e.Items.Add(New NamedDataset With {.Nm = n, .Ws = Me})
                 Next
                 Return e
             End Get
@@ -451,7 +315,7 @@ Namespace ESRI.ArcGIS.Geodatabase
         Public Function CreateFeatureClass(Name As String, Fields As IFields, CLSID As UID, EXTCLSID As UID, FeatureType As esriFeatureType, ShapeFieldName As String, ConfigKeyword As String) As IFeatureClass Implements IFeatureWorkspace.CreateFeatureClass
             Return CreateTable(Name, Fields, CLSID, EXTCLSID, ConfigKeyword)
         End Function
-        Private ReadOnly Property DsName As String Implements IDataset.Name, IDataset.BrowseName
+        Private ReadOnly Property DsName As String Implements IDataset.Name
             Get
                 Return IO.Path.GetFileName(Path)
             End Get
@@ -461,21 +325,11 @@ Namespace ESRI.ArcGIS.Geodatabase
                 Return Me
             End Get
         End Property
-        Private ReadOnly Property DsType As esriDatasetType Implements IDataset.Type
-            Get
-                Return esriDatasetType.esriDTAny
-            End Get
-        End Property
     End Class
 
     Public Class WorkspaceName
         Implements IWorkspaceName
         Friend Path As String, Factory As IWorkspaceFactory
-        Public ReadOnly Property PathName As String Implements IWorkspaceName.PathName
-            Get
-                Return Path
-            End Get
-        End Property
         Public Function Open() As Object Implements IName.Open
             Return Factory.OpenFromFile(Path, 0)
         End Function

@@ -23,14 +23,7 @@ Namespace ESRI.ArcGIS.Geodatabase
         esriFTSimple = 1
     End Enum
     Public Enum esriSpatialRelEnum
-        esriSpatialRelUndefined = 0
         esriSpatialRelIntersects = 1
-        esriSpatialRelEnvelopeIntersects = 2
-        esriSpatialRelTouches = 4
-        esriSpatialRelOverlaps = 5
-        esriSpatialRelCrosses = 6
-        esriSpatialRelWithin = 7
-        esriSpatialRelContains = 8
     End Enum
 
     Public Interface IGeometryDef
@@ -127,7 +120,6 @@ Namespace ESRI.ArcGIS.Geodatabase
 
     Public Interface IQueryFilter
         Property WhereClause As String
-        Property SubFields As String
         Property OutputSpatialReference(FieldName As String) As ISpatialReference
     End Interface
     Public Interface ISpatialFilter : Inherits IQueryFilter
@@ -139,7 +131,6 @@ Namespace ESRI.ArcGIS.Geodatabase
         Implements ISpatialFilter
         Private ReadOnly osr As New Dictionary(Of String, ISpatialReference)(StringComparer.OrdinalIgnoreCase)
         Public Property WhereClause As String = "" Implements IQueryFilter.WhereClause
-        Public Property SubFields As String = "*" Implements IQueryFilter.SubFields
         Public Property OutputSpatialReference(FieldName As String) As ISpatialReference Implements IQueryFilter.OutputSpatialReference
             Get
                 Return If(osr.ContainsKey(FieldName), osr(FieldName), Nothing)
@@ -162,11 +153,8 @@ Namespace ESRI.ArcGIS.Geodatabase
     Public Class SpatialFilterClass : Inherits QueryFilter : End Class
 
     Public Interface IStatisticsResults
-        ReadOnly Property Count As Integer
         ReadOnly Property Minimum As Double
         ReadOnly Property Maximum As Double
-        ReadOnly Property Mean As Double
-        ReadOnly Property Sum As Double
     End Interface
     Public Interface IDataStatistics
         Property Field As String
@@ -198,11 +186,6 @@ Namespace ESRI.ArcGIS.Geodatabase
                 Return Me
             End Get
         End Property
-        Public ReadOnly Property Count As Integer Implements IStatisticsResults.Count
-            Get
-                Return vals.Count
-            End Get
-        End Property
         Public ReadOnly Property Minimum As Double Implements IStatisticsResults.Minimum
             Get
                 Return If(vals.Count = 0, 0, vals.Min())
@@ -211,16 +194,6 @@ Namespace ESRI.ArcGIS.Geodatabase
         Public ReadOnly Property Maximum As Double Implements IStatisticsResults.Maximum
             Get
                 Return If(vals.Count = 0, 0, vals.Max())
-            End Get
-        End Property
-        Public ReadOnly Property Mean As Double Implements IStatisticsResults.Mean
-            Get
-                Return If(vals.Count = 0, 0, vals.Average())
-            End Get
-        End Property
-        Public ReadOnly Property Sum As Double Implements IStatisticsResults.Sum
-            Get
-                Return vals.Sum()
             End Get
         End Property
     End Class
@@ -232,74 +205,38 @@ Namespace ESRI.ArcGIS.Geodatabase
     End Interface
     Public Interface IRow : Inherits IRowBuffer
         ReadOnly Property OID As Integer
-        ReadOnly Property HasOID As Boolean
-        ReadOnly Property Table As ITable
         Sub Store()
-        Sub Delete()
     End Interface
-    Public Interface IObject : Inherits IRow
-        ReadOnly Property [Class] As IObjectClass
-    End Interface
-    Public Interface IFeatureBuffer : Inherits IRowBuffer
-        Property Shape As IGeometry
-    End Interface
+    Public Interface IObject : Inherits IRow : End Interface
     Public Interface IFeature : Inherits IObject
         Property Shape As IGeometry
-        ReadOnly Property ShapeCopy As IGeometry
-        ReadOnly Property Extent As IEnvelope
     End Interface
     Public Interface ICursor
-        ReadOnly Property Fields As IFields
         Function NextRow() As IRow
-        Sub UpdateRow(Row As IRow)
-        Sub DeleteRow()
-        Function InsertRow(buffer As IRowBuffer) As Object
-        Sub Flush()
     End Interface
     Public Interface IFeatureCursor
-        ReadOnly Property Fields As IFields
         Function NextFeature() As IFeature
-        Sub UpdateFeature([Object] As IFeature)
-        Sub DeleteFeature()
-        Function InsertFeature(buffer As IFeatureBuffer) As Object
-        Sub Flush()
     End Interface
     Public Interface IClass
         ReadOnly Property Fields As IFields
-        ReadOnly Property HasOID As Boolean
-        ReadOnly Property OIDFieldName As String
-        Function FindField(Name As String) As Integer
         Sub AddField(Field As IField)
     End Interface
     Public Interface ITable : Inherits IClass
         Function CreateRow() As IRow
-        Function CreateRowBuffer() As IRowBuffer
-        Function GetRow(OID As Integer) As IRow
         Function Search(QueryFilter As IQueryFilter, Recycling As Boolean) As ICursor
-        Function Update(QueryFilter As IQueryFilter, Recycling As Boolean) As ICursor
-        Function Insert(useBuffering As Boolean) As ICursor
-        Function RowCount(QueryFilter As IQueryFilter) As Integer
     End Interface
-    Public Interface IObjectClass : Inherits IClass
-        ReadOnly Property AliasName As String
-    End Interface
+    Public Interface IObjectClass : Inherits IClass : End Interface
     Public Interface IFeatureClass : Inherits IObjectClass
         ReadOnly Property ShapeType As esriGeometryType
-        ReadOnly Property ShapeFieldName As String
-        ReadOnly Property FeatureType As esriFeatureType
         Function CreateFeature() As IFeature
-        Function CreateFeatureBuffer() As IFeatureBuffer
         Function GetFeature(ID As Integer) As IFeature
         Function Search(filter As IQueryFilter, Recycling As Boolean) As IFeatureCursor
         Function Update(filter As IQueryFilter, Recycling As Boolean) As IFeatureCursor
-        Function Insert(useBuffering As Boolean) As IFeatureCursor
         Function FeatureCount(QueryFilter As IQueryFilter) As Integer
     End Interface
     Public Interface IDataset
         ReadOnly Property Name As String
-        ReadOnly Property BrowseName As String
         ReadOnly Property Workspace As IWorkspace
-        ReadOnly Property Type As esriDatasetType
     End Interface
     Public Interface IGeoDataset
         ReadOnly Property Extent As IEnvelope
@@ -307,16 +244,12 @@ Namespace ESRI.ArcGIS.Geodatabase
     End Interface
     Public Interface IEnumDataset
         Function [Next]() As IDataset
-        Sub Reset()
     End Interface
     Public Interface ISelectionSet
         ReadOnly Property Count As Integer
-        ReadOnly Property Target As ITable
-        Sub Add(OID As Integer)
         Sub Search(QueryFilter As IQueryFilter, Recycling As Boolean, ByRef Cursor As ICursor)
     End Interface
     Public Interface IWorkspace
-        ReadOnly Property PathName As String
         ReadOnly Property Datasets(DatasetType As esriDatasetType) As IEnumDataset
     End Interface
     Public Interface IWorkspace2 : Inherits IWorkspace
@@ -328,13 +261,10 @@ Namespace ESRI.ArcGIS.Geodatabase
         Function CreateTable(Name As String, Fields As IFields, CLSID As UID, EXTCLSID As UID, ConfigKeyword As String) As ITable
         Function CreateFeatureClass(Name As String, Fields As IFields, CLSID As UID, EXTCLSID As UID, FeatureType As esriFeatureType, ShapeFieldName As String, ConfigKeyword As String) As IFeatureClass
     End Interface
-    Public Interface IWorkspaceName : Inherits IName
-        ReadOnly Property PathName As String
-    End Interface
+    Public Interface IWorkspaceName : Inherits IName : End Interface
     Public Interface IWorkspaceFactory
         Function OpenFromFile(fileName As String, hWnd As Integer) As IWorkspace
         Function Create(parentDirectory As String, Name As String, ConnectionProperties As IPropertySet, hWnd As Integer) As IWorkspaceName
-        Function IsWorkspace(fileName As String) As Boolean
     End Interface
     Public Interface IRaster : End Interface
 End Namespace

@@ -7,9 +7,6 @@ Namespace ESRI.ArcGIS.Geometry
         esriGeometryPolyline = 3
         esriGeometryPolygon = 4
         esriGeometryEnvelope = 5
-        esriGeometryPath = 6
-        esriGeometryAny = 7
-        esriGeometryRing = 11
         esriGeometryLine = 13
         esriGeometryCircularArc = 14
         esriGeometryBag = 17
@@ -21,13 +18,7 @@ Namespace ESRI.ArcGIS.Geometry
         esriGeometry2Dimension = 4
     End Enum
     Public Enum esriSegmentExtension
-        esriNoExtension = 0
-        esriExtendTangentAtFrom = 1
-        esriExtendEmbeddedAtFrom = 2
         esriExtendAtFrom = 3
-        esriExtendTangentAtTo = 4
-        esriExtendEmbeddedAtTo = 8
-        esriExtendAtTo = 12
     End Enum
     Public Enum esriArcOrientation
         esriArcClockwise = 0
@@ -42,7 +33,6 @@ Namespace ESRI.ArcGIS.Geometry
 
     Public Interface ISpatialReference
         ReadOnly Property Name As String
-        ReadOnly Property FactoryCode As Integer
     End Interface
     Public Interface IGeographicCoordinateSystem : Inherits ISpatialReference : End Interface
     Public Interface IProjectedCoordinateSystem : Inherits ISpatialReference : End Interface
@@ -57,9 +47,7 @@ Namespace ESRI.ArcGIS.Geometry
         ReadOnly Property GeometryType As esriGeometryType
         Property SpatialReference As ISpatialReference
         ReadOnly Property Envelope As IEnvelope
-        ReadOnly Property IsEmpty As Boolean
         Sub Project(newReferenceSystem As ISpatialReference)
-        Sub SetEmpty()
     End Interface
     Public Interface IPoint : Inherits IGeometry
         Property X As Double
@@ -72,9 +60,8 @@ Namespace ESRI.ArcGIS.Geometry
         Property YMin As Double
         Property XMax As Double
         Property YMax As Double
-        Property Width As Double
-        Property Height As Double
-        Sub PutCoords(XMin As Double, YMin As Double, XMax As Double, YMax As Double)
+        ReadOnly Property Width As Double
+        ReadOnly Property Height As Double
         Sub Expand(dx As Double, dy As Double, asRatio As Boolean)
         Sub CenterAt(p As IPoint)
         Sub Union(inEnvelope As IEnvelope)
@@ -83,7 +70,6 @@ Namespace ESRI.ArcGIS.Geometry
         ReadOnly Property Length As Double
         Property FromPoint As IPoint
         Property ToPoint As IPoint
-        ReadOnly Property IsClosed As Boolean
         Sub GetSubcurve(fromDistance As Double, toDistance As Double, asRatio As Boolean, ByRef outSubcurve As ICurve)
         Sub QueryPoint(extension As esriSegmentExtension, distanceAlongCurve As Double, asRatio As Boolean, outPoint As IPoint)
     End Interface
@@ -95,14 +81,9 @@ Namespace ESRI.ArcGIS.Geometry
     Public Interface ICircularArc : Inherits ISegment
         Sub PutCoords(CenterPoint As IPoint, fromPoint As IPoint, toPoint As IPoint, arcOrientation As esriArcOrientation)
     End Interface
-    Public Interface IPath : Inherits ICurve : End Interface
-    Public Interface IRing : Inherits ICurve : End Interface
     Public Interface IPolycurve : Inherits ICurve : End Interface
     Public Interface IPolyline : Inherits IPolycurve : End Interface
-    Public Interface IPolygon : Inherits IPolycurve
-        ReadOnly Property ExteriorRingCount As Integer
-        Sub Close()
-    End Interface
+    Public Interface IPolygon : Inherits IPolycurve : End Interface
     Public Interface IPolygon2 : Inherits IPolygon : End Interface
     Public Interface IPolygon3 : Inherits IPolygon2 : End Interface
     Public Interface IPolygon4 : Inherits IPolygon3
@@ -112,7 +93,6 @@ Namespace ESRI.ArcGIS.Geometry
     Public Interface IArea
         ReadOnly Property Area As Double
         ReadOnly Property Centroid As IPoint
-        ReadOnly Property LabelPoint As IPoint
     End Interface
     Public Interface IPointCollection
         ReadOnly Property PointCount As Integer
@@ -120,7 +100,6 @@ Namespace ESRI.ArcGIS.Geometry
         Sub AddPoint(inPoint As IPoint, Optional ByRef before As Object = Nothing, Optional ByRef after As Object = Nothing)
     End Interface
     Public Interface ISegmentCollection
-        ReadOnly Property SegmentCount As Integer
         Sub AddSegment(inSegment As ISegment, Optional ByRef before As Object = Nothing, Optional ByRef after As Object = Nothing)
     End Interface
     Public Interface IGeometryCollection
@@ -129,14 +108,11 @@ Namespace ESRI.ArcGIS.Geometry
         Sub AddGeometry(inGeometry As IGeometry, Optional ByRef before As Object = Nothing, Optional ByRef after As Object = Nothing)
     End Interface
     Public Interface ITopologicalOperator
-        ReadOnly Property IsSimple As Boolean
-        ReadOnly Property Boundary As IGeometry
         Function Buffer(distance As Double) As IGeometry
         Function Union(other As IGeometry) As IGeometry
         Function Difference(other As IGeometry) As IGeometry
         Function Intersect(other As IGeometry, resultDimension As esriGeometryDimension) As IGeometry
         Function ConvexHull() As IGeometry
-        Sub Clip(clipperEnvelope As IEnvelope)
         Sub Simplify()
     End Interface
     Public Interface IRelationalOperator
@@ -144,15 +120,11 @@ Namespace ESRI.ArcGIS.Geometry
         Function Within(other As IGeometry) As Boolean
         Function Crosses(other As IGeometry) As Boolean
         Function Overlaps(other As IGeometry) As Boolean
-        Function Touches(other As IGeometry) As Boolean
-        Function Disjoint(other As IGeometry) As Boolean
-        Function Equals(other As IGeometry) As Boolean
     End Interface
     Public Interface IRelationalOperator2 : Inherits IRelationalOperator
         Function IsNear(other As IGeometry, distance As Double) As Boolean
     End Interface
     Public Interface IProximityOperator
         Function ReturnDistance(other As IGeometry) As Double
-        Function ReturnNearestPoint(p As IPoint, extension As esriSegmentExtension) As IPoint
     End Interface
 End Namespace

@@ -99,7 +99,6 @@ Namespace ESRI.ArcGIS.Geometry
         Friend MustOverride Function Coords() As IEnumerable(Of N.Coordinate)
         Friend MustOverride Function Copy() As GeometryBase
         Public MustOverride ReadOnly Property GeometryType As esriGeometryType Implements IGeometry.GeometryType
-        Public MustOverride Sub SetEmpty() Implements IGeometry.SetEmpty
         Friend Function G() As N.Geometry
             If _g Is Nothing Then _g = Build()
             Return _g
@@ -114,11 +113,6 @@ Namespace ESRI.ArcGIS.Geometry
             Set(value As ISpatialReference)
                 _sr = value
             End Set
-        End Property
-        Public Overridable ReadOnly Property IsEmpty As Boolean Implements IGeometry.IsEmpty
-            Get
-                Return G().IsEmpty
-            End Get
         End Property
         Public Overridable ReadOnly Property Envelope As IEnvelope Implements IGeometry.Envelope
             Get
@@ -163,16 +157,6 @@ Namespace ESRI.ArcGIS.Geometry
                 Case Else : Return 1
             End Select
         End Function
-        Public ReadOnly Property IsSimple As Boolean Implements ITopologicalOperator.IsSimple
-            Get
-                Return G().IsValid
-            End Get
-        End Property
-        Public ReadOnly Property Boundary As IGeometry Implements ITopologicalOperator.Boundary
-            Get
-                Return Wrap(G().Boundary, _sr, Math.Max(Dimension() - 1, 0))
-            End Get
-        End Property
         Public Function Buffer(distance As Double) As IGeometry Implements ITopologicalOperator.Buffer
             Return Wrap(G().Buffer(distance, 32), _sr, 2)
         End Function
@@ -189,9 +173,6 @@ Namespace ESRI.ArcGIS.Geometry
         Public Function ConvexHull() As IGeometry Implements ITopologicalOperator.ConvexHull
             Return Wrap(G().ConvexHull(), _sr)
         End Function
-        Public Overridable Sub Clip(clipperEnvelope As IEnvelope) Implements ITopologicalOperator.Clip
-            Assign(DirectCast(Wrap(G().Intersection(O(clipperEnvelope)), _sr, Dimension()), GeometryBase))
-        End Sub
         Public Overridable Sub Simplify() Implements ITopologicalOperator.Simplify
         End Sub
         Friend Overridable Sub Assign(src As GeometryBase)
@@ -209,28 +190,15 @@ Namespace ESRI.ArcGIS.Geometry
         Public Function Overlaps(other As IGeometry) As Boolean Implements IRelationalOperator.Overlaps
             Return G().Overlaps(O(other))
         End Function
-        Public Function Touches(other As IGeometry) As Boolean Implements IRelationalOperator.Touches
-            Return G().Touches(O(other))
-        End Function
-        Public Function Disjoint(other As IGeometry) As Boolean Implements IRelationalOperator.Disjoint
-            Return G().Disjoint(O(other))
-        End Function
         Friend Function Intersects(other As IGeometry) As Boolean
             Dim p = Prep()
             Return If(p IsNot Nothing, p.Intersects(O(other)), G().Intersects(O(other)))
-        End Function
-        Private Function RelEquals(other As IGeometry) As Boolean Implements IRelationalOperator.Equals
-            Return G().EqualsTopologically(O(other))
         End Function
         Public Function IsNear(other As IGeometry, distance As Double) As Boolean Implements IRelationalOperator2.IsNear
             Return G().IsWithinDistance(O(other), distance)
         End Function
         Public Function ReturnDistance(other As IGeometry) As Double Implements IProximityOperator.ReturnDistance
             Return G().Distance(O(other))
-        End Function
-        Public Function ReturnNearestPoint(p As IPoint, extension As esriSegmentExtension) As IPoint Implements IProximityOperator.ReturnNearestPoint
-            Dim c0 = NetTopologySuite.Operation.Distance.DistanceOp.NearestPoints(G(), O(p))(0)
-            Return MkPoint(c0, _sr)
         End Function
         Public Function Clone() As IClone Implements IClone.Clone
             Dim r = Copy()
@@ -267,9 +235,6 @@ Namespace ESRI.ArcGIS.Geometry
                 Return esriGeometryType.esriGeometryPoint
             End Get
         End Property
-        Public Overrides Sub SetEmpty()
-            PutCoords(Double.NaN, Double.NaN)
-        End Sub
         Public Overrides Sub Project(newReferenceSystem As ISpatialReference)
             Dim c0 = C(_x, _y)
             If SpatialReference IsNot Nothing AndAlso newReferenceSystem IsNot Nothing AndAlso SpatialReference.Name <> newReferenceSystem.Name Then
@@ -306,9 +271,6 @@ Namespace ESRI.ArcGIS.Geometry
                 Return esriGeometryType.esriGeometryMultipoint
             End Get
         End Property
-        Public Overrides Sub SetEmpty()
-            Pts.Clear() : Changed()
-        End Sub
         Friend Overrides Function Build() As N.Geometry
             Return GF.CreateMultiPointFromCoords(Pts.ToArray())
         End Function
@@ -360,9 +322,6 @@ Namespace ESRI.ArcGIS.Geometry
         Friend Overrides Sub Assign(src As GeometryBase)
             Parts = DirectCast(src, PolyBase).Parts : Changed()
         End Sub
-        Public Overrides Sub SetEmpty()
-            Parts.Clear() : Changed()
-        End Sub
         ' A part as a vertex list, closed for rings.
         Friend Function Line(p As List(Of N.Coordinate)) As List(Of N.Coordinate)
             If Closed AndAlso p.Count > 1 AndAlso Not Same(p(0), p(p.Count - 1)) Then Return p.Concat({p(0).Copy()}).ToList()
@@ -374,11 +333,6 @@ Namespace ESRI.ArcGIS.Geometry
         Public ReadOnly Property Length As Double Implements ICurve.Length
             Get
                 Return Parts.Sum(Function(p) PathLength(Line(p)))
-            End Get
-        End Property
-        Public ReadOnly Property IsClosed As Boolean Implements ICurve.IsClosed
-            Get
-                Return Parts.Count > 0 AndAlso Parts.All(Function(p) p.Count > 2 AndAlso Same(p(0), p(p.Count - 1)))
             End Get
         End Property
         Public Property FromPoint As IPoint Implements ICurve.FromPoint
@@ -435,11 +389,6 @@ Namespace ESRI.ArcGIS.Geometry
             If Parts.Count = 0 Then Parts.Add(New List(Of N.Coordinate))
             Parts(Parts.Count - 1).Add(C(inPoint.X, inPoint.Y)) : Changed()
         End Sub
-        Public ReadOnly Property SegmentCount As Integer Implements ISegmentCollection.SegmentCount
-            Get
-                Return Parts.Sum(Function(p) Math.Max(Line(p).Count - 1, 0))
-            End Get
-        End Property
         ' A segment joins the last part when it starts at its end, otherwise it starts a new part.
         Public Sub AddSegment(inSegment As ISegment, Optional ByRef before As Object = Nothing, Optional ByRef after As Object = Nothing) Implements ISegmentCollection.AddSegment
             Dim cs = DirectCast(inSegment, SegmentBase).Vertices()
@@ -504,7 +453,6 @@ Namespace ESRI.ArcGIS.Geometry
     Public Class PolylineClass : Inherits Polyline : End Class
     Friend Class PathPart
         Inherits Polyline
-        Implements IPath
         Friend Overrides Function Copy() As GeometryBase
             Return CopyAs(Of PathPart)()
         End Function
@@ -558,17 +506,6 @@ Namespace ESRI.ArcGIS.Geometry
             Dim sr = SpatialReference
             Assign(DirectCast(Wrap(G(), sr, 2), PolyBase))
         End Sub
-        Public Sub Close() Implements IPolygon.Close
-            For Each p In Parts
-                If p.Count > 1 AndAlso Not Same(p(0), p(p.Count - 1)) Then p.Add(p(0).Copy())
-            Next
-            Changed()
-        End Sub
-        Public ReadOnly Property ExteriorRingCount As Integer Implements IPolygon.ExteriorRingCount
-            Get
-                Return Outer(Rings()).Count
-            End Get
-        End Property
         Public ReadOnly Property ExteriorRingBag As IGeometryBag Implements IPolygon4.ExteriorRingBag
             Get
                 Dim b As New GeometryBag With {.SpatialReference = SpatialReference}
@@ -590,16 +527,10 @@ Namespace ESRI.ArcGIS.Geometry
                 Return MkPoint(G().Centroid.Coordinate, SpatialReference)
             End Get
         End Property
-        Public ReadOnly Property LabelPoint As IPoint Implements IArea.LabelPoint
-            Get
-                Return MkPoint(G().InteriorPoint.Coordinate, SpatialReference)
-            End Get
-        End Property
     End Class
     Public Class PolygonClass : Inherits Polygon : End Class
     Friend Class RingPart
         Inherits Polygon
-        Implements IRing
         Friend Overrides Function Copy() As GeometryBase
             Return CopyAs(Of RingPart)()
         End Function
@@ -614,9 +545,6 @@ Namespace ESRI.ArcGIS.Geometry
                 Return esriGeometryType.esriGeometryBag
             End Get
         End Property
-        Public Overrides Sub SetEmpty()
-            Items.Clear()
-        End Sub
         Friend Overrides Function Build() As N.Geometry
             Return GF.CreateGeometryCollection(Items.Select(Function(i) Nts(i)).ToArray())
         End Function
@@ -659,14 +587,11 @@ Namespace ESRI.ArcGIS.Geometry
                 Return esriGeometryType.esriGeometryEnvelope
             End Get
         End Property
-        Public Overrides ReadOnly Property IsEmpty As Boolean
+        Friend ReadOnly Property IsEmpty As Boolean
             Get
                 Return Double.IsNaN(x0)
             End Get
         End Property
-        Public Overrides Sub SetEmpty()
-            x0 = Double.NaN : x1 = x0 : y0 = x0 : y1 = x0 : Changed()
-        End Sub
         Friend Overrides Function Build() As N.Geometry
             Return If(IsEmpty, GF.CreatePolygon(), GF.ToGeometry(New N.Envelope(x0, x1, y0, y1)))
         End Function
@@ -680,7 +605,7 @@ Namespace ESRI.ArcGIS.Geometry
             If Not IsEmpty AndAlso SpatialReference IsNot Nothing AndAlso newReferenceSystem IsNot Nothing AndAlso SpatialReference.Name <> newReferenceSystem.Name Then
                 Dim t = SRKit.Transform(SpatialReference, newReferenceSystem)
                 Dim cs = {x0, (x0 + x1) / 2, x1}.SelectMany(Function(x) {y0, (y0 + y1) / 2, y1}.Select(Function(y) t.Transform(New Double() {x, y}))).ToList()
-                SetEmpty()
+                x0 = Double.NaN
                 For Each r In cs : Include(r(0), r(1)) : Next
             End If
             If newReferenceSystem IsNot Nothing Then SpatialReference = newReferenceSystem
@@ -722,23 +647,17 @@ Namespace ESRI.ArcGIS.Geometry
                 y1 = v : Changed()
             End Set
         End Property
-        Public Property Width As Double Implements IEnvelope.Width
+        Public ReadOnly Property Width As Double Implements IEnvelope.Width
             Get
                 Return x1 - x0
             End Get
-            Set(v As Double)
-                x1 = x0 + v : Changed()
-            End Set
         End Property
-        Public Property Height As Double Implements IEnvelope.Height
+        Public ReadOnly Property Height As Double Implements IEnvelope.Height
             Get
                 Return y1 - y0
             End Get
-            Set(v As Double)
-                y1 = y0 + v : Changed()
-            End Set
         End Property
-        Public Sub PutCoords(XMin As Double, YMin As Double, XMax As Double, YMax As Double) Implements IEnvelope.PutCoords
+        Public Sub PutCoords(XMin As Double, YMin As Double, XMax As Double, YMax As Double)
             x0 = XMin : y0 = YMin : x1 = XMax : y1 = YMax : Changed()
         End Sub
         Public Sub Expand(dx As Double, dy As Double, asRatio As Boolean) Implements IEnvelope.Expand
@@ -752,7 +671,7 @@ Namespace ESRI.ArcGIS.Geometry
             PutCoords(p.X - w, p.Y - h, p.X + w, p.Y + h)
         End Sub
         Public Overloads Sub Union(inEnvelope As IEnvelope) Implements IEnvelope.Union
-            If inEnvelope.IsEmpty Then Return
+            If DirectCast(inEnvelope, Envelope).IsEmpty Then Return
             Include(inEnvelope.XMin, inEnvelope.YMin) : Include(inEnvelope.XMax, inEnvelope.YMax)
         End Sub
         Public ReadOnly Property Area As Double Implements IArea.Area
@@ -760,7 +679,7 @@ Namespace ESRI.ArcGIS.Geometry
                 Return If(IsEmpty, 0, Width * Height)
             End Get
         End Property
-        Public ReadOnly Property Centroid As IPoint Implements IArea.Centroid, IArea.LabelPoint
+        Public ReadOnly Property Centroid As IPoint Implements IArea.Centroid
             Get
                 Return New Point With {.X = (x0 + x1) / 2, .Y = (y0 + y1) / 2, .SpatialReference = SpatialReference}
             End Get
@@ -780,17 +699,9 @@ Namespace ESRI.ArcGIS.Geometry
         Friend Overrides Function Coords() As IEnumerable(Of N.Coordinate)
             Return {p0, p1}
         End Function
-        Public Overrides Sub SetEmpty()
-            p0 = C(Double.NaN, Double.NaN) : p1 = p0.Copy() : Changed()
-        End Sub
         Public Overridable ReadOnly Property Length As Double Implements ICurve.Length
             Get
                 Return PathLength(Vertices())
-            End Get
-        End Property
-        Public ReadOnly Property IsClosed As Boolean Implements ICurve.IsClosed
-            Get
-                Return Same(p0, p1)
             End Get
         End Property
         Public Property FromPoint As IPoint Implements ICurve.FromPoint

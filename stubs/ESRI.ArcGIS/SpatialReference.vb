@@ -11,11 +11,6 @@ Namespace ESRI.ArcGIS.Geometry
                 Return Nm
             End Get
         End Property
-        Public ReadOnly Property FactoryCode As Integer Implements ISpatialReference.FactoryCode
-            Get
-                Return Code
-            End Get
-        End Property
     End Class
     Public Class GeographicCoordinateSystem
         Inherits CoordinateSystemBase
