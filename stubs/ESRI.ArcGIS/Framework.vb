@@ -151,7 +151,7 @@ Namespace ESRI.ArcGIS.ArcMapUI
     Public Class MxApplication
         Implements Framework.IApplication, IMxApplication, Framework.IDockableWindowManager
         Private ReadOnly doc As New MxDocument, bar As New Framework.StepProgressor
-        Private ReadOnly windows As New Dictionary(Of Guid, Framework.DockableWindow)
+        Private ReadOnly windows As New Dictionary(Of String, Framework.DockableWindow)(StringComparer.OrdinalIgnoreCase)
         Public ReadOnly Property Document As Framework.IDocument Implements Framework.IApplication.Document
             Get
                 Return doc
@@ -162,12 +162,12 @@ Namespace ESRI.ArcGIS.ArcMapUI
                 Return bar
             End Get
         End Property
-        ' The class whose COM class id (ComClass or Guid attribute) is the uid, created once, given the
-        ' application through OnCreate and hosted in a form.
+        ' The class whose COM class id (ComClass or Guid attribute), ProgId or full name is the uid, created once,
+        ' given the application through OnCreate and hosted in a form.
         Public Function GetDockableWindow(dockWindowID As UID) As Framework.IDockableWindow Implements Framework.IDockableWindowManager.GetDockableWindow
-            Dim id = New Guid(CStr(dockWindowID.Value))
+            Dim id = CStr(dockWindowID.Value).Trim()
             If Not windows.ContainsKey(id) Then
-                Dim t = AppDomain.CurrentDomain.GetAssemblies().SelectMany(Function(a) Types(a)).FirstOrDefault(Function(x) ClassId(x) = id)
+                Dim t = AppDomain.CurrentDomain.GetAssemblies().SelectMany(Function(a) Types(a)).FirstOrDefault(Function(x) Ids(x).Contains(id, StringComparer.OrdinalIgnoreCase))
                 If t Is Nothing Then Return Nothing
                 Dim d = CType(Activator.CreateInstance(t), Framework.IDockableWindowDef)
                 d.OnCreate(Me)
@@ -182,10 +182,11 @@ Namespace ESRI.ArcGIS.ArcMapUI
                 Return {}
             End Try
         End Function
-        Private Shared Function ClassId(t As Type) As Guid
+        Private Shared Function Ids(t As Type) As String()
             Dim c = t.GetCustomAttributes(GetType(Microsoft.VisualBasic.ComClassAttribute), False).Cast(Of Microsoft.VisualBasic.ComClassAttribute)().FirstOrDefault()
-            If c IsNot Nothing AndAlso Not String.IsNullOrEmpty(c.ClassID) Then Return New Guid(c.ClassID)
-            Return t.GUID
+            Dim p = t.GetCustomAttributes(GetType(Runtime.InteropServices.ProgIdAttribute), False).Cast(Of Runtime.InteropServices.ProgIdAttribute)().FirstOrDefault()
+            Dim g = If(c IsNot Nothing AndAlso Not String.IsNullOrEmpty(c.ClassID), New Guid(c.ClassID), t.GUID)
+            Return {g.ToString("B"), g.ToString(), If(p?.Value, t.FullName), t.FullName}
         End Function
     End Class
 End Namespace
