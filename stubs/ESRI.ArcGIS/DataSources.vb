@@ -182,12 +182,12 @@ Namespace ESRI.ArcGIS.Geodatabase
             Saved(t, 0, Nothing)
         End Sub
         Private Sub Write(t As GdbTable)
-            Dim st As NetTopologySuite.IO.Esri.ShapeType
+            Dim st As NetTopologySuite.IO.Esri.ShapeType, empty As N.Geometry
             Select Case t.Geo
-                Case esriGeometryType.esriGeometryPoint : st = NetTopologySuite.IO.Esri.ShapeType.Point
-                Case esriGeometryType.esriGeometryMultipoint : st = NetTopologySuite.IO.Esri.ShapeType.MultiPoint
-                Case esriGeometryType.esriGeometryPolyline : st = NetTopologySuite.IO.Esri.ShapeType.PolyLine
-                Case Else : st = NetTopologySuite.IO.Esri.ShapeType.Polygon
+                Case esriGeometryType.esriGeometryPoint : st = ShapeType.Point : empty = GF.CreatePoint()
+                Case esriGeometryType.esriGeometryMultipoint : st = ShapeType.MultiPoint : empty = GF.CreateMultiPoint()
+                Case esriGeometryType.esriGeometryPolyline : st = ShapeType.PolyLine : empty = GF.CreateMultiLineString()
+                Case Else : st = ShapeType.Polygon : empty = GF.CreateMultiPolygon()
             End Select
             Dim o As New NetTopologySuite.IO.Esri.Shapefiles.Writers.ShapefileWriterOptions(st) With {.Encoding = Text.Encoding.UTF8}
             Dim cols As New List(Of Integer)
@@ -207,7 +207,7 @@ Namespace ESRI.ArcGIS.Geodatabase
             Dim s = t.ShapeIdx
             Using w = NetTopologySuite.IO.Esri.Shapefile.OpenWrite(IO.Path.Combine(Path, t.Nm & ".shp"), o)
                 For Each v In t.Rows.Values
-                    w.Geometry = If(TypeOf v(s) Is GeometryBase, CType(v(s), GeometryBase).G(), Nothing)
+                    w.Geometry = If(TypeOf v(s) Is GeometryBase, CType(v(s), GeometryBase).G(), empty)
                     For k = 0 To cols.Count - 1
                         w.Fields(k).Value = If(IsDBNull(v(cols(k))), Nothing, v(cols(k)))
                     Next
