@@ -5,19 +5,15 @@ Imports ESRI.ArcGIS.esriSystem
 Imports ESRI.ArcGIS.Carto
 
 Namespace ESRI.ArcGIS.Framework
-    Public Interface IDocument
-        ReadOnly Property Title As String
-    End Interface
+    Public Interface IDocument : End Interface
     Public Interface IStatusBar
         ReadOnly Property ProgressBar As IStepProgressor
     End Interface
     Public Interface IApplication
         ReadOnly Property Document As IDocument
         ReadOnly Property StatusBar As IStatusBar
-        ReadOnly Property hWnd As Integer
     End Interface
     Public Interface IDockableWindow
-        ReadOnly Property Caption As String
         Sub Show(Show As Boolean)
         Function IsVisible() As Boolean
     End Interface
@@ -33,10 +29,8 @@ Namespace ESRI.ArcGIS.Framework
         Sub OnDestroy()
     End Interface
     Public Interface ICommand
-        ReadOnly Property Bitmap As Integer
         ReadOnly Property Caption As String
         ReadOnly Property Category As String
-        ReadOnly Property Checked As Boolean
         ReadOnly Property Enabled As Boolean
         ReadOnly Property Message As String
         ReadOnly Property Name As String
@@ -65,15 +59,10 @@ Namespace ESRI.ArcGIS.Framework
     ''' <summary>The status bar's progressor: holds range, position, message and whether it is shown.</summary>
     Public Class StepProgressor
         Implements IStepProgressor, IStatusBar
-        Public Property MinRange As Integer Implements IStepProgressor.MinRange
         Public Property MaxRange As Integer = 100 Implements IStepProgressor.MaxRange
-        Public Property StepValue As Integer = 1 Implements IStepProgressor.StepValue
         Public Property Position As Integer Implements IStepProgressor.Position
         Public Property Message As String = "" Implements IStepProgressor.Message
         Public Property Visible As Boolean
-        Public Sub [Step]() Implements IStepProgressor.Step
-            Position += StepValue
-        End Sub
         Public Sub Show() Implements IStepProgressor.Show
             Visible = True
         End Sub
@@ -101,11 +90,6 @@ Namespace ESRI.ArcGIS.Framework
                                              If e.CloseReason = CloseReason.UserClosing Then e.Cancel = True : Host.Hide()
                                          End Sub
         End Sub
-        Public ReadOnly Property Caption As String Implements IDockableWindow.Caption
-            Get
-                Return Def.Caption
-            End Get
-        End Property
         Public Sub Show(Show As Boolean) Implements IDockableWindow.Show
             Host.Visible = Show
         End Sub
@@ -136,7 +120,7 @@ Namespace ESRI.ArcGIS.ArcMapUI
     Public Class MxDocument
         Implements Framework.IDocument, IMxDocument, IDocumentEvents_Event
         Private map As IMap = New Map
-        Public Property Title As String = "Untitled" Implements Framework.IDocument.Title
+        Public Property Title As String = "Untitled"
         Public Property ContentsUpdates As Integer
         Public Event NewDocumentEvent As IDocumentEvents_NewDocumentEventHandler Implements IDocumentEvents_Event.NewDocument
         Public Event OpenDocumentEvent As IDocumentEvents_OpenDocumentEventHandler Implements IDocumentEvents_Event.OpenDocument
@@ -167,7 +151,7 @@ Namespace ESRI.ArcGIS.ArcMapUI
     Public Class MxApplication
         Implements Framework.IApplication, IMxApplication, Framework.IDockableWindowManager
         Private ReadOnly doc As New MxDocument, bar As New Framework.StepProgressor
-        Private ReadOnly windows As New Dictionary(Of Guid, Framework.DockableWindow)
+        Private ReadOnly windows As New Dictionary(Of String, Framework.DockableWindow)(StringComparer.OrdinalIgnoreCase)
         Public ReadOnly Property Document As Framework.IDocument Implements Framework.IApplication.Document
             Get
                 Return doc
@@ -178,17 +162,12 @@ Namespace ESRI.ArcGIS.ArcMapUI
                 Return bar
             End Get
         End Property
-        Public ReadOnly Property hWnd As Integer Implements Framework.IApplication.hWnd
-            Get
-                Return 0
-            End Get
-        End Property
-        ' The class whose COM class id (ComClass or Guid attribute) is the uid, created once, given the
-        ' application through OnCreate and hosted in a form.
+        ' The class whose COM class id (ComClass or Guid attribute), ProgId or full name is the uid, created once,
+        ' given the application through OnCreate and hosted in a form.
         Public Function GetDockableWindow(dockWindowID As UID) As Framework.IDockableWindow Implements Framework.IDockableWindowManager.GetDockableWindow
-            Dim id = New Guid(CStr(dockWindowID.Value))
+            Dim id = CStr(dockWindowID.Value).Trim()
             If Not windows.ContainsKey(id) Then
-                Dim t = AppDomain.CurrentDomain.GetAssemblies().SelectMany(Function(a) Types(a)).FirstOrDefault(Function(x) ClassId(x) = id)
+                Dim t = AppDomain.CurrentDomain.GetAssemblies().SelectMany(Function(a) Types(a)).FirstOrDefault(Function(x) Ids(x).Contains(id, StringComparer.OrdinalIgnoreCase))
                 If t Is Nothing Then Return Nothing
                 Dim d = CType(Activator.CreateInstance(t), Framework.IDockableWindowDef)
                 d.OnCreate(Me)
@@ -203,10 +182,11 @@ Namespace ESRI.ArcGIS.ArcMapUI
                 Return {}
             End Try
         End Function
-        Private Shared Function ClassId(t As Type) As Guid
+        Private Shared Function Ids(t As Type) As String()
             Dim c = t.GetCustomAttributes(GetType(Microsoft.VisualBasic.ComClassAttribute), False).Cast(Of Microsoft.VisualBasic.ComClassAttribute)().FirstOrDefault()
-            If c IsNot Nothing AndAlso Not String.IsNullOrEmpty(c.ClassID) Then Return New Guid(c.ClassID)
-            Return t.GUID
+            Dim p = t.GetCustomAttributes(GetType(Runtime.InteropServices.ProgIdAttribute), False).Cast(Of Runtime.InteropServices.ProgIdAttribute)().FirstOrDefault()
+            Dim g = If(c IsNot Nothing AndAlso Not String.IsNullOrEmpty(c.ClassID), New Guid(c.ClassID), t.GUID)
+            Return {g.ToString("B"), g.ToString(), If(p?.Value, t.FullName), t.FullName}
         End Function
     End Class
 End Namespace
