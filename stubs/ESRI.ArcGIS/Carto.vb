@@ -19,6 +19,7 @@ Namespace ESRI.ArcGIS.Carto
     Public Interface IFeatureLayer : Inherits ILayer
         Property FeatureClass As IFeatureClass
         Property DisplayField As String
+        Function Search(queryFilter As IQueryFilter, recycling As Boolean) As IFeatureCursor
     End Interface
     Public Interface IFeatureRenderer : End Interface
     Public Interface IAnnotateLayerProperties : End Interface
@@ -205,6 +206,9 @@ Namespace ESRI.ArcGIS.Carto
                 disp = v
             End Set
         End Property
+        Public Function Search(queryFilter As IQueryFilter, recycling As Boolean) As IFeatureCursor Implements IFeatureLayer.Search
+            Return fc.Search(queryFilter, recycling)
+        End Function
         Public Property Renderer As IFeatureRenderer = New SimpleRenderer Implements IGeoFeatureLayer.Renderer
         Public Property DisplayAnnotation As Boolean Implements IGeoFeatureLayer.DisplayAnnotation
         Public Property AnnotationProperties As IAnnotateLayerPropertiesCollection = New AnnotateLayerPropertiesCollection Implements IGeoFeatureLayer.AnnotationProperties

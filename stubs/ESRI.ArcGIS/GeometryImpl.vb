@@ -446,8 +446,10 @@ Namespace ESRI.ArcGIS.Geometry
         Friend Overrides Function Copy() As GeometryBase
             Return CopyAs(Of Polyline)()
         End Function
+        ' Drops repeated vertices and parts shorter than two vertices.
         Public Overrides Sub Simplify()
-            If Parts.Count > 0 Then Assign(DirectCast(Wrap(G().Union(), SpatialReference, 1), PolyBase))
+            Parts = Parts.Select(Function(p) p.Where(Function(q, i) i = 0 OrElse Not Same(q, p(i - 1))).ToList()).Where(Function(p) p.Count > 1).ToList()
+            Changed()
         End Sub
     End Class
     Public Class PolylineClass : Inherits Polyline : End Class
