@@ -19,6 +19,7 @@ Public Class Extension
     Implements IExtensionConfig
     Implements IPersistVariant
 
+    Private m_application As IApplication
 
 #Region "Register"
     ''' <summary>
@@ -135,6 +136,7 @@ Public Class Extension
                         ModuleWildFire.stateExtension = value
                     Else
                         ' The user interface is still refreshed, using the unchanged stored state.
+                        ModuleWildFire.systemWF.Application = Nothing
                         ModuleWildFire.systemWF = Nothing
                     End If
                 End If
@@ -142,6 +144,7 @@ Public Class Extension
             Else
                 ' --- Shutdown WildFire system
                 If Not ModuleWildFire.systemWF Is Nothing Then
+                    ModuleWildFire.systemWF.Application = Nothing
                     ModuleWildFire.systemWF = Nothing
                 End If
                 ' --- Set extension status
@@ -158,7 +161,7 @@ Public Class Extension
 #End Region
 
 #Region "UID"
-    Public ReadOnly Property ID As UID Implements IExtensionConfig.ID
+    Public ReadOnly Property ID As UID Implements IPersistVariant.ID
         Get
             Dim pUID = New UIDClass
             ' Format "B" adds the braces, giving the class ID from the ComClass attribute as

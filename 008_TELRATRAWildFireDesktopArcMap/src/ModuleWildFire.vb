@@ -46,10 +46,28 @@ Module ModuleWildFire
         Private wfDanger As IDangerManager
 
         '  Application - текущее приложение
-        Public ReadOnly Property Application() As ESRI.ArcGIS.Framework.IApplication
+        Public Property Application() As ESRI.ArcGIS.Framework.IApplication Implements IModule.Application
             Get
                 Return esriApplication
             End Get
+            Set(value As ESRI.ArcGIS.Framework.IApplication)
+                ' события прежних документа и карты отключаются; новое приложение получают ГИС и индикатор
+                RemoveActiveViewEvents(esriMap)
+                If Not m_docEvents Is Nothing Then
+                    RemoveHandler m_docEvents.NewDocument, AddressOf OnNewDocument
+                    RemoveHandler m_docEvents.OpenDocument, AddressOf OnNewDocument
+                End If
+                esriApplication = value
+                m_docEvents = Nothing
+                If value Is Nothing Then Exit Property
+                wfGIS.Application = value
+                wfIndicator.Application = value
+                m_docEvents = value.Document
+                AddHandler m_docEvents.NewDocument, AddressOf OnNewDocument
+                AddHandler m_docEvents.OpenDocument, AddressOf OnNewDocument
+                DefineApplicationMap()
+                SetupActiveViewEvents(esriMap)
+            End Set
         End Property
 
 
@@ -66,7 +84,7 @@ Module ModuleWildFire
         End Sub
 
         '  ActiveView - используемая карта проекта
-        Public ReadOnly Property ActiveView() As ESRI.ArcGIS.Carto.IActiveView
+        Public ReadOnly Property ActiveView() As ESRI.ArcGIS.Carto.IActiveView Implements IModule.ActiveView
             Get
                 ' The map is re-resolved on every access so it follows a change of focus map.
                 DefineApplicationMap()
@@ -75,37 +93,37 @@ Module ModuleWildFire
         End Property
 
         'настройки
-        Public ReadOnly Property Setup() As ISetup
+        Public ReadOnly Property Setup() As ISetup Implements IModule.Setup
             Get
                 Return wfSetup
             End Get
         End Property
         'описание КомпоненTаESRIArcGIS
-        Public ReadOnly Property GIS() As IGIS
+        Public ReadOnly Property GIS() As IGIS Implements IModule.GIS
             Get
                 Return wfGIS
             End Get
         End Property
         ' Indicator - индикаторы пожарной опасности
-        Public ReadOnly Property Indicator() As IIndicator
+        Public ReadOnly Property Indicator() As IIndicator Implements IModule.Indicator
             Get
                 Return wfIndicator
             End Get
         End Property
         'monitorin
-        Public ReadOnly Property Monitoring() As IMonitoringManager
+        Public ReadOnly Property Monitoring() As IMonitoringManager Implements IModule.Monitoring
             Get
                 Return wfMonitoring
             End Get
         End Property
         'fire
-        Public ReadOnly Property Fire() As IFireManager
+        Public ReadOnly Property Fire() As IFireManager Implements IModule.Fire
             Get
                 Return wfFire
             End Get
         End Property
         'Danger
-        Public ReadOnly Property Danger() As IDangerManager
+        Public ReadOnly Property Danger() As IDangerManager Implements IModule.Danger
             Get
                 Return wfDanger
             End Get
@@ -115,7 +133,7 @@ Module ModuleWildFire
         'обеспечение
 
         'возвращает право работы с системами мониторинга
-        Public Function MonitoringFire() As Boolean
+        Public Function MonitoringFire() As Boolean Implements IModule.MonitoringFire
             MonitoringFire = False
             'спрашиваем у объекта мониторинга новые данные
             Dim mrs As List(Of IMonitoringResult)
@@ -129,13 +147,13 @@ Module ModuleWildFire
                 Refresh()
             End If
         End Function
-        Public Function MonitoringImport() As Boolean
+        Public Function MonitoringImport() As Boolean Implements IModule.MonitoringImport
             MonitoringImport = Monitoring.MasterImport(Me.GIS, Me.Indicator)
             If Rnd(100) < 10 Then
                 Refresh()
             End If
         End Function
-        Public Function MonitoringVision() As Boolean
+        Public Function MonitoringVision() As Boolean Implements IModule.MonitoringVision
             MonitoringVision = False
             'ветвь выполнения прогноза изменения слоёв по мине и направлению сканирования
             Dim mrs As List(Of IMonitoringResult)
@@ -197,7 +215,7 @@ Module ModuleWildFire
             End If
         End Sub
         'возвращает право работы с системой прогнозирования
-        Public Function FireForecast(ByVal mr As IMonitoringResult) As Boolean
+        Public Function FireForecast(ByVal mr As IMonitoringResult) As Boolean Implements IModule.FireForecast
             FireForecast = False
             'спрашиваем у объекта мониторинга новые данные
             Dim fr As IFireResult
@@ -211,7 +229,7 @@ Module ModuleWildFire
                 FireForecast = True
             End If
         End Function
-        Public Function FireDanger(ByVal fr As IFireResult) As Boolean
+        Public Function FireDanger(ByVal fr As IFireResult) As Boolean Implements IModule.FireDanger
             FireDanger = False
             Dim dr As IDangerResult
             dr = Danger.MasterCalculate(Me.GIS, Me.Indicator, fr)
@@ -222,7 +240,7 @@ Module ModuleWildFire
             End If
         End Function
         '  создание или изменение модуля
-        Public Function ModuleSetup() As Boolean
+        Public Function ModuleSetup() As Boolean Implements IModule.ModuleSetup
             ModuleSetup = False
             ' The database is reopened only when the setup changed it.
             If Setup.MasterChange() Then
@@ -233,14 +251,14 @@ Module ModuleWildFire
             End If
         End Function
         '  описание модуля
-        Public Sub ModuleInfo()
+        Public Sub ModuleInfo() Implements IModule.ModuleInfo
             Dim desc As IDescription = New Description.DescriptionClass
             ' The licence file is re-read after the description dialog succeeds.
             If desc.MasterDescription() Then Refresh()
             desc = Nothing
         End Sub
         '  готовность команды к выполнению
-        Public Function IsReady(ByVal com As ECommand) As Boolean
+        Public Function IsReady(ByVal com As ECommand) As Boolean Implements IModule.IsReady
             ' Every command is blocked until a licence read has completed. And is not
             ' short-circuit, so Monitoring.IsReady is always evaluated. Commands not listed here
             ' return IsRefresh unchanged.
@@ -261,7 +279,7 @@ Module ModuleWildFire
             End If
         End Function
         '  результаты мониторинга, найденные на карте
-        Public Function DefineMonitoringResult() As List(Of IMonitoringResult)
+        Public Function DefineMonitoringResult() As List(Of IMonitoringResult) Implements IModule.DefineMonitoringResult
             ' An empty list, not Nothing, is returned when no layers are found.
             DefineMonitoringResult = Nothing
             Dim fls As List(Of IFeatureLayer) = Me.GIS.DefineMonitoringLayers()
@@ -278,7 +296,7 @@ Module ModuleWildFire
             DefineMonitoringResult = mrs
         End Function
         '  результаты прогноза, найденные на карте
-        Public Function DefineFireResult() As List(Of IFireResult)
+        Public Function DefineFireResult() As List(Of IFireResult) Implements IModule.DefineFireResult
             DefineFireResult = Nothing
             Dim frs As List(Of IFireResult)
             Dim fls As List(Of IFeatureLayer) = Me.GIS.DefineForecastLayers()
@@ -680,7 +698,7 @@ Module ModuleWildFire
 #End Region
 #Region "свойства"
         ' Refresh - обновление настроек в соответствии с файлом настроек
-        Public Sub Refresh() Implements IOpportunity.Refresh
+        Public Sub Refresh() Implements IModule.Refresh, IOpportunity.Refresh
             ' The flag is cleared before reading, so a failed or partial read leaves commands
             ' disabled.
             IsRefresh = False
@@ -715,6 +733,16 @@ Module ModuleWildFire
         Private m_ActiveViewEventsItemAdded As ESRI.ArcGIS.Carto.IActiveViewEvents_ItemAddedEventHandler
         Private m_ActiveViewEventsItemDeleted As ESRI.ArcGIS.Carto.IActiveViewEvents_ItemDeletedEventHandler
 
+
+        Private Sub SetupActiveViewEvents(ByVal map As ESRI.ArcGIS.Carto.IMap)
+            If map Is Nothing Then Return
+            Dim lyrEvents As ESRI.ArcGIS.Carto.IActiveViewEvents_Event = TryCast(map, ESRI.ArcGIS.Carto.IActiveViewEvents_Event)
+
+            m_ActiveViewEventsItemAdded = New ESRI.ArcGIS.Carto.IActiveViewEvents_ItemAddedEventHandler(AddressOf OnActiveViewEventsItemAdded)
+            m_ActiveViewEventsItemDeleted = New ESRI.ArcGIS.Carto.IActiveViewEvents_ItemDeletedEventHandler(AddressOf OnActiveViewEventsItemDeleted)
+            AddHandler lyrEvents.ItemAdded, m_ActiveViewEventsItemAdded
+            AddHandler lyrEvents.ItemDeleted, m_ActiveViewEventsItemDeleted
+        End Sub
 
         Private Sub RemoveActiveViewEvents(ByVal map As ESRI.ArcGIS.Carto.IMap)
             If map Is Nothing Then Return

@@ -19,7 +19,7 @@ Imports Telerik.WinControls.UI.Data
 
 <ComClass("a219603d-b52c-4c2d-ad33-eb118ec773c7", "63a5fa86-47bc-4ad4-9a40-8b44c35bab8c", "4f53fa90-5639-47b3-ba47-746b22a07c01"), _
  ProgId("TELRATRA.WildFire.Desktop.ArcMap.WindowWildFire")> _
-Public Class WindowWildFire
+Partial Public Class WindowWildFire
     Implements IDockableWindowDef
 
 #Region "Registering Category"
@@ -504,7 +504,7 @@ Public Class WindowWildFire
 
 #Region "Monitoring Event"
 
-    Private Sub cbMonitoringLayer_SelectedIndexChanged(sender As Object, e As PositionChangedEventArgs)
+    Private Sub cbMonitoringLayer_SelectedIndexChanged(sender As Object, e As PositionChangedEventArgs) Handles cbMonitoringLayer.SelectedIndexChanged
         Monitoring_DefineVisibleControl(MonitoringSelectedResult)
 
         ' Carica i dati
@@ -518,7 +518,7 @@ Public Class WindowWildFire
 
     End Sub
 
-    Private Sub buMonitoringLayerZoom_Click(sender As Object, e As EventArgs)
+    Private Sub buMonitoringLayerZoom_Click(sender As Object, e As EventArgs) Handles buMonitoringLayerZoom.Click
         Dim ext As IEnvelope
 
         If MonitoringSelectedResult Is Nothing Then Exit Sub
@@ -530,7 +530,7 @@ Public Class WindowWildFire
         End If
     End Sub
 
-    Private Sub buMonitoringLayerPan_Click(sender As Object, e As EventArgs)
+    Private Sub buMonitoringLayerPan_Click(sender As Object, e As EventArgs) Handles buMonitoringLayerPan.Click
         Dim ext As IEnvelope
 
         If MonitoringSelectedResult Is Nothing Then Exit Sub
@@ -542,7 +542,7 @@ Public Class WindowWildFire
         End If
     End Sub
 
-    Private Sub buMonitoringLayerStyle_Click(sender As Object, e As EventArgs)
+    Private Sub buMonitoringLayerStyle_Click(sender As Object, e As EventArgs) Handles buMonitoringLayerStyle.Click
         If MonitoringSelectedResult Is Nothing Then Exit Sub
 
         ' The dialog is created once and reused; Prepare loads it with the current result on every
@@ -553,22 +553,22 @@ Public Class WindowWildFire
         diaMonitoringStyle.Show()
     End Sub
 
-    Private Sub miMonitoringLayerExportWord_Click(sender As Object, e As EventArgs)
+    Private Sub miMonitoringLayerExportWord_Click(sender As Object, e As EventArgs) Handles miMonitoringLayerExportWord.Click
         ' Esporta nella versione di Word
         MonitoringLayerExport(EExport.eWord)
     End Sub
 
-    Private Sub miMonitoringLayerExportExcel_Click(sender As Object, e As EventArgs)
+    Private Sub miMonitoringLayerExportExcel_Click(sender As Object, e As EventArgs) Handles miMonitoringLayerExportExcel.Click
         ' Esporta nella versione di Excel
         MonitoringLayerExport(EExport.eExcel)
     End Sub
 
-    Private Sub miMonitoringLayerExportText_Click(sender As Object, e As EventArgs)
+    Private Sub miMonitoringLayerExportText_Click(sender As Object, e As EventArgs) Handles miMonitoringLayerExportText.Click
         ' Esporta nella versione di testo
         MonitoringLayerExport(EExport.eText)
     End Sub
 
-    Private Sub taMonitoring_CellFormatting(sender As Object, e As Telerik.WinControls.UI.CellFormattingEventArgs)
+    Private Sub taMonitoring_CellFormatting(sender As Object, e As Telerik.WinControls.UI.CellFormattingEventArgs) Handles taMonitoring.CellFormatting
         Dim fire As IFire
 
         ' Uses the same row-to-Fires mapping as the selected-fire lookup, so rows must keep the
@@ -578,11 +578,11 @@ Public Class WindowWildFire
         e.CellElement.ToolTipText = fire.FireDescription
     End Sub
 
-    Private Sub taMonitoring_ContextMenuOpening(sender As Object, e As ContextMenuOpeningEventArgs)
+    Private Sub taMonitoring_ContextMenuOpening(sender As Object, e As ContextMenuOpeningEventArgs) Handles taMonitoring.ContextMenuOpening
         e.ContextMenu = meMonitoring.DropDown
     End Sub
 
-    Private Sub miMonitoringFlash_Click(sender As Object, e As EventArgs)
+    Private Sub miMonitoringFlash_Click(sender As Object, e As EventArgs) Handles miMonitoringFlash.Click
         Dim shape As IGeometry
 
         If MonitoringSelectedFire Is Nothing Then Exit Sub

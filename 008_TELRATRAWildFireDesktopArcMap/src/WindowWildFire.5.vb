@@ -18,8 +18,6 @@ Imports ESRI.ArcGIS.Geodatabase
 Imports System.IO
 
 
-<ComClass("a219603d-b52c-4c2d-ad33-eb118ec773c7", "63a5fa86-47bc-4ad4-9a40-8b44c35bab8c", "4f53fa90-5639-47b3-ba47-746b22a07c01"), _
- ProgId("TELRATRA.WildFire.Desktop.ArcMap.WindowWildFire")> _
 Partial Public Class WindowWildFire
     Inherits System.Windows.Forms.UserControl
     Implements ESRI.ArcGIS.Framework.IDockableWindowDef
@@ -27,7 +25,7 @@ Partial Public Class WindowWildFire
 #Region ""
 
 #Region "MONITORING"
-    Private Sub miMonitoringZoom_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub miMonitoringZoom_Click(sender As System.Object, e As System.EventArgs) Handles miMonitoringZoom.Click
 
         Dim mon As IFire = MonitoringSelectedFire
         If mon Is Nothing Then Exit Sub
@@ -52,24 +50,24 @@ Partial Public Class WindowWildFire
         End Try
 
     End Sub
-    Private Sub miMonitoringPan_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub miMonitoringPan_Click(sender As System.Object, e As System.EventArgs) Handles miMonitoringPan.Click
 
         If MonitoringSelectedFire Is Nothing Then Exit Sub
         systemWF.GIS.PanExtent(MonitoringSelectedFire.Shape.Envelope)
 
     End Sub
-    Private Sub miMonitoringExportWord_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub miMonitoringExportWord_Click(sender As System.Object, e As System.EventArgs) Handles miMonitoringExportWord.Click
         MonitoringFireExport(1)
     End Sub
-    Private Sub miMonitoringExportExcel_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub miMonitoringExportExcel_Click(sender As System.Object, e As System.EventArgs) Handles miMonitoringExportExcel.Click
         MonitoringFireExport(2)
     End Sub
-    Private Sub miMonitoringExportText_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub miMonitoringExportText_Click(sender As System.Object, e As System.EventArgs) Handles miMonitoringExportText.Click
         MonitoringFireExport(3)
     End Sub
 
 
-    Private Sub miMonitoringCopyBuffer_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub miMonitoringCopyBuffer_Click(sender As System.Object, e As System.EventArgs) Handles miMonitoringCopyBuffer.Click
 
         If MonitoringSelectedFire Is Nothing Then Exit Sub
         Clipboard.SetText(MonitoringSelectedFire.FireDescription)
@@ -271,7 +269,7 @@ Partial Public Class WindowWildFire
             End If
         End Get
     End Property
-    Private Sub cbForecastLayer_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As Telerik.WinControls.UI.Data.PositionChangedEventArgs)
+    Private Sub cbForecastLayer_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As Telerik.WinControls.UI.Data.PositionChangedEventArgs) Handles cbFireLayer.SelectedIndexChanged
 
         Fire_DefineVisibleControl(FireSelectedResult)
         If FireSelectedResult Is Nothing Then Exit Sub
@@ -345,7 +343,7 @@ Partial Public Class WindowWildFire
         End If
 
     End Sub
-    Private Sub cbForecastFire_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As Telerik.WinControls.UI.Data.PositionChangedEventArgs)
+    Private Sub cbForecastFire_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As Telerik.WinControls.UI.Data.PositionChangedEventArgs) Handles cbFireZone.SelectedIndexChanged
 
         If FireSelectedSource Is Nothing Then Exit Sub
 
@@ -401,7 +399,7 @@ Partial Public Class WindowWildFire
 
         chFire.ShowToolTip = False
     End Sub
-    Private Sub cbForecastParameter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cbForecastParameter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbFireParameter.SelectedIndexChanged
 
         If FireSelectedSource Is Nothing Then Exit Sub
 
@@ -419,14 +417,14 @@ Partial Public Class WindowWildFire
 
     End Sub
 
-    Private Sub buForecastChartLabel_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub buForecastChartLabel_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buFireChartLabel.CheckStateChanged
         ' The series exists only after Fire_CreateChart, so the guard keeps this from failing
         ' before that.
         If chFire.Series.Count = 0 Then Exit Sub
         chFire.Series(0).ShowLabels = buFireChartLabel.Checked
     End Sub
 
-    Private Sub buFireLayerZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub buFireLayerZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buFireLayerZoom.Click
         If FireSelectedResult Is Nothing Then Exit Sub
         Dim ext As IEnvelope = FireSelectedResult.GetExtentClass
         If ext Is Nothing Then Exit Sub
@@ -434,7 +432,7 @@ Partial Public Class WindowWildFire
         systemWF.GIS.ZoomExtent(ext)
     End Sub
 
-    Private Sub buFireLayerPan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub buFireLayerPan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buFireLayerPan.Click
         If FireSelectedResult Is Nothing Then Exit Sub
         Dim ext As IEnvelope = FireSelectedResult.GetExtentClass
         If ext Is Nothing Then Exit Sub
@@ -442,7 +440,7 @@ Partial Public Class WindowWildFire
         systemWF.GIS.PanExtent(ext)
     End Sub
 
-    Private Sub buFireLayerStyle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub buFireLayerStyle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buFireLayerStyle.Click
 
         If FireSelectedResult Is Nothing Then Exit Sub
 
@@ -455,26 +453,26 @@ Partial Public Class WindowWildFire
 
     End Sub
 
-    Private Sub miFireLayerExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miFireLayerExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireLayerExportWord.Click
         ForecastLayerExport(1)
     End Sub
 
-    Private Sub miFireLayerExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miFireLayerExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireLayerExportExcel.Click
         ForecastLayerExport(2)
     End Sub
 
-    Private Sub miFireLayerExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miFireLayerExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireLayerExportText.Click
         ForecastLayerExport(3)
     End Sub
 
-    Private Sub buFireZoneZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub buFireZoneZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buFireZoneZoom.Click
         If FireSelectedSource Is Nothing Then Exit Sub
         Dim env As IEnvelope = FireSelectedSource.ZoneExtent
         If env Is Nothing Then Exit Sub
 
         systemWF.GIS.ZoomExtent(env)
     End Sub
-    Private Sub buFireZonePan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub buFireZonePan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buFireZonePan.Click
         If FireSelectedSource Is Nothing Then Exit Sub
         Dim env As IEnvelope = FireSelectedSource.ZoneExtent
         If env Is Nothing Then Exit Sub
@@ -482,19 +480,19 @@ Partial Public Class WindowWildFire
         systemWF.GIS.PanExtent(env)
     End Sub
 
-    Private Sub miFireZoneExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miFireZoneExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireZoneExportWord.Click
 
         ForecastFireExport(1)
 
     End Sub
-    Private Sub miFireZoneExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miFireZoneExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireZoneExportExcel.Click
         ForecastFireExport(2)
     End Sub
-    Private Sub miFireZoneExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miFireZoneExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireZoneExportText.Click
         ForecastFireExport(3)
     End Sub
 
-    Private Sub taFire_CellFormatting(ByVal sender As System.Object, ByVal e As CellFormattingEventArgs)
+    Private Sub taFire_CellFormatting(ByVal sender As System.Object, ByVal e As CellFormattingEventArgs) Handles taFire.CellFormatting
 
         If FireSelectedSource Is Nothing Then Exit Sub
 
@@ -504,11 +502,11 @@ Partial Public Class WindowWildFire
         e.CellElement.ToolTipText = fire.ZoneDescription
 
     End Sub
-    Private Sub taFire_ContextMenuOpening(ByVal sender As Object, ByVal e As Telerik.WinControls.UI.ContextMenuOpeningEventArgs)
+    Private Sub taFire_ContextMenuOpening(ByVal sender As Object, ByVal e As Telerik.WinControls.UI.ContextMenuOpeningEventArgs) Handles taFire.ContextMenuOpening
         ' This replaces the grid's own context menu with the dropdown of meFire.
         e.ContextMenu = meFire.DropDown
     End Sub
-    Private Sub miForecastFlash_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miForecastFlash_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireFlash.Click
 
         If FireSelectedSource Is Nothing Then Exit Sub
 
@@ -522,7 +520,7 @@ Partial Public Class WindowWildFire
         FlashGeometry(shp, FlashColor, systemWF.ActiveView.ScreenDisplay, 200)
 
     End Sub
-    Private Sub miForecastZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miForecastZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireZoom.Click
 
         Dim fire As IFireZone = ForecastSelectedZone
         If fire Is Nothing Then Exit Sub
@@ -536,24 +534,24 @@ Partial Public Class WindowWildFire
 
     End Sub
 
-    Private Sub miForecastPan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miForecastPan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFirePan.Click
 
         If ForecastSelectedZone Is Nothing Then Exit Sub
         systemWF.GIS.PanExtent(ForecastSelectedZone.Shape.Envelope)
 
     End Sub
 
-    Private Sub miForecastExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miForecastExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireExportWord.Click
         ForecastZoneExport(1)
     End Sub
-    Private Sub miForecastExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miForecastExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireExportExcel.Click
         ForecastZoneExport(2)
     End Sub
-    Private Sub miForecastExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miForecastExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireExportText.Click
         ForecastZoneExport(3)
     End Sub
 
-    Private Sub miForecastCopyBuffer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miForecastCopyBuffer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireCopyBuffer.Click
 
         If ForecastSelectedZone Is Nothing Then Exit Sub
         Clipboard.SetText(ForecastSelectedZone.ZoneDescription)

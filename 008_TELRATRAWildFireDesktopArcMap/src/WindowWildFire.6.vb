@@ -10,7 +10,7 @@ Imports ESRI.ArcGIS.Framework
 Imports ESRI.ArcGIS.Display
 
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated(), System.Runtime.InteropServices.ProgId("TELRATRA.WildFire.Desktop.ArcMap.WindowWildFire"), ComClass("a219603d-b52c-4c2d-ad33-eb118ec773c7", "63a5fa86-47bc-4ad4-9a40-8b44c35bab8c", "4f53fa90-5639-47b3-ba47-746b22a07c01")> Partial Public Class WindowWildFire
+Partial Public Class WindowWildFire
     Inherits UserControl
     Implements ESRI.ArcGIS.Framework.IDockableWindowDef
 
@@ -42,7 +42,7 @@ Imports ESRI.ArcGIS.Display
         Return SO
     End Function
 
-    Private Sub cbDangerLayer_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As Telerik.WinControls.UI.Data.PositionChangedEventArgs)
+    Private Sub cbDangerLayer_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As Telerik.WinControls.UI.Data.PositionChangedEventArgs) Handles cbDangerLayer.SelectedIndexChanged
         If cbDangerLayer.SelectedIndex = -1 Then Exit Sub
 
         ' Column 0 is shown only in the all-layers view.
@@ -68,7 +68,7 @@ Imports ESRI.ArcGIS.Display
         End Try
     End Sub
 
-    Private Sub buDangerLayerZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub buDangerLayerZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buDangerLayerZoom.Click
 
         Dim ext As IEnvelope = DangerResult.ExtentByLayer(cbDangerLayer.SelectedIndex - 1)
         If ext IsNot Nothing Then
@@ -76,7 +76,7 @@ Imports ESRI.ArcGIS.Display
         End If
     End Sub
 
-    Private Sub buDangerLayerPan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub buDangerLayerPan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buDangerLayerPan.Click
 
         Dim ext As IEnvelope = DangerResult.ExtentByLayer(cbDangerLayer.SelectedIndex - 1)
 
@@ -85,7 +85,7 @@ Imports ESRI.ArcGIS.Display
         End If
     End Sub
 
-    Private Sub buDangerLayerSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub buDangerLayerSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buDangerLayerSelect.Click
 
         Dim S As IEnumerable(Of IFireObject) = taDanger.DataSource
         Dim fl As IFeatureLayer
@@ -107,19 +107,19 @@ Imports ESRI.ArcGIS.Display
 
     End Sub
 
-    Private Sub miDangerLayerExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miDangerLayerExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerLayerExportWord.Click
         DangerLayerExport(1)
     End Sub
 
-    Private Sub miDangerLayerExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miDangerLayerExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerLayerExportExcel.Click
         DangerLayerExport(2)
     End Sub
 
-    Private Sub miDangerLayerExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miDangerLayerExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerLayerExportText.Click
         DangerLayerExport(3)
     End Sub
 
-    Private Sub taDanger_CellFormatting(ByVal sender As Object, ByVal e As Telerik.WinControls.UI.CellFormattingEventArgs)
+    Private Sub taDanger_CellFormatting(ByVal sender As Object, ByVal e As Telerik.WinControls.UI.CellFormattingEventArgs) Handles taDanger.CellFormatting
         If DangerResult Is Nothing Then Exit Sub
 
         ' This handler runs for every cell as it is formatted, so the lookup repeats per cell. The
@@ -130,12 +130,12 @@ Imports ESRI.ArcGIS.Display
 
     End Sub
 
-    Private Sub taDanger_ContextMenuOpening(ByVal sender As Object, ByVal e As Telerik.WinControls.UI.ContextMenuOpeningEventArgs)
+    Private Sub taDanger_ContextMenuOpening(ByVal sender As Object, ByVal e As Telerik.WinControls.UI.ContextMenuOpeningEventArgs) Handles taDanger.ContextMenuOpening
         ' The grid's own context menu is replaced with the drop-down of meDanger.
         e.ContextMenu = meDanger.DropDown
     End Sub
 
-    Private Sub miDangerFlash_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miDangerFlash_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerFlash.Click
 
         If taDanger.SelectedRows.Count = 0 Then Exit Sub
 
@@ -147,7 +147,7 @@ Imports ESRI.ArcGIS.Display
         DangerFlash([DO])
     End Sub
 
-    Private Sub miDangerZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miDangerZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerZoom.Click
 
         If taDanger.SelectedRows.Count = 0 Then Exit Sub
 
@@ -163,7 +163,7 @@ Imports ESRI.ArcGIS.Display
         systemWF.GIS.ZoomExtent(ext)
     End Sub
 
-    Private Sub miDangerPan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miDangerPan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerPan.Click
 
         If taDanger.SelectedRows.Count = 0 Then Exit Sub
 
@@ -175,7 +175,7 @@ Imports ESRI.ArcGIS.Display
 
     End Sub
 
-    Private Sub miDangerSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miDangerSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerSelect.Click
 
         If taDanger.SelectedRows.Count = 0 Then Exit Sub
 
@@ -193,19 +193,19 @@ Imports ESRI.ArcGIS.Display
 
     End Sub
 
-    Private Sub miDangerExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miDangerExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerExportWord.Click
         DangerObjectExport(1)
     End Sub
 
-    Private Sub miDangerExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miDangerExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerExportExcel.Click
         DangerObjectExport(2)
     End Sub
 
-    Private Sub miDangerExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miDangerExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerExportText.Click
         DangerObjectExport(3)
     End Sub
 
-    Private Sub miDangerCopyBuffer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub miDangerCopyBuffer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerCopyBuffer.Click
         If taDanger.SelectedRows.Count = 0 Then Exit Sub
 
         Dim [DO] As IFireObject = SelectedDangerObject(taDanger.SelectedRows(0).Index)
