@@ -323,14 +323,22 @@ Namespace Telerik.WinControls.UI
             If e.Y < RH OrElse r >= Rows.Count Then Return
             Dim hit = Cols().FirstOrDefault(Function(c) e.X >= c.X AndAlso e.X < c.X + c.W)
             If e.Button = MouseButtons.Right Then
-                CurrentRow = Rows(r)
-                Dim a As New ContextMenuOpeningEventArgs
-                RaiseEvent ContextMenuOpening(Me, a)
-                If Not a.Cancel AndAlso a.ContextMenu IsNot Nothing Then a.ContextMenu.Show(Me, e.Location)
+                RightClickRow(r, e.Location)
             ElseIf e.Button = MouseButtons.Left AndAlso hit.W > 0 Then
                 ClickCell(r, hit.Col)
             End If
         End Sub
+
+        ' What a right click on a row does: the row becomes current and the menu ContextMenuOpening gives opens.
+        ' Tests call it to open a row's menu.
+        Public Function RightClickRow(rowIndex As Integer, Optional at As Point = Nothing) As RadDropDownMenu
+            CurrentRow = Rows(rowIndex)
+            Dim a As New ContextMenuOpeningEventArgs
+            RaiseEvent ContextMenuOpening(Me, a)
+            If a.Cancel OrElse a.ContextMenu Is Nothing Then Return Nothing
+            a.ContextMenu.Show(Me, at)
+            Return a.ContextMenu
+        End Function
 
         ' What a left click on a cell does: the row becomes current, and in a command column CommandCellClick
         ' is raised with that row and column. Tests call it to press a cell's command button.
