@@ -304,7 +304,7 @@ Partial Public Class WindowWildFire
         ' Aggiunge i risultati
         cbMonitoringLayer2.Items.Clear()
 
-        ' Monitoring_Add leaves selection and visibility alone; both are set once after the loop.
+        ' Monitoring_Add leaves the selection alone; it is set once after the loop.
         For Each mr In listMr
             Monitoring_Add(mr)
         Next
@@ -373,6 +373,7 @@ Partial Public Class WindowWildFire
 
         ' Aggiunge l'item ed attiva il controllo
         cbMonitoringLayer2.Items.Add(item)
+        Monitoring_Verify(True)
 
     End Sub
 

@@ -364,6 +364,7 @@ Partial Public Class WindowWildFire
     Private Sub ForecastFire_DefineChart(ByVal fire As IFire)
 
         If fire Is Nothing Then Exit Sub
+        If cbFireParameter.SelectedIndex >= 0 Then cbForecastParameter_SelectedIndexChanged(cbFireParameter, EventArgs.Empty)
 
     End Sub
     ''' <summary>
