@@ -1009,7 +1009,7 @@ Module WildfireExport
         NewDoc.Close()
         WordApp.Quit()
 
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(WorkRange)
+        If WorkRange IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(WorkRange)
         System.Runtime.InteropServices.Marshal.ReleaseComObject(NewDoc)
         System.Runtime.InteropServices.Marshal.ReleaseComObject(WordApp)
 

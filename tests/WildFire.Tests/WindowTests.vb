@@ -114,14 +114,14 @@ Public Class WindowTests
         Assert.Contains("Время" & vbTab & "3" & vbTab & "ч", IO.File.ReadAllText(IO.Path.Combine(Dir, "zone.doc")))
     End Sub
 
-    ' The forecast and two object layers on the map; FireDanger with every object layer checked.
-    Private Sub ShowDanger(w As WindowWildFire)
+    ' The forecast and two object layers on the map (moved far away by far m); FireDanger with every object layer checked.
+    Private Sub ShowDanger(w As WindowWildFire, Optional far As Double = 0)
         Dim ws = NewGdb(Dir, "d.gdb"), m = SR(3395)
         Dim pts = NewClass(ws, "Points", esriGeometryType.esriGeometryPoint, m, "Name:s")
-        AddFeature(pts, Pt(5000, 0, m), "Name", "P1")
-        AddFeature(pts, Pt(10000, 0, m), "Name", "P2")
+        AddFeature(pts, Pt(5000 + far, 0, m), "Name", "P1")
+        AddFeature(pts, Pt(10000 + far, 0, m), "Name", "P2")
         Dim pls = NewClass(ws, "Areas", esriGeometryType.esriGeometryPolygon, m, "Name:s")
-        AddFeature(pls, Square(10000, 0, 50, m), "Name", "S1")
+        AddFeature(pls, Square(10000 + far, 0, 50, m), "Name", "S1")
         Map.AddLayer(Forecast(ws))
         Map.AddLayer(Layer(pls, "Участки"))
         Map.AddLayer(Layer(pts, "Пункты"))
@@ -156,6 +156,16 @@ Public Class WindowTests
         SaveAs("object")
         Pick(w.taDanger, 0, "Экспорт в текстовый файл")
         Assert.Contains("S1", IO.File.ReadAllText(IO.Path.Combine(Dir, "object.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub ADangerResultWithoutObjectsStillExportsToWord()
+        Dim w = Start()
+        ShowDanger(w, 90000)
+        Assert.Equal("все объекты (0)", Texts(w.cbDangerLayer)(0))
+        SaveAs("layer")
+        w.miDangerLayerExportWord.PerformClick()
+        Assert.True(IO.File.Exists(IO.Path.Combine(Dir, "layer.doc")))
     End Sub
 
     ' A right click on the row, then the menu item, as a user picks it.
