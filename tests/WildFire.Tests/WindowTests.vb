@@ -114,6 +114,33 @@ Public Class WindowTests
         Assert.Contains("Время" & vbTab & "3" & vbTab & "ч", IO.File.ReadAllText(IO.Path.Combine(Dir, "zone.doc")))
     End Sub
 
+    <Fact>
+    Public Sub TheStyleDialogsApplyTheirStyleToTheLayerThroughTheGIS()
+        Dim w = Start()
+        Dim mr = ShowMonitoring(w)
+        w.buMonitoringLayerStyle.PerformClick()
+        Dim dm = Shown(Of DialogMonitoringStyle)()
+        dm.rbSymbolSemaphor.IsChecked = True
+        dm.rbLabelDate.IsChecked = True
+        dm.OK_Button.PerformClick()
+        Dim ml = CType(mr.LayerFire, IGeoFeatureLayer)
+        Assert.True(TypeOf ml.Renderer Is IUniqueValueRenderer AndAlso ml.DisplayAnnotation)
+
+        Dim fl = CType(ShowForecast(w).LayerZone, IGeoFeatureLayer)
+        w.buFireLayerStyle.PerformClick()
+        Dim df = Shown(Of DialogFireStyle)()
+        df.rbSymbolGR.IsChecked = True
+        df.rbLabelDate.IsChecked = True
+        df.OK_Button.PerformClick()
+        Assert.True(TypeOf fl.Renderer Is IUniqueValueRenderer AndAlso fl.DisplayAnnotation)
+        Assert.False(df.Visible)
+    End Sub
+
+    ' The style dialogs open without waiting: the one the click showed.
+    Private Shared Function Shown(Of T As Windows.Forms.Form)() As T
+        Return Windows.Forms.Application.OpenForms.OfType(Of T)().First(Function(f) f.Visible)
+    End Function
+
     ' The forecast and two object layers on the map (moved far away by far m); FireDanger with every object layer checked.
     Private Sub ShowDanger(w As WindowWildFire, Optional far As Double = 0)
         Dim ws = NewGdb(Dir, "d.gdb"), m = SR(3395)
