@@ -471,7 +471,7 @@ Partial Public Class WindowWildFire
         Dim env As IEnvelope = FireSelectedSource.ZoneExtent
         If env Is Nothing Then Exit Sub
 
-        systemWF.GIS.ZoomExtent(env)
+        systemWF.GIS.ZoomExtent(CType(env, ESRI.ArcGIS.esriSystem.IClone).Clone)
     End Sub
     Private Sub buFireZonePan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buFireZonePan.Click
         If FireSelectedSource Is Nothing Then Exit Sub

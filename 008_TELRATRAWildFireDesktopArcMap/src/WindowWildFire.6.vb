@@ -155,7 +155,7 @@ Partial Public Class WindowWildFire
 
         If [DO] Is Nothing Then Return
 
-        Dim ext As IEnvelope = [DO].Extent
+        Dim ext As IEnvelope = CType([DO].Extent, ESRI.ArcGIS.esriSystem.IClone).Clone
         ' Ratio expansion about the centre: a 1000 m wide extent becomes 1100 m, which leaves a
         ' margin around the object.
         ext.Expand(1.1, 1.1, True)

@@ -90,6 +90,7 @@ Public Class WindowTests
         Assert.Equal({40000.0, 160000.0, 360000.0}, Points(w))
         w.buFireChartLabel.PerformClick()
         Assert.False(w.chFire.Series(0).ShowLabels)
+        Assert.Equal(Zoomed(Sub() w.buFireZoneZoom.PerformClick()), Zoomed(Sub() w.buFireZoneZoom.PerformClick()))
     End Sub
 
     <Fact>
@@ -168,7 +169,15 @@ Public Class WindowTests
         w.cbDangerLayer.SelectedIndex = 1
         Assert.Equal({"1 P1", "2 P2"}, w.taDanger.Rows.Select(Function(r) r.Cells(1).Value))
         Assert.False(w.taDanger.Columns(0).IsVisible)
+        ' the row's zoom button, pressed again, shows the same extent
+        Assert.Equal(Zoomed(Sub() w.taDanger.ClickCell(0, 5)), Zoomed(Sub() w.taDanger.ClickCell(0, 5)))
     End Sub
+
+    ' The map's width after a zoom.
+    Private Function Zoomed(zoom As Action) As Double
+        zoom()
+        Return CType(Map, IActiveView).Extent.Width
+    End Function
 
     <Fact>
     Public Sub DangerExportsWriteTheLayerToWordAndTheChosenObjectToText()
