@@ -75,14 +75,6 @@ Partial Public Class DialogCalculator
     Private MeteoFields As List(Of IField)
     Private MeteoDateFields As List(Of IField)
     ''' <summary>
-    ''' A Property with no access modifier is Public. These auto-properties start at 0 until
-    ''' something assigns them.
-    ''' </summary>
-    Property MeteoSeveralWindSpeed As Double
-    Property MeteoSeveralWindDirection As Double
-    Property MeteoSeveralTemperature As Double
-    Property MeteoSeveralHumidity As Double
-    ''' <summary>
     ''' Not created here, so adding to it before assignment throws NullReferenceException.
     ''' </summary>
     Private listMeteoChangeList As List(Of SMeteo)
