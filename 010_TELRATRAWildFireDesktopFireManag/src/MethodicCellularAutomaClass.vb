@@ -43,9 +43,9 @@ Partial Public Class MethodicCellularAutomaClass
 
   For i As Integer = 0 To pColumnCount - 1 Step 1
    For j As Integer = 0 To pRowCount - 1 Step 1
-    ' Example: Xmin 100, CellSize 10, i 0 gives X 95, i 1 gives 105.
-    pGrid(i, j).X = Xmin + (i * CellSize) - (CellSize / 2)
-    pGrid(i, j).Y = Ymin + (j * CellSize) - (CellSize / 2)
+    ' The node is the cell centre. Example: Xmin 100, CellSize 10, i 0 gives X 105, i 1 gives 115.
+    pGrid(i, j).X = Xmin + (i * CellSize) + (CellSize / 2)
+    pGrid(i, j).Y = Ymin + (j * CellSize) + (CellSize / 2)
     pGrid(i, j).Height = 0
     pGrid(i, j).InitLayers()
 
@@ -65,7 +65,7 @@ Partial Public Class MethodicCellularAutomaClass
   For i As Integer = 0 To pColumnCount - 1 Step 1
    For j As Integer = 0 To pRowCount - 1 Step 1
     ' Prefill with the centre elevation so a neighbour outside dem keeps this value and yields a
-    ' slope of 0.
+    ' factor of 1.
     For v As Integer = 0 To 2 Step 1
      For t As Integer = 0 To 2 Step 1
       buf1(v, t) = dem(i, j)
@@ -84,9 +84,9 @@ Partial Public Class MethodicCellularAutomaClass
     For v As Integer = 0 To 2 Step 1
      For t As Integer = 0 To 2 Step 1
       Try
-       ' Positive when the neighbour is lower. Example: centre 120, neighbour 100, cell 10 gives
-       ' 2.
-       buf2(v, t) = (buf1(1, 1) - buf1(v, t)) / pCellSize
+       ' 1 on flat ground, more when the neighbour is lower, 0 when it is a cell size higher or more.
+       ' Example: centre 120, neighbour 100, cell 10 gives 3.
+       buf2(v, t) = Math.Max(0, 1 + (buf1(1, 1) - buf1(v, t)) / pCellSize)
       Catch e As Exception
       End Try
      Next t
@@ -160,15 +160,15 @@ Partial Public Class MethodicCellularAutomaClass
 #Region "Calculate Methods"
 
  ''' <summary>
- ''' Runs floor(timeStop / timeCalc) + 1 steps, since the time starts at 0 and the loop includes
- ''' timeStop. Example: 60 min and 10 min give 7 steps. timeCalc must be positive, or the loop never
+ ''' Runs timeStop / timeCalc steps, rounded up, since the time starts at 0 and the loop stops before
+ ''' timeStop. Example: 60 min and 10 min give 6 steps. timeCalc must be positive, or the loop never
  ''' ends.
  ''' </summary>
  Public Sub Calculate(ByVal currentTime As TimeSpan, ByVal timeStop As TimeSpan, ByVal timeCalc As TimeSpan, ByVal IsTwoLayer As Boolean, ByVal Meteos As List(Of TELRATRA.WildFire.Desktop.Interface.IMeteo), ByVal fireDate As DateTime, ByVal IsMeteoSmooth As Boolean)
   Dim pDynamicTime As New TimeSpan(0)
   Dim MaxHeat As Double = 0
   Dim MidHeat As Double = 0
-  While pDynamicTime <= timeStop
+  While pDynamicTime < timeStop
    ' Weather is taken at fireDate plus currentTime plus elapsed step time.
    Dim currentMeteo As TELRATRA.WildFire.Desktop.Interface.IMeteo = GetMeteo(Meteos, currentTime + pDynamicTime, fireDate, IsMeteoSmooth)
    DefineStatistic(MaxHeat, MidHeat)
@@ -227,19 +227,20 @@ Partial Public Class MethodicCellularAutomaClass
    ' qNS uses the edge-adjacent slopes and matrix cells, weighted by RatioAlfa. qWE uses the
    ' diagonal slopes, weighted by RatioBetta.
    Dim qNS As Double = TELRATRA.WildFire.Desktop.FireManager.functionCellularAutomat.funcCA_02a(RatioAlfa, slope.SlopeNN, slope.SlopeEE, slope.SlopeSS, slope.SlopeWW, matWind(1, 0), matWind(2, 1), matWind(1, 2), matWind(0, 1), matHeat(1, 0), matHeat(2, 1), matHeat(1, 2), matHeat(0, 1))
-   Dim qWE As Double = TELRATRA.WildFire.Desktop.FireManager.functionCellularAutomat.funcCA_02b(RatioBetta, slope.SlopeNW, slope.SlopeNE, slope.SlopeSE, slope.SlopeSW, matWind(0, 0), matWind(0, 2), matWind(2, 2), matWind(0, 2), matHeat(0, 0), matHeat(0, 2), matHeat(2, 2), matHeat(0, 2))
+   Dim qWE As Double = TELRATRA.WildFire.Desktop.FireManager.functionCellularAutomat.funcCA_02b(RatioBetta, slope.SlopeNW, slope.SlopeNE, slope.SlopeSE, slope.SlopeSW, matWind(0, 0), matWind(2, 0), matWind(2, 2), matWind(0, 2), matHeat(0, 0), matHeat(2, 0), matHeat(2, 2), matHeat(0, 2))
    Dim ParamC As Double = 0.5
    Dim qOther As Double = TELRATRA.WildFire.Desktop.FireManager.functionCellularAutomat.funcCA_02c(ParamC, heatAnother)
-   ' Temperature is passed shifted by 273.13. Example: 20 becomes 293.13.
-   heatTemp = TELRATRA.WildFire.Desktop.FireManager.functionCellularAutomat.funcCA_01(GetFaringateTemperature(mc.Temperature), mc.Humidity, value.Heat, qNS, qWE, qOther, value.Heat)
+   ' Temperature in kelvin over 273.13 and air dryness scale the heat, which stops at the ignition
+   ' threshold. Example: 20 °C and 40 % give 1.073 and 0.6.
+   heatTemp = Math.Min(param.ThresholdIgnition, TELRATRA.WildFire.Desktop.FireManager.functionCellularAutomat.funcCA_01(GetFaringateTemperature(mc.Temperature) / 273.13, 1 - mc.Humidity / 100, value.Heat, qNS, qWE, qOther, value.Fuel))
    value.SetHeatTemp(heatTemp)
    ' value.Heat is still the previous step's heat here. Example: SpeedBurn 2 over a 30-minute step
    ' burns 1 unit of fuel.
-   If value.Heat > param.ThresholdIgnition Then
+   If value.Heat >= param.ThresholdIgnition Then
     value.Fuel = value.Fuel - (param.SpeedBurn * timeStep.TotalHours)
    End If
   Else
-   value.Heat = 0
+   value.SetHeatTemp(0)
   End If
  End Sub
 
@@ -252,13 +253,17 @@ Partial Public Class MethodicCellularAutomaClass
   Dim j As Integer
   Dim v(3, 3) As Double
   Dim s(3, 3) As Double
+  ' direction the wind blows to, counter-clockwise from east
+  Dim a As Double = (GetAriphmeticAngle(CInt(mc.WindDirection)) + 180) * Math.PI / 180
   For i = 0 To 2 Step 1
    For j = 0 To 2 Step 1
-    v(i, j) = 1
+    ' weight of the neighbour (ii - 1 + j, jj - 1 + i) by the wind that carries its heat to the cell:
+    ' at 10 m/s 2 for the neighbour straight upwind, 0 for the one straight downwind
+    v(i, j) = Math.Max(0, 1 + mc.WindSpeed / 10 * ((1 - j) * Math.Cos(a) + (1 - i) * Math.Sin(a)) / Math.Max(1, Math.Sqrt((1 - i) ^ 2 + (1 - j) ^ 2)))
    Next
   Next
 
-  Return s
+  Return v
  End Function
 
 #End Region

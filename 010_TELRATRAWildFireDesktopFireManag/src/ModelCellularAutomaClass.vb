@@ -194,8 +194,8 @@ Public Class ModelCellularAutomaClass
             If Timing.IsPeriod Then
                 Indicator.Prepare(Timing.Period.TotalHours / Timing.StepSave.TotalHours)
                 Do While currentTime <= Timing.Period
-                    model.Calculate(currentTime, Timing.StepSave, Timing.StepCalculate, False, fire.Meteos, fire.FireDate, fire.IsMeteoSmooth)
                     Me.Calculate_NewZone(AddState, ZoneCellularColl, model, currentTime, fire, pFirePolygon.SpatialReference)
+                    model.Calculate(currentTime, Timing.StepSave, Timing.StepCalculate, False, fire.Meteos, fire.FireDate, fire.IsMeteoSmooth)
                     currentTime = currentTime + Timing.StepSave
                     Indicator.StepIndicator()
                 Loop
@@ -208,8 +208,8 @@ Public Class ModelCellularAutomaClass
                 End If
                 Indicator.Prepare(SaveDate.TotalHours / Timing.StepSave.TotalHours)
                 Do While currentTime < Timing.StopDateMaxHour
-                    model.Calculate(currentTime, Timing.StepSave, Timing.StepCalculate, False, fire.Meteos, fire.FireDate, fire.IsMeteoSmooth)
                     Me.Calculate_NewZone(AddState, ZoneCellularColl, model, currentTime, fire, pFirePolygon.SpatialReference)
+                    model.Calculate(currentTime, Timing.StepSave, Timing.StepCalculate, False, fire.Meteos, fire.FireDate, fire.IsMeteoSmooth)
                     currentTime = currentTime + Timing.StepSave
                     Indicator.StepIndicator()
                     ' The check follows the save, so step 0 is always saved. Later steps are saved
@@ -521,6 +521,7 @@ Public Class ModelCellularAutomaClass
             End If
         End If
 
+        If ppUnion Is Nothing Then Exit Sub
         Dim zone As New S_ZoneCellular
         ' Indexes are 1-based, in save order within the current fire.
         zone.Index = Zones.Count + 1

@@ -633,9 +633,9 @@ Public Class ModelVNIIGOCHSClass
             Zone.DistanceSide = stepTime.TotalHours * MethodGetSpeedSide(WindSpeed)
         Else
             Dim ent = Zones(Zones.Count - 1)
-            Zone.DistanceFront = ent.DistanceFront + stepTime.TotalHours * MethodGetSpeedFront(WindSpeed)
-            Zone.DistanceBack = ent.DistanceBack + stepTime.TotalHours * MethodGetSpeedBack(WindSpeed)
-            Zone.DistanceSide = ent.DistanceSide + stepTime.TotalHours * MethodGetSpeedSide(WindSpeed)
+            Zone.DistanceFront = ent.DistanceFront + Timing.StepCalculate.TotalHours * MethodGetSpeedFront(WindSpeed)
+            Zone.DistanceBack = ent.DistanceBack + Timing.StepCalculate.TotalHours * MethodGetSpeedBack(WindSpeed)
+            Zone.DistanceSide = ent.DistanceSide + Timing.StepCalculate.TotalHours * MethodGetSpeedSide(WindSpeed)
         End If
 
 
