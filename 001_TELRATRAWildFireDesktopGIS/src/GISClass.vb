@@ -754,7 +754,7 @@ Public Class GISClass
         Dim bCheck As Boolean
         Dim oneDate As Date
         Dim oneColor As Integer                                                                     'Величина одного цвета
-        Dim pSMSymb As ISimpleMarkerSymbol
+        Dim pSMSymb As Object
         Dim strDate As String
         Dim pCur As IFeatureCursor = Nothing
         Dim pFea As IFeature = Nothing
@@ -773,7 +773,7 @@ Public Class GISClass
             Loop
             pDates.Sort()                                                           'Сортируем даты
             For i = 1 To pDates.Count                                               'Цикл по уникальным значениям
-                pSMSymb = Symbol_SimplePoint(0, 0, 0, 12)
+                pSMSymb = If(lay.FeatureClass.ShapeType = esriGeometryType.esriGeometryPolygon, Symbol_SimplePolygon(0, 0, 0, 0, 0, 0), Symbol_SimplePoint(0, 0, 0, 12))
                 oneDate = pDates(i - 1)
                 strDate = Symbol_CorrectDate(oneDate)
                 pRen.AddValue(strDate, fldAlias, pSMSymb)             'Добавление символа с датой
@@ -796,7 +796,7 @@ Public Class GISClass
                 For i = 0 To pDates.Count - 1
                     oneDate = pDates(i)
                     strDate = Symbol_CorrectDate(oneDate)
-                    pSMSymb = CType(pRen.Symbol(strDate), ISimpleMarkerSymbol)          'Задаем цвет встроенный в символ
+                    pSMSymb = pRen.Symbol(strDate)          'Задаем цвет встроенный в символ
                     ' The colour enumerator is read in the same ascending date order that the ramp
                     ' was built for. Each Next call matches one date.
                     pSMSymb.Color = pEnumColor.Next
@@ -1081,10 +1081,7 @@ Public Class GISClass
     Private Function Symbol_CorrectDate(ByVal oneDate As Date) As String
         Dim strDate As String = oneDate.ToString
         If oneDate.Hour = 0 And oneDate.Minute = 0 And oneDate.Second = 0 Then
-            ' This removes the last 8 characters, which drops the time only where the current
-            ' culture writes midnight, with its separator, in 8 characters. Example: "15.07.2010
-            ' 0:00:00" has 18 characters, and 18 - 8 = 10 leaves "15.07.2010".
-            Return Left(strDate, strDate.Length - 8)
+            Return oneDate.ToShortDateString
         Else
             Return strDate
         End If
