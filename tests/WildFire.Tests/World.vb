@@ -118,3 +118,26 @@ Public Module World
         Return New FeatureLayerClass With {.FeatureClass = fc, .Name = name}
     End Function
 End Module
+
+''' <summary>Mono's own modal forms (file dialog, message box), found by type name: like WhenShown.</summary>
+Public Module MonoForms
+    Public Sub WhenShownNamed(typeName As String, act As Action(Of Windows.Forms.Form))
+        Dim tm As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = typeName)
+                                If f Is Nothing Then Return
+                                tm.Stop()
+                                tm.Dispose()
+                                act(f)
+                            End Sub
+        tm.Start()
+    End Sub
+
+    ''' <summary>A file dialog: the user types the file name and presses Save/Open.</summary>
+    Public Sub WhenFileDialogShown(fileName As String)
+        WhenShownNamed("DialogForm", Sub(f)
+                                         f.Controls.OfType(Of Windows.Forms.ComboBox)().First(Function(c) c.DropDownStyle = Windows.Forms.ComboBoxStyle.DropDown).Text = fileName
+                                         CType(f.AcceptButton, Windows.Forms.Button).PerformClick()
+                                     End Sub)
+    End Sub
+End Module
