@@ -1,0 +1,144 @@
+Imports Xunit
+Imports ESRI.ArcGIS.Geodatabase
+Imports ESRI.ArcGIS.Geometry
+Imports ESRI.ArcGIS.Carto
+Imports ESRI.ArcGIS.ArcMapUI
+Imports TELRATRA.WildFire.Desktop.Interface
+Imports TELRATRA.WildFire.Desktop.GIS
+Imports TELRATRA.WildFire.Desktop.Indicator
+Imports TELRATRA.WildFire.Desktop.FireResult
+Imports TELRATRA.WildFire.Desktop.FireManager
+
+''' <summary>A forecast (010) through FireManagerClass with the calculator driven as a user would, read back from the zone layer (004).</summary>
+Public Class ForecastTests
+    Friend Shared ReadOnly Day As New Date(2024, 7, 1, 10, 0, 0)
+    Friend app As New MxApplication
+    Friend map As Map = CType(CType(app.Document, IMxDocument).FocusMap, Map)
+    Friend gis As New GISClass With {.Application = app}
+    Friend fm As New FireManagerClass
+    Friend ws As IFeatureWorkspace = NewGdb(TempDir(), "in.gdb")
+
+    ' A fire point at (0, 0) in World Mercator, on a layer with its date.
+    Public Sub New()
+        Dim fires = NewClass(ws, "Fires", esriGeometryType.esriGeometryPoint, SR(3395), "FireNumber:s", "FireDate:t")
+        AddFeature(fires, Pt(0, 0, SR(3395)), "FireNumber", "7", "FireDate", Day)
+        map.AddLayer(Layer(fires, "Пожары"))
+    End Sub
+
+    ' The calculator: the model (its setup first, if given), the fire layer with 4 ha a fire, the period and steps,
+    ' a constant wind of 10 m/s from the west; more changes the weather or the environment; then Finish.
+    Friend Function Forecast(model As Integer, hours As Integer, stepCalc As Integer, stepSave As Integer, Optional more As Action(Of DialogCalculator) = Nothing, Optional setup As Action = Nothing) As IFireResult
+        WhenShown(Of DialogCalculator)(Sub(d)
+                                           d.cbModel.SelectedIndex = model
+                                           If setup IsNot Nothing Then
+                                               setup()
+                                               d.buModelSetup.PerformClick()
+                                           End If
+                                           d.wizData.NextButton.PerformClick()
+                                           d.rbFireLayer.Checked = True
+                                           d.сbFireLayer.SelectedIndex = d.FeatureLayers.FindIndex(Function(l) l.Name = "Пожары")
+                                           d.cbFireLayerArea.SelectedIndex = d.cbFireLayerArea.Items.Count - 1
+                                           d.seFireLayerArea.Value = 40000
+                                           d.cbFireLayerDate.SelectedIndex = 0
+                                           d.wizData.NextButton.PerformClick()
+                                           d.rbPeriodValue.Checked = True
+                                           d.sePeriodValue.Value = hours
+                                           d.ckStepSync.Checked = False
+                                           d.seStepCalc.Value = stepCalc
+                                           d.seStepSave.Value = stepSave
+                                           d.wizData.NextButton.PerformClick()
+                                           d.rbMeteoConst.Checked = True
+                                           d.seMeteoConstWindSpeed.Value = 10
+                                           d.seMeteoConstWindDirection.Value = 270
+                                           d.seMeteoConstTemperature.Value = 20
+                                           d.seMeteoConstHumidity.Value = 40
+                                           d.ckVegetationUse.Checked = False
+                                           d.ckReliefUse.Checked = False
+                                           If more IsNot Nothing Then more(d)
+                                           d.wizData.NextButton.PerformClick()
+                                           d.wizData.FinishButton.PerformClick()
+                                       End Sub)
+        Return fm.MasterCalculate(Nothing, True, gis, New IndicatorClass With {.Application = app})
+    End Function
+
+    ' The zones of the fire as the window reads them: the result shown on the map, read back from its zone layer.
+    Friend Function Zones(fr As IFireResult) As List(Of IFireZone)
+        gis.ShowFire(fr, True)
+        Dim back As IFireResult = New FireResultClass
+        Assert.True(back.OpenFromLayer(fr.LayerZone))
+        back.ReadData()
+        Return Assert.Single(back.Fires).Zones.OrderBy(Function(z) z.ZoneHour).ToList()
+    End Function
+
+    <Theory>
+    <InlineData(0)>
+    <InlineData(1)>
+    Public Sub ZonesGrowWithTheHoursFasterDownwind(model As Integer)
+        ' the ВНИИ ГО ЧС setup opens from the calculator; the peat model has none
+        Dim setup = Sub() WhenShown(Of dialogVNIIGOCHS_Setup)(Sub(s)
+                                                                  s.sePointCount.Value = 40
+                                                                  s.OK_Button.PerformClick()
+                                                              End Sub)
+        Dim zs = Zones(Forecast(model, 3, 3600, 3600, setup:=If(model = 0, setup, Nothing)))
+        Assert.Equal({1.0, 2.0, 3.0}, zs.Select(Function(z) z.ZoneHour))
+        Assert.Equal(Day.AddHours(3), zs(2).ZoneDate)
+        Assert.True(zs(0).ZoneAreaM2 < zs(1).ZoneAreaM2 AndAlso zs(1).ZoneAreaM2 < zs(2).ZoneAreaM2)
+        Dim e = zs(2).Shape.Envelope
+        Assert.True(e.XMax > 2 * -e.XMin, "the wind from the west drives the fire east")
+        ' the front moves as far each hour
+        Dim front = zs.Select(Function(z) CDbl(z.Parameters.First(Function(p) p.Key.Contains("фронт")).Value)).ToList()
+        Assert.InRange(front(2) / front(0), 2.99, 3.01)
+        ' the burning part and the part burned out by the hour before
+        Assert.Equal({2, 3}, zs(1).StateShapes.Select(Function(s) CInt(s.State)))
+    End Sub
+
+    <Fact>
+    Public Sub DatedWeatherTableTurnsTheFire()
+        Dim row = Sub(d As DialogCalculator, hour As Integer, direction As Integer)
+                      WhenShown(Of DialogMeteo)(Sub(m)
+                                                    m.dtpDate.Value = Day.AddHours(hour)
+                                                    m.seWindSpeed.Value = 10
+                                                    m.seWindDirection.Value = direction
+                                                    m.OK_Button.PerformClick()
+                                                End Sub)
+                      d.buSeveralAdd.PerformClick()
+                  End Sub
+        Dim zs = Zones(Forecast(0, 4, 3600, 3600, Sub(d)
+                                                      d.rbMeteoChange.Checked = True
+                                                      d.rbMeteoChangeSharp.Checked = True
+                                                      d.buSeveralClear.PerformClick()
+                                                      row(d, 0, 270)
+                                                      row(d, 2, 90)
+                                                  End Sub))
+        Assert.Equal(4, zs.Count)
+        Dim e1 = zs(0).Shape.Envelope, e4 = zs(3).Shape.Envelope
+        Assert.True(e1.XMax > -e1.XMin, "east in the first hour")
+        Assert.True(-e4.XMin > e4.XMax, "west from the second hour on")
+    End Sub
+
+    <Fact>
+    Public Sub CancelOrAZeroStepGivesNothing()
+        WhenShown(Of DialogCalculator)(Sub(d) d.wizData.CancelButton.PerformClick())
+        Assert.Null(fm.MasterCalculate(Nothing, True, gis, New IndicatorClass With {.Application = app}))
+        Dim said = False
+        WhenShownNamed("MessageBoxForm", Sub(m)
+                                             said = True
+                                             m.Close()
+                                         End Sub)
+        Assert.Null(Forecast(0, 3, 0, 3600))
+        Assert.True(said)
+    End Sub
+
+    <Fact>
+    Public Sub ModelSetupFromTheSetupDialogIsKept()
+        WhenShown(Of DialogCellularAutoma)(Sub(s)
+                                               s.miPastures.PerformClick()
+                                               s.seCellSize.Value = 30
+                                               s.OK_Button.PerformClick()
+                                           End Sub)
+        fm.Models(2).MasterSetup(True)
+        Dim desc = New FireManagerClass().Models(2).Description
+        Assert.Contains("Порог горения: 7" & vbCrLf, desc)
+        Assert.Contains("Размер клетки: 30", desc)
+    End Sub
+End Class
