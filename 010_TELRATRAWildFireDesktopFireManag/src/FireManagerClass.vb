@@ -98,7 +98,7 @@ Public Class FireManagerClass
                     fea = cur.NextRow
                 Loop
             Else
-                Dim f As IFire = New FireClass With {.FireID = 1, .FireDate = diaCalc.GraphicFireDate}
+                Dim f As IFire = New FireClass With {.FireID = 1, .FireNumber = "1", .FireDate = diaCalc.GraphicFireDate}
                 f.Shape = CType(.GraphicFire, IClone).Clone
                 f.FireArea = If(TypeOf f.Shape Is IPolygon, ShapeArea(f.Shape), .GraphicFireArea)
                 list.Add(f)

@@ -93,7 +93,10 @@ Public Class ForecastTests
     End Sub
 
     <Fact>
-    Public Sub DatedWeatherTableTurnsTheFire()
+    Public Sub DatedWeatherTableTurnsADrawnFire()
+        Dim el As IElement = New PolygonElementClass With {.Geometry = Square(0, 0, 100, SR(3395))}
+        CType(map.ActiveGraphicsLayer, IGraphicsContainer).AddElement(el, 0)
+        CType(map.ActiveGraphicsLayer, IGraphicsContainerSelect).SelectElement(el)
         Dim row = Sub(d As DialogCalculator, hour As Integer, direction As Integer)
                       WhenShown(Of DialogMeteo)(Sub(m)
                                                     m.dtpDate.Value = Day.AddHours(hour)
@@ -104,6 +107,8 @@ Public Class ForecastTests
                       d.buSeveralAdd.PerformClick()
                   End Sub
         Dim zs = Zones(Forecast(0, 4, 3600, 3600, Sub(d)
+                                                      d.rbFireGraphic.Checked = True
+                                                      d.dtpFireGraphicDate.Value = Day
                                                       d.rbMeteoChange.Checked = True
                                                       d.rbMeteoChangeSharp.Checked = True
                                                       d.buSeveralClear.PerformClick()
@@ -114,6 +119,30 @@ Public Class ForecastTests
         Dim e1 = zs(0).Shape.Envelope, e4 = zs(3).Shape.Envelope
         Assert.True(e1.XMax > -e1.XMin, "east in the first hour")
         Assert.True(-e4.XMin > e4.XMax, "west from the second hour on")
+    End Sub
+
+    <Fact>
+    Public Sub SelectedFiresTakeTheWeatherOfTheNearestStationInTheRadius()
+        Dim fires = CType(map.Items.First(Function(l) l.Name = "Пожары"), IFeatureLayer)
+        CType(fires, IFeatureSelection).Add(AddFeature(fires.FeatureClass, Pt(5000, 0, SR(3395)), "FireNumber", "8", "FireDate", Day))
+        Dim st = NewClass(ws, "Meteo", esriGeometryType.esriGeometryPoint, SR(4326), "Speed:d", "Direct:d", "Temperat:d", "Humidity:d", "MDate:t")
+        For Each s In {New With {.X = 4000, .Dir = 90.0, .H = 0}, New With {.X = 4000, .Dir = 270.0, .H = 1}, New With {.X = 5500, .Dir = 0.0, .H = 1}, New With {.X = -90000, .Dir = 90.0, .H = 2}}
+            Dim p = Pt(s.X, 0, SR(3395))
+            p.Project(SR(4326))
+            AddFeature(st, p, "Speed", 10.0, "Direct", s.Dir, "Temperat", 20.0, "Humidity", 30.0, "MDate", Day.AddHours(s.H))
+        Next
+        map.AddLayer(Layer(st, "Метео"))
+        Dim zs = Zones(Forecast(0, 2, 3600, 3600, Sub(d)
+                                                      d.ckFireSelect.Checked = True
+                                                      d.rbMeteoLayer.Checked = True
+                                                      d.seMeteoLayerRadiusFind.Value = 20
+                                                      d.ckMeteoLayerDatetime.Checked = True
+                                                      d.rbMeteoLayerSharp.Checked = True
+                                                  End Sub))
+        ' only the selected fire; from 11:00 the nearest station says: wind from the north (the one from the east at noon is too far)
+        Dim e = zs(1).Shape.Envelope
+        Assert.Equal(5000, (e.XMin + e.XMax) / 2, 0)
+        Assert.True(-(e.YMin) > e.YMax + 100, "south")
     End Sub
 
     <Fact>
