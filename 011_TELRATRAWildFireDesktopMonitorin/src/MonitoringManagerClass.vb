@@ -126,10 +126,10 @@ Public Class MonitoringManagerClass : Implements TELRATRA.WildFire.Desktop.Inter
         Dim bRes As Boolean = False
 
         'Получаем слои и графику с карты
-        Dim ls As List(Of IFeatureLayer) = GIS.DefineLayers()
+        Dim ls As List(Of IFeatureLayer) = GIS.DefineLayers(True, False, False, False)
         ' Layers and the drawn graphic are read on every call and handed to Start, so the
         ' dialog always sees the current map.
-        Dim gp As IPolygon = GIS.DefineGraphic()
+        Dim gp As IPolygon = GIS.DefineGraphic(True, False, False)
 
         'Инициализация диалогового окна
         If (diaSource Is Nothing) Then
