@@ -404,7 +404,7 @@ MyEnd:
         'Получаем слои и графику с карты
         Dim ls As List(Of IFeatureLayer) = GIS.DefineMonitoringLayers()
         ' When there is nothing to import, no dialog is shown.
-        If (ls.Count = 0) Then
+        If (ls Is Nothing OrElse ls.Count = 0) Then
             MessageBox.Show("Отсутствуют слои для импорта")
             Return bRes
         End If
@@ -1081,7 +1081,7 @@ MyEnd:
 
         Dim UidFeatureClass As UID = New UIDClass
         UidFeatureClass.Value = "esriGeoDatabase.Feature"
-        space.CreateFeatureClass("FirePoint", Fields, UidFeatureClass, Nothing, esriFeatureType.esriFTSimple, "SHAPE", "")
+        ClassFirePoint = space.CreateFeatureClass("FirePoint", Fields, UidFeatureClass, Nothing, esriFeatureType.esriFTSimple, "SHAPE", "")
     End Sub
 
     Private Sub GDB_CreateFirePolygon(ByVal space As IFeatureWorkspace)
@@ -1096,7 +1096,7 @@ MyEnd:
 
         Dim UidFeatureClass As UID = New UIDClass
         UidFeatureClass.Value = "esriGeoDatabase.Feature"
-        space.CreateFeatureClass("FirePolygon", Fields, UidFeatureClass, Nothing, esriFeatureType.esriFTSimple, "SHAPE", "")
+        ClassFirePolygon = space.CreateFeatureClass("FirePolygon", Fields, UidFeatureClass, Nothing, esriFeatureType.esriFTSimple, "SHAPE", "")
     End Sub
 #End Region
 

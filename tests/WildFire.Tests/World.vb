@@ -117,4 +117,18 @@ Public Module World
     Public Function Layer(fc As IFeatureClass, name As String) As IFeatureLayer
         Return New FeatureLayerClass With {.FeatureClass = fc, .Name = name}
     End Function
+
+    ''' <summary>Closes the next message box (Mono's MessageBoxForm) as OK would and hands its text to act.</summary>
+    Public Sub WhenMessage(act As Action(Of String))
+        Dim tm As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Windows.Forms.Application.OpenForms.OfType(Of Windows.Forms.Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm")
+                                If f Is Nothing Then Return
+                                tm.Stop()
+                                tm.Dispose()
+                                act(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                f.Close()
+                            End Sub
+        tm.Start()
+    End Sub
 End Module
