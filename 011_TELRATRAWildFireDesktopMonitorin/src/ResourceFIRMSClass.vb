@@ -599,10 +599,10 @@ Public Class ResourceFIRMSClass
                 fcFeature.Value(fcFeature.Fields.FindField("Temperat")) = br
                 dt = CDate(itemFire.Value(itemFire.Fields.FindField("ACQ_DATE")))
                 Dim sTime As String = CStr(itemFire.Value(itemFire.Fields.FindField("ACQ_TIME")))
-                ' The hour is read from the two characters after the first and the minutes from
-                ' the last two, so "01230" gives 12:30. A shorter or non-numeric value throws and
-                ' the whole hotspot is skipped.
-                h = CInt(sTime.Substring(1, 2))
+                ' ACQ_TIME is HHMM: the minutes are the last two characters and the hour the ones
+                ' before, so "1230" gives 12:30. A non-numeric value throws and the whole hotspot is
+                ' skipped.
+                h = CInt(Microsoft.VisualBasic.Left(sTime, Len(sTime) - 2))
                 m = CInt(Microsoft.VisualBasic.Right(sTime, 2))
                 fcFeature.Value(fcFeature.Fields.FindField("FireDate")) = New Date(dt.Year, dt.Month, dt.Day, h, m, 0)
                 sTime = CStr(itemFire.Value(itemFire.Fields.FindField("Satellite")))
@@ -666,7 +666,7 @@ Public Class ResourceFIRMSClass
         For Each itemUnion As FireUnion In Unions
             Try
                 ' Вычисление центроида
-                pnt = CType(itemUnion.Geometry, IArea).Centroid
+                pnt = CType(CType(itemUnion.Geometry, ITopologicalOperator).Buffer(Me.DistanceBuffer), IArea).Centroid : pnt.SpatialReference = SRWGS : pnt.Project(SRGeo)
 
                 ' создаем новый объект
                 fcFeature = fcData.CreateFeature

@@ -1,0 +1,101 @@
+Imports Xunit
+Imports ESRI.ArcGIS.ArcMapUI
+Imports ESRI.ArcGIS.CatalogUI
+Imports ESRI.ArcGIS.DataSourcesFile
+Imports ESRI.ArcGIS.Geometry
+Imports ESRI.ArcGIS.Geodatabase
+Imports TELRATRA.WildFire.Desktop.Interface
+Imports TELRATRA.WildFire.Desktop.Indicator
+Imports TELRATRA.WildFire.Desktop.MonitoringManager
+
+''' <summary>Monitoring sources (011): FIRMS from the local server, MCHS from an .xls sheet, their setup dialogs.</summary>
+Public Class SourceTests
+    Private Shared ReadOnly Day As New Date(2024, 7, 1)
+    Private ReadOnly ind As New IndicatorClass With {.Application = New MxApplication}
+
+    Private Shared Function Setting(source As String) As String
+        Dim f = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "TELRATRA", "WILDFIRE", "resource - " & source & ".setting")
+        IO.File.Delete(f)
+        Return f
+    End Function
+
+    Private Shared Function FreePort() As Integer
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        FreePort = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+    End Function
+
+    ' A FIRMS zip (shapefile hot.shp; hotspots as lon, lat, brightness K, HHMM, satellite) served on this machine,
+    ' and the FIRMS setting file pointing its day link at it (areas: join within 3000 m, buffer 500 m)
+    Private Shared Function ServeHotspots(areas As Boolean, ParamArray h As Object()) As FirmsServer
+        Dim shp = TempDir(), g = SR(4326)
+        Dim fc = NewClass(New ShapefileWorkspaceFactoryClass().OpenFromFile(shp, 0), "hot", esriGeometryType.esriGeometryPoint, g, "LATITUDE:d", "LONGITUDE:d", "BRIGHTNESS:d", "ACQ_DATE:t", "ACQ_TIME:s", "SATELLITE:s", "CONFIDENCE:d")
+        For i = 0 To h.Length - 1 Step 5
+            AddFeature(fc, Pt(CDbl(h(i)), CDbl(h(i + 1)), g), "LONGITUDE", h(i), "LATITUDE", h(i + 1), "BRIGHTNESS", h(i + 2), "ACQ_DATE", Day, "ACQ_TIME", h(i + 3), "SATELLITE", h(i + 4), "CONFIDENCE", 80.0)
+        Next
+        Call New ShapefileWorkspaceFactoryClass().OpenFromFile(shp, 0)
+        Dim www = TempDir()
+        Using z As New Ionic.Zip.ZipFile
+            z.AddDirectory(shp)
+            z.Save(IO.Path.Combine(www, "hot24.zip"))
+        End Using
+        Dim port = FreePort()
+        Dim ini As New ClassINI(Setting("Сервис FIRMS"))
+        ini.WriteStringKeyValue("Data", "DayLink", "http://127.0.0.1:" & port & "/hot24.zip")
+        ini.WriteStringKeyValue("Data", "DayFile", "hot.shp")
+        ini.WriteBooleanKeyValue("Data", "IsArea", areas)
+        ' the source unpacks into a temporary folder named after the second it starts in
+        Threading.Thread.Sleep(1000 - Now.Millisecond)
+        Return New FirmsServer(www, port)
+    End Function
+
+    Private Shared Sub SaveAs(path As String)
+        WhenShown(Of GxDialogForm)(Sub(g)
+                                       g.PathBox.Text = path
+                                       g.OkButton.PerformClick()
+                                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FirmsKeepsTheHotspotsInsideTheZoneWithTheirFields()
+        Using ServeHotspots(False, 30.1, 60.1, 330.0, "0310", "T", 29.8, 59.9, 310.0, "1205", "A", 31.0, 60.0, 320.0, "0900", "T", 30.0, 61.5, 300.0, "0900", "A")
+            Dim out = TempDir()
+            SaveAs(IO.Path.Combine(out, "hot"))
+            Dim res = New ResourceFIRMSClass().MasterLoad(New List(Of IPolygon) From {Square(30, 60, 0.5, SR(4326))}, ind)
+
+            Dim mr = Assert.Single(res)
+            Assert.True(mr.IsPoint)
+            mr.ReadData()
+            Assert.Equal({56.85, 36.85}, mr.Fires.Select(Function(f) Math.Round(f.Temperature, 2)))
+            Assert.Equal({Day.AddHours(3).AddMinutes(10), Day.AddHours(12).AddMinutes(5)}, mr.Fires.Select(Function(f) f.FireDate))
+            Assert.Equal({"Terra", "Aqua"}, mr.Fires.Select(Function(f) f.Satellite))
+            Assert.Equal({60.1, 59.9}, mr.Fires.Select(Function(f) f.Latitude))
+            Call New ShapefileWorkspaceFactoryClass().OpenFromFile(out, 0)
+            Assert.True(IO.File.Exists(IO.Path.Combine(out, "hot.shp")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FirmsJoinsNearHotspotsIntoPolygons()
+        Using ServeHotspots(True, 30.0, 60.0, 330.0, "0310", "T", 30.01, 60.0, 330.0, "0310", "T", 30.0, 60.01, 330.0, "0310", "T", 30.5, 60.5, 330.0, "0310", "A")
+            Dim dir = TempDir()
+            NewGdb(dir, "out.gdb")
+            SaveAs(IO.Path.Combine(dir, "out.gdb", "hot"))
+            Dim res = New ResourceFIRMSClass().MasterLoad(New List(Of IPolygon), ind)
+
+            Assert.Equal({True, False}, res.Select(Function(r) r.IsPoint))
+            Dim polys = res(1).ClassFire
+            Assert.Equal("hot_polygon", CType(polys, IDataset).Name)
+            Dim cur = polys.Search(Nothing, False), rows As New List(Of IFeature)
+            Dim f = cur.NextFeature
+            Do Until f Is Nothing
+                rows.Add(f)
+                f = cur.NextFeature
+            Loop
+            Assert.Equal({3, 1}, rows.Select(Function(r) CInt(r.Value(r.Fields.FindField("PointCount")))))
+            Assert.Equal({60.0, 60.5}, rows.Select(Function(r) Math.Round(CDbl(r.Value(r.Fields.FindField("Latitude"))), 1)))
+            Assert.True(CType(rows(0).Shape, IRelationalOperator).Contains(Pt(30.01, 60.0, SR(4326))))
+        End Using
+    End Sub
+End Class
