@@ -7,6 +7,7 @@ Imports ESRI.ArcGIS.Geodatabase
 Imports TELRATRA.WildFire.Desktop.Interface
 Imports TELRATRA.WildFire.Desktop.Indicator
 Imports TELRATRA.WildFire.Desktop.MonitoringManager
+Imports NPOI.HSSF.UserModel
 
 ''' <summary>Monitoring sources (011): FIRMS from the local server, MCHS from an .xls sheet, their setup dialogs.</summary>
 Public Class SourceTests
@@ -97,5 +98,100 @@ Public Class SourceTests
             Assert.Equal({60.0, 60.5}, rows.Select(Function(r) Math.Round(CDbl(r.Value(r.Fields.FindField("Latitude"))), 1)))
             Assert.True(CType(rows(0).Shape, IRelationalOperator).Contains(Pt(30.01, 60.0, SR(4326))))
         End Using
+    End Sub
+    ' An MCHS workbook: sheet "Лист1" empty, sheet "Данные" with the "Координаты" header in C3 and rows below it
+    Private Shared Function MchsWorkbook(ParamArray rows As Object()()) As String
+        Dim wb As New HSSFWorkbook, dates = wb.CreateCellStyle()
+        dates.DataFormat = wb.CreateDataFormat().GetFormat("dd.mm.yyyy")
+        wb.CreateSheet("Лист1")
+        Dim sh = wb.CreateSheet("Данные")
+        sh.CreateRow(2).CreateCell(2).SetCellValue("Координаты")
+        For r = 0 To rows.Length - 1
+            Dim row = sh.CreateRow(3 + r)
+            For c = 0 To rows(r).Length - 1
+                Dim cell = row.CreateCell(1 + c), v = rows(r)(c)
+                If TypeOf v Is String Then
+                    cell.SetCellValue(CStr(v))
+                ElseIf TypeOf v Is Date Then
+                    cell.SetCellValue(CDate(v))
+                    cell.CellStyle = dates
+                Else
+                    cell.SetCellValue(CDbl(v))
+                End If
+            Next
+        Next
+        Dim f = IO.Path.Combine(TempDir(), "mchs.xls")
+        Using s = IO.File.Create(f)
+            wb.Write(s)
+        End Using
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub MchsSheetChosenInItsDialogLoadsTheDecodedPointsInTheZone()
+        Dim xls = MchsWorkbook(
+            New Object() {"101", 60.1, 30.1, "Вязьма", 45.0, 12.5, "Вяземское", Day, Day.AddDays(1), 2.5, "Действует", Day.AddDays(1), 3.0, 2.0, 1.0, 0.5, "нет"},
+            New Object() {"102", 61.5, 30.0, "Сычёвка", 90.0, 3.0, "Сычёвское", Day, Day, 1.0, "Локализован", Day, 1.0, 1.0, 0.0, 0.0, ""},
+            New Object() {"103", 59.8, 29.9, "Гжатск", 180.0, 7.0, "Гжатское", Day, Day.AddDays(2), 0.4, "Ликвидирован", Day.AddDays(2), 0.4, 0.4, 0.0, 0.0, ""})
+        Call New ClassINI(Setting("Данные МЧС")).WriteStringKeyValue("Data", "FileLink", xls)
+        WhenShown(Of DialogMCHS)(Sub(d)
+                                     d.cbSheet.SelectedIndex = d.cbSheet.FindStringExact("Данные$")
+                                     d.OK_Button.PerformClick()
+                                 End Sub)
+        Call New ResourceMCHSClass().MasterSetup()
+
+        Dim src As New ResourceMCHSClass
+        Assert.Equal("Данные$", src.SheetName)
+        Assert.True(src.CanRead)
+        Dim out = TempDir()
+        SaveAs(IO.Path.Combine(out, "mchs"))
+        Dim mr = Assert.Single(src.MasterLoad(New List(Of IPolygon) From {Square(30, 60, 0.5, SR(4326))}, ind))
+        mr.ReadData()
+        Assert.Equal({"101", "103"}, mr.Fires.Select(Function(f) f.FireNumber))
+        Assert.Equal({"Вязьма", "Гжатск"}, mr.Fires.Select(Function(f) f.TownName))
+        Assert.Equal({59.8, 29.9, 180.0, 7.0}, {mr.Fires(1).Latitude, mr.Fires(1).Longitude, mr.Fires(1).TownAzimut, mr.Fires(1).TownDistance})
+        Assert.Equal({Day, Day.AddDays(1)}, {mr.Fires(0).DateFirst, mr.Fires(0).FireDate})
+        Assert.Equal({25000.0, 3.0, 0.5}, {mr.Fires(0).FireArea, mr.Fires(0).AreaAll, mr.Fires(0).AreaGrowthForest})
+        Assert.Equal("Действует", mr.Fires(0).StateDescription)
+    End Sub
+
+    <Fact>
+    Public Sub FirmsSetupSavedByItsDialogIsReadByANewSource()
+        Setting("Сервис FIRMS")
+        WhenShown(Of DialogFIRMSsource)(Sub(d)
+                                            d.edWeekLink.Text = "http://127.0.0.1:8000/week.zip"
+                                            d.edWeekFile.Text = "week.shp"
+                                            d.OK_Button.PerformClick()
+                                        End Sub)
+        WhenShown(Of DialogFIRMS)(Sub(d)
+                                      d.buSourceSetup.PerformClick()
+                                      d.rbPeriodWeek.IsChecked = True
+                                      d.ckAreaAdd.Checked = True
+                                      d.seDistanceUnion.Value = 1500
+                                      d.OK_Button.PerformClick()
+                                  End Sub)
+        Call New ResourceFIRMSClass().MasterSetup()
+
+        Dim src As New ResourceFIRMSClass
+        Assert.False(src.IsPeriodDay)
+        Assert.Equal("http://127.0.0.1:8000/week.zip", src.FireLink)
+        Assert.Equal("week.shp", src.FireFile)
+        Assert.True(src.IsArea)
+        Assert.Equal(1500.0, src.DistanceUnion)
+    End Sub
+    <Fact>
+    Public Sub UnreadableSourcesEndTheLoadWithoutResults()
+        Call New ClassINI(Setting("Сервис FIRMS")).WriteStringKeyValue("Data", "DayLink", "http://127.0.0.1:" & FreePort() & "/hot24.zip")
+        Dim firms As New ResourceFIRMSClass
+        Assert.False(firms.CanRead)
+        SaveAs(IO.Path.Combine(TempDir(), "hot"))
+        Assert.Null(firms.MasterLoad(New List(Of IPolygon), ind))
+        Assert.Equal(100, firms.ErrorCode)
+
+        Call New ClassINI(Setting("Данные МЧС")).WriteStringKeyValue("Data", "FileLink", IO.Path.Combine(TempDir(), "none.xls"))
+        Dim mchs As New ResourceMCHSClass
+        Assert.False(mchs.CanRead)
+        SaveAs(IO.Path.Combine(TempDir(), "mchs"))
+        Assert.Null(mchs.MasterLoad(New List(Of IPolygon), ind))
     End Sub
 End Class
