@@ -1,10 +1,12 @@
 Imports Xunit
 Imports ESRI.ArcGIS.ArcMapUI
+Imports ESRI.ArcGIS.Carto
 Imports ESRI.ArcGIS.CatalogUI
 Imports ESRI.ArcGIS.DataSourcesFile
 Imports ESRI.ArcGIS.Geometry
 Imports ESRI.ArcGIS.Geodatabase
 Imports TELRATRA.WildFire.Desktop.Interface
+Imports TELRATRA.WildFire.Desktop.GIS
 Imports TELRATRA.WildFire.Desktop.Indicator
 Imports TELRATRA.WildFire.Desktop.MonitoringManager
 Imports NPOI.HSSF.UserModel
@@ -58,14 +60,33 @@ Public Class SourceTests
                                    End Sub)
     End Sub
 
-    <Fact>
-    Public Sub FirmsKeepsTheHotspotsInsideTheZoneWithTheirFields()
-        Using ServeHotspots(False, 30.1, 60.1, 330.0, "0310", "T", 29.8, 59.9, 310.0, "1205", "A", 31.0, 60.0, 320.0, "0900", "T", 30.0, 61.5, 300.0, "0900", "A")
-            Dim out = TempDir()
-            SaveAs(IO.Path.Combine(out, "hot"))
-            Dim res = New ResourceFIRMSClass().MasterLoad(New List(Of IPolygon) From {Square(30, 60, 0.5, SR(4326))}, ind)
+    ' ArcMap with a layer of two forest districts, the first selected; the GIS the system would hand the manager
+    Private Function MapWithZones() As GISClass
+        Dim g = SR(4326)
+        Dim zones = NewClass(NewGdb(TempDir(), "z.gdb"), "zones", esriGeometryType.esriGeometryPolygon, g, "Name:s")
+        Dim lay = Layer(zones, "Лесничества")
+        CType(lay, IFeatureSelection).Add(AddFeature(zones, Square(30, 60, 0.5, g), "Name", "A"))
+        AddFeature(zones, Square(31, 60, 0.3, g), "Name", "B")
+        Dim app As New MxApplication
+        CType(app.Document, IMxDocument).FocusMap.AddLayer(lay)
+        ind.Application = app
+        Return New GISClass With {.Application = app}
+    End Function
 
-            Dim mr = Assert.Single(res)
+    <Fact>
+    Public Sub FirmsLoadKeepsTheHotspotsInTheSelectedZonesWithTheirFields()
+        Using ServeHotspots(False, 30.1, 60.1, 330.0, "0310", "T", 29.8, 59.9, 310.0, "1205", "A", 31.0, 60.0, 320.0, "0900", "T", 30.0, 61.5, 300.0, "0900", "A")
+            Dim gis = MapWithZones(), out = TempDir()
+            WhenShown(Of DialogSource)(Sub(d)
+                                           d.cbResource.SelectedIndex = 0
+                                           d.wizData.NextButton.PerformClick()
+                                           d.rbLayer.Checked = True
+                                           d.ckSelect.Checked = True
+                                           d.wizData.FinishButton.PerformClick()
+                                       End Sub)
+            SaveAs(IO.Path.Combine(out, "hot"))
+            Dim mr = Assert.Single(New MonitoringManagerClass().MasterLoad(gis, ind))
+
             Assert.True(mr.IsPoint)
             mr.ReadData()
             Assert.Equal({56.85, 36.85}, mr.Fires.Select(Function(f) Math.Round(f.Temperature, 2)))
@@ -182,16 +203,18 @@ Public Class SourceTests
     <Fact>
     Public Sub UnreadableSourcesEndTheLoadWithoutResults()
         Call New ClassINI(Setting("Сервис FIRMS")).WriteStringKeyValue("Data", "DayLink", "http://127.0.0.1:" & FreePort() & "/hot24.zip")
-        Dim firms As New ResourceFIRMSClass
-        Assert.False(firms.CanRead)
-        SaveAs(IO.Path.Combine(TempDir(), "hot"))
-        Assert.Null(firms.MasterLoad(New List(Of IPolygon), ind))
-        Assert.Equal(100, firms.ErrorCode)
+        Dim msg As String = Nothing
+        WhenShown(Of DialogSource)(Sub(d)
+                                       d.cbResource.SelectedIndex = 0
+                                       WhenMessage(Sub(t) msg = t)
+                                       d.wizData.NextButton.PerformClick()
+                                       d.wizData.CancelButton.PerformClick()
+                                   End Sub)
+        Assert.Null(New MonitoringManagerClass().MasterLoad(MapWithZones(), ind))
+        Assert.Equal("Ресурс не доступен. Проверьте ссылку на источник данных", msg)
 
         Call New ClassINI(Setting("Данные МЧС")).WriteStringKeyValue("Data", "FileLink", IO.Path.Combine(TempDir(), "none.xls"))
-        Dim mchs As New ResourceMCHSClass
-        Assert.False(mchs.CanRead)
         SaveAs(IO.Path.Combine(TempDir(), "mchs"))
-        Assert.Null(mchs.MasterLoad(New List(Of IPolygon), ind))
+        Assert.Null(New ResourceMCHSClass().MasterLoad(New List(Of IPolygon), ind))
     End Sub
 End Class

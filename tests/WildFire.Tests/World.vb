@@ -117,20 +117,6 @@ Public Module World
     Public Function Layer(fc As IFeatureClass, name As String) As IFeatureLayer
         Return New FeatureLayerClass With {.FeatureClass = fc, .Name = name}
     End Function
-
-    ''' <summary>Closes the next message box (Mono's MessageBoxForm) as OK would and hands its text to act.</summary>
-    Public Sub WhenMessage(act As Action(Of String))
-        Dim tm As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Windows.Forms.Application.OpenForms.OfType(Of Windows.Forms.Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm")
-                                If f Is Nothing Then Return
-                                tm.Stop()
-                                tm.Dispose()
-                                act(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                                f.Close()
-                            End Sub
-        tm.Start()
-    End Sub
 End Module
 
 ''' <summary>Mono's own modal forms (file dialog, message box), found by type name: like WhenShown.</summary>
@@ -153,5 +139,13 @@ Public Module MonoForms
                                          f.Controls.OfType(Of Windows.Forms.ComboBox)().First(Function(c) c.DropDownStyle = Windows.Forms.ComboBoxStyle.DropDown).Text = fileName
                                          CType(f.AcceptButton, Windows.Forms.Button).PerformClick()
                                      End Sub)
+    End Sub
+
+    ''' <summary>A message box: its text goes to act, then it is closed as OK would.</summary>
+    Public Sub WhenMessage(act As Action(Of String))
+        WhenShownNamed("MessageBoxForm", Sub(f)
+                                             act(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                             f.Close()
+                                         End Sub)
     End Sub
 End Module
