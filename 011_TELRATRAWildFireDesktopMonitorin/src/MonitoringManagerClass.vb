@@ -217,8 +217,8 @@ MyEnd:
         diaSource.cbResource.SelectedIndex = ini.ReadNumberKeyValue("WildFire_LoadWizard", "ResourceIndex", 0)
         Dim ETA As ETypeArea = ini.ReadNumberKeyValue("WildFire_LoadWizard", "TypeArea", 0)
         diaSource.rbLayer.Checked = (ETA = ETypeArea.Layer)
-        diaSource.rbLayer.Checked = (ETA = ETypeArea.Graphic)
-        diaSource.rbLayer.Checked = (ETA = ETypeArea.NULL)
+        diaSource.rbGraphic.Checked = (ETA = ETypeArea.Graphic)
+        diaSource.rbNothing.Checked = (ETA = ETypeArea.NULL)
 
         'выгрузка
         ini = Nothing

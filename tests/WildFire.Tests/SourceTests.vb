@@ -217,4 +217,35 @@ Public Class SourceTests
         SaveAs(IO.Path.Combine(TempDir(), "mchs"))
         Assert.Null(New ResourceMCHSClass().MasterLoad(New List(Of IPolygon), ind))
     End Sub
+    <Fact>
+    Public Sub LoadWizardKeepsTheAreaChosenLastTime()
+        Dim row = Function(n As String, lat As Double, lon As Double) New Object() {n, lat, lon, "", 0.0, 0.0, "", Day, Day, 1.0, "", Day, 1.0, 1.0, 0.0, 0.0, ""}
+        Dim ini As New ClassINI(Setting("Данные МЧС"))
+        ini.WriteStringKeyValue("Data", "FileLink", MchsWorkbook(row("1", 60.1, 30.1), row("2", 65.0, 40.0)))
+        ini.WriteStringKeyValue("Data", "SheetName", "Данные$")
+        Dim gis = MapWithZones()
+        Dim el As IElement = New PolygonElementClass With {.Geometry = Square(30, 60, 0.5, SR(4326))}
+        Dim gl = CType(gis.Application.Document, IMxDocument).FocusMap.ActiveGraphicsLayer
+        CType(gl, IGraphicsContainer).AddElement(el, 0)
+        CType(gl, IGraphicsContainerSelect).SelectElement(el)
+        ' one session: the MCHS sheet within the drawn polygon, then the save is cancelled
+        WhenShown(Of DialogSource)(Sub(d)
+                                       d.cbResource.SelectedIndex = 1
+                                       d.wizData.NextButton.PerformClick()
+                                       d.rbGraphic.Checked = True
+                                       d.wizData.FinishButton.PerformClick()
+                                   End Sub)
+        WhenShown(Of GxDialogForm)(Sub(g) g.CancelButton_.PerformClick())
+        Assert.Null(New MonitoringManagerClass().MasterLoad(gis, ind))
+
+        ' the next: the user takes the wizard as it opens
+        WhenShown(Of DialogSource)(Sub(d)
+                                       d.wizData.NextButton.PerformClick()
+                                       d.wizData.FinishButton.PerformClick()
+                                   End Sub)
+        SaveAs(IO.Path.Combine(TempDir(), "mchs"))
+        Dim mr = Assert.Single(New MonitoringManagerClass().MasterLoad(gis, ind))
+        mr.ReadData()
+        Assert.Equal({"1"}, mr.Fires.Select(Function(f) f.FireNumber))
+    End Sub
 End Class
