@@ -140,4 +140,12 @@ Public Module MonoForms
                                          CType(f.AcceptButton, Windows.Forms.Button).PerformClick()
                                      End Sub)
     End Sub
+
+    ''' <summary>A message box: its text goes to act, then it is closed as OK would.</summary>
+    Public Sub WhenMessage(act As Action(Of String))
+        WhenShownNamed("MessageBoxForm", Sub(f)
+                                             act(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                             f.Close()
+                                         End Sub)
+    End Sub
 End Module
