@@ -253,14 +253,18 @@ Public Class DangerManagerClass
                 obj.ZoneDate = CType(feaZone.Value(feaZone.Fields.FindField("DateZone")), Date)
                 obj.ZoneHour = CType(feaZone.Value(feaZone.Fields.FindField("TotalHours")), Double)
                 obj.ShapeZone = CType(feaZone.Shape, IPolygon)
+                obj.ZoneOID = feaZone.OID
                 obj.IsInFire = IsInFire
                 obj.Distance = 0
+                obj.Azimut = 0
             Else
                 If Distance < obj.Distance Then
                     obj.ZoneDate = CType(feaZone.Value(feaZone.Fields.FindField("DateZone")), Date)
                     obj.ZoneHour = CType(feaZone.Value(feaZone.Fields.FindField("TotalHours")), Double)
                     obj.ShapeZone = CType(feaZone.Shape, IPolygon)
+                    obj.ZoneOID = feaZone.OID
                     obj.Distance = Distance
+                    obj.Azimut = CalculateAzimut(feaObj.Shape, feaZone.Shape)
                 End If
             End If
             ' Length and area are recomputed against the stored zone shape, which may just
@@ -325,17 +329,19 @@ Public Class DangerManagerClass
     End Sub
     ''' <summary>
     ''' With FindOut, points use Within, lines use Crosses and polygons use Overlaps against the
-    ''' zone. Anything not burning gets its gap to the zone in map units.
+    ''' zone, or lie wholly inside it. Anything not burning gets its gap to the zone in map units
+    ''' and the direction to it.
     ''' </summary>
     Private Sub CalculateDefineInFireAndDistance(ByVal feaObj As IFeature, ByVal feaZone As IFeature, ByVal obj As IFireObject)
         If diaDanger.FindOut Then
             If TypeOf feaObj.Shape Is IPoint Then obj.IsInFire = CType(feaObj.Shape, IRelationalOperator).Within(feaZone.Shape)
-            If TypeOf feaObj.Shape Is IPolyline Then obj.IsInFire = CType(feaZone.Shape, IRelationalOperator).Crosses(feaObj.Shape)
-            If TypeOf feaObj.Shape Is IPolygon Then obj.IsInFire = CType(feaZone.Shape, IRelationalOperator).Overlaps(feaObj.Shape)
+            If TypeOf feaObj.Shape Is IPolyline Then obj.IsInFire = CType(feaZone.Shape, IRelationalOperator).Crosses(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Contains(feaObj.Shape)
+            If TypeOf feaObj.Shape Is IPolygon Then obj.IsInFire = CType(feaZone.Shape, IRelationalOperator).Overlaps(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Contains(feaObj.Shape)
             If obj.IsInFire Then
                 obj.Distance = 0
             Else
                 obj.Distance = CType(feaObj.Shape, IProximityOperator).ReturnDistance(feaZone.Shape)
+                obj.Azimut = CalculateAzimut(feaObj.Shape, feaZone.Shape)
             End If
 
         Else
@@ -345,6 +351,15 @@ Public Class DangerManagerClass
             obj.Distance = 0
         End If
     End Sub
+
+    ''' <summary>
+    ''' From the object's centre to the zone's, in degrees from east counter-clockwise, as AzimutLabel reads it.
+    ''' </summary>
+    Private Function CalculateAzimut(ByVal shpObj As IGeometry, ByVal shpZone As IGeometry) As Double
+        Dim o As IEnvelope = shpObj.Envelope
+        Dim z As IEnvelope = shpZone.Envelope
+        Return Math.Atan2(z.YMin + z.YMax - o.YMin - o.YMax, z.XMin + z.XMax - o.XMin - o.XMax) * 180 / Math.PI
+    End Function
 
     Private Sub CalculateDefineInFireLengthArea(ByVal obj As IFireObject, ByRef dLength As Double, ByRef dArea As Double)
         dLength = 0
@@ -366,8 +381,8 @@ Public Class DangerManagerClass
     Private Sub CalculateDefineInFireAndDistance2(ByVal feaObj As IFeature, ByVal feaZone As IFeature, ByVal obj As IFireObject, ByRef IsInFire As Boolean, ByRef Distance As Double)
         If diaDanger.FindOut Then
             If TypeOf feaObj.Shape Is IPoint Then IsInFire = CType(feaObj.Shape, IRelationalOperator).Within(feaZone.Shape)
-            If TypeOf feaObj.Shape Is IPolyline Then IsInFire = CType(feaZone.Shape, IRelationalOperator).Crosses(feaObj.Shape)
-            If TypeOf feaObj.Shape Is IPolygon Then IsInFire = CType(feaZone.Shape, IRelationalOperator).Overlaps(feaObj.Shape)
+            If TypeOf feaObj.Shape Is IPolyline Then IsInFire = CType(feaZone.Shape, IRelationalOperator).Crosses(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Contains(feaObj.Shape)
+            If TypeOf feaObj.Shape Is IPolygon Then IsInFire = CType(feaZone.Shape, IRelationalOperator).Overlaps(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Contains(feaObj.Shape)
             If IsInFire Then
                 Distance = 0
             Else

@@ -178,6 +178,7 @@ Public Class DialogDanger
     End Sub
 
     Private Sub cbResult_SelectedIndexChanged(sender As Object, e As Telerik.WinControls.UI.Data.PositionChangedEventArgs) Handles cbResult.SelectedIndexChanged
+        If cbResult.SelectedIndex = -1 Then Exit Sub
         lastResult = Results.Item(Me.cbResult.SelectedIndex).Name
     End Sub
 
