@@ -1,0 +1,107 @@
+Imports Xunit
+Imports ESRI.ArcGIS.Geometry
+Imports ESRI.ArcGIS.Geodatabase
+Imports ESRI.ArcGIS.Carto
+Imports Telerik.WinControls.Enumerations
+Imports TELRATRA.WildFire.Desktop.Interface
+Imports TELRATRA.WildFire.Desktop.FireResult
+Imports TELRATRA.WildFire.Desktop.DangerManager
+
+''' <summary>Objects at risk (009): the forecast zones against the map's object layers, chosen in DialogDanger.</summary>
+Public Class DangerTests
+    Private Shared ReadOnly Day As New Date(2024, 7, 1, 10, 0, 0)
+    Private ReadOnly IniFile As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\TELRATRA\WILDFIRE\WildFire.user"
+    Private GIS As IGIS, Indicator As IIndicator, Fr As IFireResult
+
+    ' A map (World Mercator, units = m): forecast zones at 1 h ([-1000,1000]²) and 2 h ([-2000,2000]²),
+    ' and points, lines, polygons inside zone 1, inside zone 2 only, near zone 2, far.
+    Public Sub New()
+        Dim m = SR(3395), ws = NewGdb(TempDir(), "map.gdb")
+        Dim zones = NewClass(ws, "ClassZone", esriGeometryType.esriGeometryPolygon, m, "FireID:i", "ZoneIndex:i", "State:i", "DateZone:t", "TotalHours:d", "ZoneArea:d")
+        AddFeature(zones, Square(0, 0, 1000, m), "FireID", 1, "ZoneIndex", 1, "State", 0, "DateZone", Day.AddHours(1), "TotalHours", 1.0, "ZoneArea", 4000000.0)
+        AddFeature(zones, Square(0, 0, 2000, m), "FireID", 1, "ZoneIndex", 2, "State", 0, "DateZone", Day.AddHours(2), "TotalHours", 2.0, "ZoneArea", 16000000.0)
+        Dim pts = NewClass(ws, "Points", esriGeometryType.esriGeometryPoint, m, "Name:s")
+        For Each p In {({"P1", 0, 0}), ({"P2", 1500, 0}), ({"P3", 2300, 2300}), ({"P4", 9000, 9000})}
+            AddFeature(pts, Pt(p(1), p(2), m), "Name", p(0))
+        Next
+        Dim lns = NewClass(ws, "Lines", esriGeometryType.esriGeometryPolyline, m, "Name:s")
+        For Each l In {({"L1", -3000, 0, 3000, 0}), ({"L2", -500, 500, 500, 500}), ({"L3", 2300, -500, 2300, 500}), ({"L4", 9000, 0, 9000, 500})}
+            Dim pc As IPointCollection = New PolylineClass
+            pc.AddPoint(Pt(l(1), l(2), m)) : pc.AddPoint(Pt(l(3), l(4), m))
+            AddFeature(lns, pc, "Name", l(0))
+        Next
+        Dim pls = NewClass(ws, "Areas", esriGeometryType.esriGeometryPolygon, m, "Name:s")
+        For Each a In {({"A1", 1000, 1000, 500}), ({"A2", 0, 0, 200}), ({"A3", 3000, 0, 500}), ({"A4", 20000, 0, 100})}
+            AddFeature(pls, Square(a(1), a(2), a(3), m), "Name", a(0))
+        Next
+        Dim app As New ESRI.ArcGIS.ArcMapUI.MxApplication()
+        Dim map As IMap = CType(app.Document, ESRI.ArcGIS.ArcMapUI.IMxDocument).FocusMap
+        Dim zl = Layer(zones, "Прогноз")
+        For Each fl In {zl, Layer(pls, "Участки"), Layer(lns, "Дороги"), Layer(pts, "Пункты")}
+            map.AddLayer(fl)
+        Next
+        GIS = New TELRATRA.WildFire.Desktop.GIS.GISClass With {.Application = app}
+        Indicator = New TELRATRA.WildFire.Desktop.Indicator.IndicatorClass With {.Application = app}
+        Fr = New FireResultClass
+        Fr.OpenFromLayer(zl)
+    End Sub
+
+    ' The user checks all object layers, sets "search outside" and the radius (km), presses OK.
+    Private Shared Sub Choose(findOut As Boolean, km As Decimal)
+        WhenShown(Of DialogDanger)(Sub(d)
+                                       For Each it In d.lvObjects.Items : it.CheckState = ToggleState.On : Next
+                                       d.ckOut.Checked = findOut
+                                       d.seDistance.Value = km
+                                       d.OK_Button.PerformClick()
+                                   End Sub)
+    End Sub
+
+    Private Shared Function Listing(dr As IDangerResult) As String()
+        Return dr.Objects.Select(Function(o) $"{o.Name} {o.ZoneOID} {o.ZoneHour} {o.FireDescription} {o.AzimutLabel}".Trim()).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ListsTheObjectsTheZonesReachWithTheirFirstZoneAndBurntPart()
+        Choose(False, 1)
+        Dim dr = New DangerManagerClass().MasterCalculate(GIS, Indicator, Fr)
+
+        Assert.Equal({"Пункты", "Дороги", "Участки"}, dr.Layers.Select(Function(l) l.Name))
+        Assert.Equal({"P1 1 1 да (100%)", "L1 1 1 да (33 %)", "L2 1 1 да (100 %)", "A1 1 1 да (25 %)", "A2 1 1 да (100 %)", "P2 2 2 да (100%)"}, Listing(dr))
+        Assert.Equal(Day.AddHours(2), dr.FindObject(0, 2).ZoneDate)
+        Assert.Equal(2, dr.CountByLayer(1))
+        Dim all = dr.ExtentByLayer(-1)
+        Assert.Equal({-3000.0, -2000.0, 3000.0, 2000.0}, {all.XMin, all.YMin, all.XMax, all.YMax})
+    End Sub
+
+    <Fact>
+    Public Sub SearchOutsideAddsNearObjectsWithDistanceAndDirectionAndKeepsWhollyInsideOnesBurning()
+        Choose(True, 1)
+        Dim dr = New DangerManagerClass().MasterCalculate(GIS, Indicator, Fr)
+
+        Assert.Equal({"P1 1 1 да (100%)", "P2 2 2 да (100%)", "L1 1 1 да (33 %)", "L2 1 1 да (100 %)", "A1 1 1 да (25 %)", "A2 1 1 да (100 %)",
+                      "P3 2 2 нет (424 м.) Юго-Зап", "L3 2 2 нет (300 м.) Зап", "A3 2 2 нет (500 м.) Зап"}, Listing(dr))
+        Assert.Equal(-135.0, dr.FindObject(0, 3).Azimut, 6)
+    End Sub
+
+    <Fact>
+    Public Sub DialogStartsFromTheSavedOptionsAndTheLastChoiceAndSavesWhatTheUserSet()
+        Dim ini As New ClassINI(IniFile)
+        ini.WriteBooleanKeyValue("WildFire_DangerWizard", "FindOut", True)
+        ini.WriteNumberKeyValue("WildFire_DangerWizard", "FindDistance", 1500)
+        Dim shown As String = Nothing
+        WhenShown(Of DialogDanger)(Sub(d)
+                                       shown = $"{d.cbResult.Text} {d.ckOut.Checked} {d.seDistance.Value} {d.seDistance.Enabled} {d.OK_Button.Enabled}"
+                                       d.lvObjects.Items(0).CheckState = ToggleState.On
+                                       d.ckOut.Checked = False
+                                       d.OK_Button.PerformClick()
+                                   End Sub)
+        Dim man As New DangerManagerClass()
+        Assert.Equal(2, man.MasterCalculate(GIS, Indicator, Fr).CountObject)
+        Assert.Equal("Прогноз True 1.5 True False", shown)
+        Assert.False(ini.ReadBooleanKeyValue("WildFire_DangerWizard", "FindOut", True))
+
+        ' the same dialog again: the points layer is still checked, the user only presses OK
+        WhenShown(Of DialogDanger)(Sub(d) d.OK_Button.PerformClick())
+        Assert.Equal({"P1", "P2"}, man.MasterCalculate(GIS, Indicator, Nothing).Objects.Select(Function(o) o.Name))
+    End Sub
+End Class
