@@ -13,25 +13,25 @@ Public Class DangerTests
     Private ReadOnly IniFile As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\TELRATRA\WILDFIRE\WildFire.user"
     Private GIS As IGIS, Indicator As IIndicator, Fr As IFireResult
 
-    ' A map (World Mercator, units = m): forecast zones at 1 h ([-1000,1000]²) and 2 h ([-2000,2000]²),
-    ' and points, lines, polygons inside zone 1, inside zone 2 only, near zone 2, far.
+    ' A map (World Mercator, units = m): forecast zones at 1 h ([-1000,1000]²) and 2 h (grown east, [-1000,3000]x[-2000,2000]),
+    ' and points, lines, polygons inside zone 1, inside zone 2 only, near the zones, far.
     Public Sub New()
         Dim m = SR(3395), ws = NewGdb(TempDir(), "map.gdb")
         Dim zones = NewClass(ws, "ClassZone", esriGeometryType.esriGeometryPolygon, m, "FireID:i", "ZoneIndex:i", "State:i", "DateZone:t", "TotalHours:d", "ZoneArea:d")
         AddFeature(zones, Square(0, 0, 1000, m), "FireID", 1, "ZoneIndex", 1, "State", 0, "DateZone", Day.AddHours(1), "TotalHours", 1.0, "ZoneArea", 4000000.0)
-        AddFeature(zones, Square(0, 0, 2000, m), "FireID", 1, "ZoneIndex", 2, "State", 0, "DateZone", Day.AddHours(2), "TotalHours", 2.0, "ZoneArea", 16000000.0)
+        AddFeature(zones, Square(1000, 0, 2000, m), "FireID", 1, "ZoneIndex", 2, "State", 0, "DateZone", Day.AddHours(2), "TotalHours", 2.0, "ZoneArea", 16000000.0)
         Dim pts = NewClass(ws, "Points", esriGeometryType.esriGeometryPoint, m, "Name:s")
-        For Each p In {({"P1", 0, 0}), ({"P2", 1500, 0}), ({"P3", 2300, 2300}), ({"P4", 9000, 9000})}
+        For Each p In {({"P1", 0, 0}), ({"P2", 1500, 0}), ({"P3", -1500, 1500}), ({"P4", 9000, 9000})}
             AddFeature(pts, Pt(p(1), p(2), m), "Name", p(0))
         Next
         Dim lns = NewClass(ws, "Lines", esriGeometryType.esriGeometryPolyline, m, "Name:s")
-        For Each l In {({"L1", -3000, 0, 3000, 0}), ({"L2", -500, 500, 500, 500}), ({"L3", 2300, -500, 2300, 500}), ({"L4", 9000, 0, 9000, 500})}
+        For Each l In {({"L1", -3000, 0, 3000, 0}), ({"L2", -500, 500, 500, 500}), ({"L3", 3300, -500, 3300, 500}), ({"L4", 9000, 0, 9000, 500})}
             Dim pc As IPointCollection = New PolylineClass
             pc.AddPoint(Pt(l(1), l(2), m)) : pc.AddPoint(Pt(l(3), l(4), m))
             AddFeature(lns, pc, "Name", l(0))
         Next
         Dim pls = NewClass(ws, "Areas", esriGeometryType.esriGeometryPolygon, m, "Name:s")
-        For Each a In {({"A1", 1000, 1000, 500}), ({"A2", 0, 0, 200}), ({"A3", 3000, 0, 500}), ({"A4", 20000, 0, 100})}
+        For Each a In {({"A1", 1000, 1000, 500}), ({"A2", 0, 0, 200}), ({"A3", 1000, 2600, 300}), ({"A4", 20000, 0, 100})}
             AddFeature(pls, Square(a(1), a(2), a(3), m), "Name", a(0))
         Next
         Dim app As New ESRI.ArcGIS.ArcMapUI.MxApplication()
@@ -78,9 +78,9 @@ Public Class DangerTests
         Choose(True, 1)
         Dim dr = New DangerManagerClass().MasterCalculate(GIS, Indicator, Fr)
 
-        Assert.Equal({"P1 1 1 да (100%)", "P2 2 2 да (100%)", "L1 1 1 да (33 %)", "L2 1 1 да (100 %)", "A1 1 1 да (25 %)", "A2 1 1 да (100 %)",
-                      "P3 2 2 нет (424 м.) Юго-Зап", "L3 2 2 нет (300 м.) Зап", "A3 2 2 нет (500 м.) Зап"}, Listing(dr))
-        Assert.Equal(-135.0, dr.FindObject(0, 3).Azimut, 6)
+        Assert.Equal({"P1 1 1 да (100%)", "P2 2 2 да (100%)", "P3 2 2 нет (500 м.) Юго-Вос", "L1 1 1 да (33 %)", "L2 1 1 да (100 %)",
+                      "A1 1 1 да (25 %)", "A2 1 1 да (100 %)", "L3 2 2 нет (300 м.) Зап", "A3 2 2 нет (300 м.) Юг"}, Listing(dr))
+        Assert.Equal(-30.96, dr.FindObject(0, 3).Azimut, 2)
     End Sub
 
     <Fact>
