@@ -329,14 +329,14 @@ Public Class DangerManagerClass
     End Sub
     ''' <summary>
     ''' With FindOut, points use Within, lines use Crosses and polygons use Overlaps against the
-    ''' zone, or lie wholly inside it. Anything not burning gets its gap to the zone in map units
+    ''' zone, or lie wholly inside it (a polygon also when it holds the whole zone). Anything not burning gets its gap to the zone in map units
     ''' and the direction to it.
     ''' </summary>
     Private Sub CalculateDefineInFireAndDistance(ByVal feaObj As IFeature, ByVal feaZone As IFeature, ByVal obj As IFireObject)
         If diaDanger.FindOut Then
             If TypeOf feaObj.Shape Is IPoint Then obj.IsInFire = CType(feaObj.Shape, IRelationalOperator).Within(feaZone.Shape)
             If TypeOf feaObj.Shape Is IPolyline Then obj.IsInFire = CType(feaZone.Shape, IRelationalOperator).Crosses(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Contains(feaObj.Shape)
-            If TypeOf feaObj.Shape Is IPolygon Then obj.IsInFire = CType(feaZone.Shape, IRelationalOperator).Overlaps(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Contains(feaObj.Shape)
+            If TypeOf feaObj.Shape Is IPolygon Then obj.IsInFire = CType(feaZone.Shape, IRelationalOperator).Overlaps(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Contains(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Within(feaObj.Shape)
             If obj.IsInFire Then
                 obj.Distance = 0
             Else
@@ -382,7 +382,7 @@ Public Class DangerManagerClass
         If diaDanger.FindOut Then
             If TypeOf feaObj.Shape Is IPoint Then IsInFire = CType(feaObj.Shape, IRelationalOperator).Within(feaZone.Shape)
             If TypeOf feaObj.Shape Is IPolyline Then IsInFire = CType(feaZone.Shape, IRelationalOperator).Crosses(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Contains(feaObj.Shape)
-            If TypeOf feaObj.Shape Is IPolygon Then IsInFire = CType(feaZone.Shape, IRelationalOperator).Overlaps(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Contains(feaObj.Shape)
+            If TypeOf feaObj.Shape Is IPolygon Then IsInFire = CType(feaZone.Shape, IRelationalOperator).Overlaps(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Contains(feaObj.Shape) Or CType(feaZone.Shape, IRelationalOperator).Within(feaObj.Shape)
             If IsInFire Then
                 Distance = 0
             Else

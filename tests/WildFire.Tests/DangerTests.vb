@@ -14,7 +14,7 @@ Public Class DangerTests
     Private GIS As IGIS, Indicator As IIndicator, Fr As IFireResult
 
     ' A map (World Mercator, units = m): forecast zones at 1 h ([-1000,1000]²) and 2 h (grown east, [-1000,3000]x[-2000,2000]),
-    ' and points, lines, polygons inside zone 1, inside zone 2 only, near the zones, far.
+    ' and points, lines, polygons inside zone 1 (or around it), inside zone 2 only, near the zones, far.
     Public Sub New()
         Dim m = SR(3395), ws = NewGdb(TempDir(), "map.gdb")
         Dim zones = NewClass(ws, "ClassZone", esriGeometryType.esriGeometryPolygon, m, "FireID:i", "ZoneIndex:i", "State:i", "DateZone:t", "TotalHours:d", "ZoneArea:d")
@@ -31,7 +31,7 @@ Public Class DangerTests
             AddFeature(lns, pc, "Name", l(0))
         Next
         Dim pls = NewClass(ws, "Areas", esriGeometryType.esriGeometryPolygon, m, "Name:s")
-        For Each a In {({"A1", 1000, 1000, 500}), ({"A2", 0, 0, 200}), ({"A3", 1000, 2600, 300}), ({"A4", 20000, 0, 100})}
+        For Each a In {({"A1", 1000, 1000, 500}), ({"A2", 0, 0, 200}), ({"A3", 1000, 2600, 300}), ({"A4", 20000, 0, 100}), ({"A5", 0, 0, 1100})}
             AddFeature(pls, Square(a(1), a(2), a(3), m), "Name", a(0))
         Next
         Dim app As New ESRI.ArcGIS.ArcMapUI.MxApplication()
@@ -66,7 +66,7 @@ Public Class DangerTests
         Dim dr = New DangerManagerClass().MasterCalculate(GIS, Indicator, Fr)
 
         Assert.Equal({"Пункты", "Дороги", "Участки"}, dr.Layers.Select(Function(l) l.Name))
-        Assert.Equal({"P1 1 1 да (100%)", "L1 1 1 да (33 %)", "L2 1 1 да (100 %)", "A1 1 1 да (25 %)", "A2 1 1 да (100 %)", "P2 2 2 да (100%)"}, Listing(dr))
+        Assert.Equal({"P1 1 1 да (100%)", "L1 1 1 да (33 %)", "L2 1 1 да (100 %)", "A1 1 1 да (25 %)", "A2 1 1 да (100 %)", "A5 1 1 да (83 %)", "P2 2 2 да (100%)"}, Listing(dr))
         Assert.Equal(Day.AddHours(2), dr.FindObject(0, 2).ZoneDate)
         Assert.Equal(2, dr.CountByLayer(1))
         Dim all = dr.ExtentByLayer(-1)
@@ -79,7 +79,7 @@ Public Class DangerTests
         Dim dr = New DangerManagerClass().MasterCalculate(GIS, Indicator, Fr)
 
         Assert.Equal({"P1 1 1 да (100%)", "P2 2 2 да (100%)", "P3 2 2 нет (500 м.) Юго-Вос", "L1 1 1 да (33 %)", "L2 1 1 да (100 %)",
-                      "A1 1 1 да (25 %)", "A2 1 1 да (100 %)", "L3 2 2 нет (300 м.) Зап", "A3 2 2 нет (300 м.) Юг"}, Listing(dr))
+                      "A1 1 1 да (25 %)", "A2 1 1 да (100 %)", "A5 1 1 да (83 %)", "L3 2 2 нет (300 м.) Зап", "A3 2 2 нет (300 м.) Юг"}, Listing(dr))
         Assert.Equal(-30.96, dr.FindObject(0, 3).Azimut, 2)
     End Sub
 
