@@ -126,10 +126,10 @@ Public Class MonitoringManagerClass : Implements TELRATRA.WildFire.Desktop.Inter
         Dim bRes As Boolean = False
 
         'Получаем слои и графику с карты
-        Dim ls As List(Of IFeatureLayer) = GIS.DefineLayers()
+        Dim ls As List(Of IFeatureLayer) = GIS.DefineLayers(True, False, False, False)
         ' Layers and the drawn graphic are read on every call and handed to Start, so the
         ' dialog always sees the current map.
-        Dim gp As IPolygon = GIS.DefineGraphic()
+        Dim gp As IPolygon = GIS.DefineGraphic(True, False, False)
 
         'Инициализация диалогового окна
         If (diaSource Is Nothing) Then
@@ -217,8 +217,8 @@ MyEnd:
         diaSource.cbResource.SelectedIndex = ini.ReadNumberKeyValue("WildFire_LoadWizard", "ResourceIndex", 0)
         Dim ETA As ETypeArea = ini.ReadNumberKeyValue("WildFire_LoadWizard", "TypeArea", 0)
         diaSource.rbLayer.Checked = (ETA = ETypeArea.Layer)
-        diaSource.rbLayer.Checked = (ETA = ETypeArea.Graphic)
-        diaSource.rbLayer.Checked = (ETA = ETypeArea.NULL)
+        diaSource.rbGraphic.Checked = (ETA = ETypeArea.Graphic)
+        diaSource.rbNothing.Checked = (ETA = ETypeArea.NULL)
 
         'выгрузка
         ini = Nothing
@@ -404,7 +404,7 @@ MyEnd:
         'Получаем слои и графику с карты
         Dim ls As List(Of IFeatureLayer) = GIS.DefineMonitoringLayers()
         ' When there is nothing to import, no dialog is shown.
-        If (ls.Count = 0) Then
+        If (ls Is Nothing OrElse ls.Count = 0) Then
             MessageBox.Show("Отсутствуют слои для импорта")
             Return bRes
         End If
@@ -1081,7 +1081,7 @@ MyEnd:
 
         Dim UidFeatureClass As UID = New UIDClass
         UidFeatureClass.Value = "esriGeoDatabase.Feature"
-        space.CreateFeatureClass("FirePoint", Fields, UidFeatureClass, Nothing, esriFeatureType.esriFTSimple, "SHAPE", "")
+        ClassFirePoint = space.CreateFeatureClass("FirePoint", Fields, UidFeatureClass, Nothing, esriFeatureType.esriFTSimple, "SHAPE", "")
     End Sub
 
     Private Sub GDB_CreateFirePolygon(ByVal space As IFeatureWorkspace)
@@ -1096,7 +1096,7 @@ MyEnd:
 
         Dim UidFeatureClass As UID = New UIDClass
         UidFeatureClass.Value = "esriGeoDatabase.Feature"
-        space.CreateFeatureClass("FirePolygon", Fields, UidFeatureClass, Nothing, esriFeatureType.esriFTSimple, "SHAPE", "")
+        ClassFirePolygon = space.CreateFeatureClass("FirePolygon", Fields, UidFeatureClass, Nothing, esriFeatureType.esriFTSimple, "SHAPE", "")
     End Sub
 #End Region
 
