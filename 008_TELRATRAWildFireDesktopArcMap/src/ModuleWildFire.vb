@@ -166,7 +166,6 @@ Module ModuleWildFire
             If Rnd(100) < 20 Then
                 Refresh()
             End If
-            MonitoringVision = True
         End Function
         ''' <summary>
         ''' A result is read before its fires are counted. Results with no fires are collected into

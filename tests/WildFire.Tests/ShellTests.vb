@@ -64,6 +64,17 @@ Public Class ShellTests
         Assert.Empty(Texts(w.cbMonitoringLayer))
     End Sub
 
+    <Fact>
+    Public Sub AnExtractionTheUserCancelsReportsNothingExtracted()
+        Start()
+        Dim sys = ModuleWildFire.systemWF, work = IO.Path.Combine(TempDir(), "work.gdb")
+        sys.Monitoring.VerifyOrCreateGDB(work)
+        AddFeature(OpenGdb(work).OpenFeatureClass("FirePoint"), Pt(30, 60, SR(4326)), "FireNumber", "1", "DateFirst", Day, "DateLast", Day, "Active", 1)
+        sys.Monitoring.OpenGDB(work)
+        WhenShown(Of TELRATRA.WildFire.Desktop.MonitoringManager.DialogVision)(Sub(v) v.Cancel_Button.PerformClick())
+        Assert.False(sys.MonitoringVision())
+    End Sub
+
     Private Function Commands(bar As IToolBarDef) As List(Of ICommand)
         Dim l As New List(Of ICommand)
         For i = 0 To bar.ItemCount - 1
