@@ -403,6 +403,7 @@ Partial Public Class WindowWildFire
     Private Sub cbForecastParameter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbFireParameter.SelectedIndexChanged
 
         If FireSelectedSource Is Nothing Then Exit Sub
+        lastParameter = cbFireParameter.Text
 
         ' The data source is cleared first so the chart drops the old points before the new list
         ' is bound.
