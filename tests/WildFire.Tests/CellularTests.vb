@@ -4,26 +4,26 @@ Imports ESRI.ArcGIS.Carto
 Imports TELRATRA.WildFire.Desktop.Interface
 Imports TELRATRA.WildFire.Desktop.FireManager
 
-''' <summary>The cellular-automaton model (010) from the calculator: the fire spreads over its grid.</summary>
+''' <summary>The cellular-automaton model (010) through FireForecast and the calculator: the fire spreads over its grid.</summary>
 Public Class CellularTests
-    Private f As New ForecastTests
+    Inherits ForecastFixture
 
     ' Two hours in 10-minute steps, a zone each half hour; the model set in its dialog from the calculator (50 m cells).
-    Private Function Zones(more As Action(Of DialogCalculator)) As List(Of IFireZone)
+    Private Function Spread(more As Action(Of DialogCalculator)) As List(Of IFireZone)
         Dim setup = Sub() WhenShown(Of DialogCellularAutoma)(Sub(s)
                                                                  s.miBroadleavedforest.PerformClick()
                                                                  s.seBurnSpeed.Value = 1
                                                                  s.seCellSize.Value = 50
                                                                  s.OK_Button.PerformClick()
                                                              End Sub)
-        Dim zs = f.Zones(f.Forecast(2, 2, 600, 1800, more, setup))
+        Dim zs = Zones(Run(2, 2, 600, 1800, more, setup))
         Assert.Equal({0.5, 1.0, 1.5, 2.0}, zs.Select(Function(z) z.ZoneHour))
         Return zs
     End Function
 
     <Fact>
     Public Sub FlatGroundWithoutWindGrowsARoundZone()
-        Dim zs = Zones(Sub(d) d.seMeteoConstWindSpeed.Value = 0)
+        Dim zs = Spread(Sub(d) d.seMeteoConstWindSpeed.Value = 0)
         For i = 1 To 3
             Assert.True(zs(i).ZoneAreaM2 > zs(i - 1).ZoneAreaM2)
         Next
@@ -37,7 +37,7 @@ Public Class CellularTests
 
     <Fact>
     Public Sub WindAndSlopeDriveTheFire()
-        Dim e = Zones(Nothing)(3).Shape.Envelope
+        Dim e = Spread(Nothing)(3).Shape.Envelope
         Assert.True(e.XMax > -e.XMin + 100, "faster downwind (east)")
 
         ' a relief raster rising northwards, half a metre a metre
@@ -46,8 +46,8 @@ Public Class CellularTests
                              String.Join(vbLf, Enumerable.Range(0, 50).Select(Function(r) String.Join(" ", Enumerable.Repeat(CStr((2450 - r * 100) \ 2), 50)))))
         Dim rl As IRasterLayer = New RasterLayerClass
         rl.CreateFromFilePath(dem)
-        f.map.AddLayer(rl)
-        e = Zones(Sub(d)
+        Map.AddLayer(rl)
+        e = Spread(Sub(d)
                       d.seMeteoConstWindSpeed.Value = 0
                       d.ckReliefUse.Checked = True
                       d.cbReliefLayer.SelectedIndex = 0
@@ -57,10 +57,10 @@ Public Class CellularTests
 
     <Fact>
     Public Sub NoFuelBeyondTheVegetationStopsTheFire()
-        Dim forest = NewClass(f.ws, "Forest", esriGeometryType.esriGeometryPolygon, SR(3395))
+        Dim forest = NewClass(ws, "Forest", esriGeometryType.esriGeometryPolygon, SR(3395))
         AddFeature(forest, Square(-2800, 0, 3000, SR(3395)))
-        f.map.AddLayer(Layer(forest, "Лес"))
-        Dim zs = Zones(Sub(d)
+        Map.AddLayer(Layer(forest, "Лес"))
+        Dim zs = Spread(Sub(d)
                            d.seMeteoConstWindSpeed.Value = 0
                            d.ckVegetationUse.Checked = True
                            d.cbVegetationLayer.SelectedIndex = 0

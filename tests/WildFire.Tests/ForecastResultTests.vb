@@ -2,12 +2,10 @@ Imports Xunit
 Imports ESRI.ArcGIS.Geometry
 Imports ESRI.ArcGIS.Geodatabase
 Imports TELRATRA.WildFire.Desktop.Interface
-Imports TELRATRA.WildFire.Desktop.Data
-Imports TELRATRA.WildFire.Desktop.FireResult
 
-''' <summary>A forecast result read back from its zone layer (004), and a monitoring feature read by FireClass (003).</summary>
+''' <summary>A forecast result (004) read back from its zone layer on the map, as SystemWildFire finds it.</summary>
 Public Class ForecastResultTests
-    Private Shared ReadOnly Day As New Date(2024, 7, 1, 10, 0, 0)
+    Inherits ShellFixture
 
     ' One run's geodatabase: fire 1 with two zones (whole, burning and burned parts), fire 2 with one.
     Private Shared Function StoredRun() As String
@@ -32,10 +30,9 @@ Public Class ForecastResultTests
 
     <Fact>
     Public Sub ReadsFiresZonesStatesAndParametersFromTheZoneLayer()
-        Dim gdb = StoredRun()
-        Dim zoneClass = OpenGdb(gdb).OpenFeatureClass("ClassZone")
-        Dim fr As IFireResult = New FireResultClass
-        Assert.True(fr.OpenFromLayer(Layer(zoneClass, "zones")))
+        Start()
+        Map.AddLayer(Layer(OpenGdb(StoredRun()).OpenFeatureClass("ClassZone"), "zones"))
+        Dim fr = Assert.Single(Sys.DefineFireResult())
         Assert.True(fr.IsCorrect)
         fr.ReadData()
 
@@ -60,35 +57,10 @@ Public Class ForecastResultTests
 
     <Fact>
     Public Sub LayerWithoutDataTableIsNotCorrect()
-        Dim folder = TempDir()
-        Dim ws = NewGdb(folder, "z.gdb")
-        Dim zones = NewClass(ws, "ClassZone", esriGeometryType.esriGeometryPolygon, SR(3395), "FireID:i", "ZoneIndex:i", "State:i", "DateZone:t", "TotalHours:d", "ZoneArea:d")
-        Dim fr As IFireResult = New FireResultClass
-        Assert.True(fr.OpenFromLayer(Layer(zones, "zones")))
+        ' (not through the map: the window, reading such a layer when it is added, fails on the missing table)
+        Dim fr As IFireResult = New TELRATRA.WildFire.Desktop.FireResult.FireResultClass
+        Assert.True(fr.OpenFromLayer(Layer(NewClass(NewGdb(TempDir(), "z.gdb"), "ClassZone", esriGeometryType.esriGeometryPolygon, SR(3395), "FireID:i", "ZoneIndex:i", "State:i", "DateZone:t", "TotalHours:d", "ZoneArea:d"), "zones")))
         Assert.False(fr.IsCorrect)
         Assert.Null(fr.ClassFire)
-    End Sub
-
-    <Fact>
-    Public Sub FireClassReadsAMonitoringFeature()
-        Dim ws = NewGdb(TempDir(), "m.gdb")
-        Dim m = SR(3395)
-        Dim fc = NewClass(ws, "Fires", esriGeometryType.esriGeometryPoint, m, "FireNumber:s", "Latitude:d", "Longitude:d", "FireDate:t", "Source:s", "Temperat:d")
-        Dim shape = Pt(30.0, 60.0, SR(4326))
-        shape.Project(m)
-        AddFeature(fc, shape, "FireNumber", "17", "Latitude", 0.0, "Longitude", 0.0, "FireDate", Day, "Source", "Сервис FIRMS", "Temperat", 35.5)
-        Dim fire As IFire = New FireClass
-        fire.ReadFeature(fc.GetFeature(1))
-        fire.VerifyLatLon()
-
-        Assert.Equal("17", fire.FireNumber)
-        Assert.Equal(35.5, fire.Temperature)
-        Assert.Equal(60.0, fire.Latitude, 4)
-        Assert.Equal(30.0, fire.Longitude, 4)
-        Assert.True(fire.IsPoint)
-        Assert.Equal("17 01.07.2024 10:00", fire.NumberDate)
-        Assert.Contains("Источник информации: Сервис FIRMS", fire.FireDescription)
-        Assert.Contains("Температура: 36 'С", fire.FireDescription)
-        Assert.DoesNotContain("Спутник", fire.FireDescription)
     End Sub
 End Class

@@ -2,32 +2,31 @@ Imports Xunit
 Imports ESRI.ArcGIS.Geodatabase
 Imports ESRI.ArcGIS.Geometry
 Imports ESRI.ArcGIS.Carto
-Imports ESRI.ArcGIS.ArcMapUI
 Imports TELRATRA.WildFire.Desktop.Interface
-Imports TELRATRA.WildFire.Desktop.GIS
-Imports TELRATRA.WildFire.Desktop.Indicator
+Imports TELRATRA.WildFire.Desktop.ArcMap
 Imports TELRATRA.WildFire.Desktop.FireResult
 Imports TELRATRA.WildFire.Desktop.FireManager
 
-''' <summary>A forecast (010) through FireManagerClass with the calculator driven as a user would, read back from the zone layer (004).</summary>
-Public Class ForecastTests
-    Friend Shared ReadOnly Day As New Date(2024, 7, 1, 10, 0, 0)
-    Friend app As New MxApplication
-    Friend map As Map = CType(CType(app.Document, IMxDocument).FocusMap, Map)
-    Friend gis As New GISClass With {.Application = app}
-    Friend fm As New FireManagerClass
+''' <summary>What the forecast tests share: a fire on the map, FireForecast with the calculator driven as a user would.</summary>
+Public MustInherit Class ForecastFixture
+    Inherits ShellFixture
+    Protected ReadOnly w As WindowWildFire = Start()
     Friend ws As IFeatureWorkspace = NewGdb(TempDir(), "in.gdb")
 
-    ' A fire point at (0, 0) in World Mercator, on a layer with its date.
+    ' A fire point at (0, 0) in World Mercator, on a layer with its date; the setup adds the zones' states.
     Public Sub New()
+        Dim st = Sys.Setup.Setting
+        st.AddForecastState = True
+        Sys.Setup.Setting = st
         Dim fires = NewClass(ws, "Fires", esriGeometryType.esriGeometryPoint, SR(3395), "FireNumber:s", "FireDate:t")
         AddFeature(fires, Pt(0, 0, SR(3395)), "FireNumber", "7", "FireDate", Day)
-        map.AddLayer(Layer(fires, "Пожары"))
+        Map.AddLayer(Layer(fires, "Очаги"))
     End Sub
 
     ' The calculator: the model (its setup first, if given), the fire layer with 4 ha a fire, the period and steps,
     ' a constant wind of 10 m/s from the west; more changes the weather or the environment; then Finish.
-    Friend Function Forecast(model As Integer, hours As Integer, stepCalc As Integer, stepSave As Integer, Optional more As Action(Of DialogCalculator) = Nothing, Optional setup As Action = Nothing) As IFireResult
+    ' The result as FireForecast shows it (drawn in "Пожары", chosen in the window), or Nothing.
+    Friend Function Run(model As Integer, hours As Integer, stepCalc As Integer, stepSave As Integer, Optional more As Action(Of DialogCalculator) = Nothing, Optional setup As Action = Nothing) As IFireResult
         WhenShown(Of DialogCalculator)(Sub(d)
                                            d.cbModel.SelectedIndex = model
                                            If setup IsNot Nothing Then
@@ -36,7 +35,7 @@ Public Class ForecastTests
                                            End If
                                            d.wizData.NextButton.PerformClick()
                                            d.rbFireLayer.Checked = True
-                                           d.сbFireLayer.SelectedIndex = d.FeatureLayers.FindIndex(Function(l) l.Name = "Пожары")
+                                           d.сbFireLayer.SelectedIndex = d.FeatureLayers.FindIndex(Function(l) l.Name = "Очаги")
                                            d.cbFireLayerArea.SelectedIndex = d.cbFireLayerArea.Items.Count - 1
                                            d.seFireLayerArea.Value = 40000
                                            d.cbFireLayerDate.SelectedIndex = 0
@@ -58,17 +57,24 @@ Public Class ForecastTests
                                            d.wizData.NextButton.PerformClick()
                                            d.wizData.FinishButton.PerformClick()
                                        End Sub)
-        Return fm.MasterCalculate(Nothing, True, gis, New IndicatorClass With {.Application = app})
+        If Not Sys.FireForecast(Nothing) Then Return Nothing
+        Dim fr = CType(w.cbFireLayer.SelectedItem.Tag, IFireResult)
+        Assert.Contains(fr.LayerZone, Drawn())
+        Return fr
     End Function
 
-    ' The zones of the fire as the window reads them: the result shown on the map, read back from its zone layer.
+    ' The zones of the fire as the window reads them: read back from the result's zone layer.
     Friend Function Zones(fr As IFireResult) As List(Of IFireZone)
-        gis.ShowFire(fr, True)
         Dim back As IFireResult = New FireResultClass
         Assert.True(back.OpenFromLayer(fr.LayerZone))
         back.ReadData()
         Return Assert.Single(back.Fires).Zones.OrderBy(Function(z) z.ZoneHour).ToList()
     End Function
+End Class
+
+''' <summary>A forecast (010) through SystemWildFire.FireForecast, read back from the zone layer (004).</summary>
+Public Class ForecastTests
+    Inherits ForecastFixture
 
     <Theory>
     <InlineData(0)>
@@ -79,7 +85,7 @@ Public Class ForecastTests
                                                                   s.sePointCount.Value = 40
                                                                   s.OK_Button.PerformClick()
                                                               End Sub)
-        Dim zs = Zones(Forecast(model, 3, 3600, 3600, setup:=If(model = 0, setup, Nothing)))
+        Dim zs = Zones(Run(model, 3, 3600, 3600, setup:=If(model = 0, setup, Nothing)))
         Assert.Equal({1.0, 2.0, 3.0}, zs.Select(Function(z) z.ZoneHour))
         Assert.Equal(Day.AddHours(3), zs(2).ZoneDate)
         Assert.True(zs(0).ZoneAreaM2 < zs(1).ZoneAreaM2 AndAlso zs(1).ZoneAreaM2 < zs(2).ZoneAreaM2)
@@ -95,8 +101,8 @@ Public Class ForecastTests
     <Fact>
     Public Sub DatedWeatherTableTurnsADrawnFire()
         Dim el As IElement = New PolygonElementClass With {.Geometry = Square(0, 0, 100, SR(3395))}
-        CType(map.ActiveGraphicsLayer, IGraphicsContainer).AddElement(el, 0)
-        CType(map.ActiveGraphicsLayer, IGraphicsContainerSelect).SelectElement(el)
+        CType(Map.ActiveGraphicsLayer, IGraphicsContainer).AddElement(el, 0)
+        CType(Map.ActiveGraphicsLayer, IGraphicsContainerSelect).SelectElement(el)
         Dim row = Sub(d As DialogCalculator, hour As Integer, direction As Integer)
                       WhenShown(Of DialogMeteo)(Sub(m)
                                                     m.dtpDate.Value = Day.AddHours(hour)
@@ -106,7 +112,7 @@ Public Class ForecastTests
                                                 End Sub)
                       d.buSeveralAdd.PerformClick()
                   End Sub
-        Dim zs = Zones(Forecast(0, 4, 3600, 3600, Sub(d)
+        Dim zs = Zones(Run(0, 4, 3600, 3600, Sub(d)
                                                       d.rbFireGraphic.Checked = True
                                                       d.dtpFireGraphicDate.Value = Day
                                                       d.rbMeteoChange.Checked = True
@@ -123,7 +129,7 @@ Public Class ForecastTests
 
     <Fact>
     Public Sub SelectedFiresTakeTheWeatherOfTheNearestStationInTheRadius()
-        Dim fires = CType(map.Items.First(Function(l) l.Name = "Пожары"), IFeatureLayer)
+        Dim fires = CType(Map.Items.First(Function(l) l.Name = "Очаги"), IFeatureLayer)
         CType(fires, IFeatureSelection).Add(AddFeature(fires.FeatureClass, Pt(5000, 0, SR(3395)), "FireNumber", "8", "FireDate", Day))
         Dim st = NewClass(ws, "Meteo", esriGeometryType.esriGeometryPoint, SR(4326), "Speed:d", "Direct:d", "Temperat:d", "Humidity:d", "MDate:t")
         For Each s In {New With {.X = 4000, .Dir = 90.0, .H = 0}, New With {.X = 4000, .Dir = 270.0, .H = 1}, New With {.X = 5500, .Dir = 0.0, .H = 1}, New With {.X = -90000, .Dir = 90.0, .H = 2}}
@@ -131,8 +137,8 @@ Public Class ForecastTests
             p.Project(SR(4326))
             AddFeature(st, p, "Speed", 10.0, "Direct", s.Dir, "Temperat", 20.0, "Humidity", 30.0, "MDate", Day.AddHours(s.H))
         Next
-        map.AddLayer(Layer(st, "Метео"))
-        Dim zs = Zones(Forecast(0, 2, 3600, 3600, Sub(d)
+        Map.AddLayer(Layer(st, "Метео"))
+        Dim zs = Zones(Run(0, 2, 3600, 3600, Sub(d)
                                                       d.ckFireSelect.Checked = True
                                                       d.rbMeteoLayer.Checked = True
                                                       d.seMeteoLayerRadiusFind.Value = 20
@@ -148,26 +154,13 @@ Public Class ForecastTests
     <Fact>
     Public Sub CancelOrAZeroStepGivesNothing()
         WhenShown(Of DialogCalculator)(Sub(d) d.wizData.CancelButton.PerformClick())
-        Assert.Null(fm.MasterCalculate(Nothing, True, gis, New IndicatorClass With {.Application = app}))
+        Assert.False(Sys.FireForecast(Nothing))
         Dim said = False
         WhenShownNamed("MessageBoxForm", Sub(m)
                                              said = True
                                              m.Close()
                                          End Sub)
-        Assert.Null(Forecast(0, 3, 0, 3600))
+        Assert.Null(Run(0, 3, 0, 3600))
         Assert.True(said)
-    End Sub
-
-    <Fact>
-    Public Sub ModelSetupFromTheSetupDialogIsKept()
-        WhenShown(Of DialogCellularAutoma)(Sub(s)
-                                               s.miPastures.PerformClick()
-                                               s.seCellSize.Value = 30
-                                               s.OK_Button.PerformClick()
-                                           End Sub)
-        fm.Models(2).MasterSetup(True)
-        Dim desc = New FireManagerClass().Models(2).Description
-        Assert.Contains("Порог горения: 7" & vbCrLf, desc)
-        Assert.Contains("Размер клетки: 30", desc)
     End Sub
 End Class

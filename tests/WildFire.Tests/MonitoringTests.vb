@@ -1,42 +1,27 @@
 Imports Xunit
-Imports ESRI.ArcGIS.ArcMapUI
-Imports ESRI.ArcGIS.Carto
 Imports ESRI.ArcGIS.CatalogUI
 Imports ESRI.ArcGIS.Geometry
 Imports ESRI.ArcGIS.Geodatabase
 Imports TELRATRA.WildFire.Desktop.Interface
-Imports TELRATRA.WildFire.Desktop.GIS
-Imports TELRATRA.WildFire.Desktop.Indicator
 Imports TELRATRA.WildFire.Desktop.MonitoringManager
 Imports TELRATRA.WildFire.Desktop.MonitoringResult
 
-''' <summary>Monitoring (011): the working geodatabase, import of monitoring layers, extraction by date; MonitoringResultClass.</summary>
+''' <summary>Monitoring (011) from SystemWildFire: import into the working geodatabase, extraction by date; a layer's fires read (012, 003).</summary>
 Public Class MonitoringTests
-    Private Shared ReadOnly Day As New Date(2024, 7, 1, 10, 0, 0)
-    Private ReadOnly gis As New GISClass, ind As New IndicatorClass
-
-    ' ArcMap with these layers; the GIS and the indicator work on it as the system sets them
-    Private Sub OnMap(ParamArray lays As ILayer())
-        Dim app As New MxApplication
-        For Each l In lays
-            CType(app.Document, IMxDocument).FocusMap.AddLayer(l)
-        Next
-        gis.Application = app
-        ind.Application = app
-    End Sub
+    Inherits ShellFixture
 
     ' A monitoring layer (as loading makes them) with fires: number, latitude, longitude, hours after Day
-    Private Shared Function Hotspots(name As String, ParamArray fires As Object()) As IFeatureLayer
+    Private Shared Function Fires(name As String, ParamArray fs As Object()) As ESRI.ArcGIS.Carto.IFeatureLayer
         Dim g = SR(4326)
         Dim fc = NewClass(NewGdb(TempDir(), name & ".gdb"), name, esriGeometryType.esriGeometryPoint, g, "FireNumber:s", "Source:s", "Latitude:d", "Longitude:d", "FireDate:t")
-        For i = 0 To fires.Length - 1 Step 4
-            AddFeature(fc, Pt(CDbl(fires(i + 2)), CDbl(fires(i + 1)), g), "FireNumber", fires(i), "Source", "Сервис FIRMS", "Latitude", fires(i + 1), "Longitude", fires(i + 2), "FireDate", Day.AddHours(CDbl(fires(i + 3))))
+        For i = 0 To fs.Length - 1 Step 4
+            AddFeature(fc, Pt(CDbl(fs(i + 2)), CDbl(fs(i + 1)), g), "FireNumber", fs(i), "Source", "Сервис FIRMS", "Latitude", fs(i + 1), "Longitude", fs(i + 2), "FireDate", Day.AddHours(CDbl(fs(i + 3))))
         Next
         Return Layer(fc, name)
     End Function
 
     ' Runs the import wizard as a user: the layer, add or update, by number or by place; returns the closing message
-    Private Function Import(m As IMonitoringManager, layerName As String, update As Boolean, byPlace As Boolean) As String
+    Private Shared Function Import(layerName As String, update As Boolean, byPlace As Boolean) As String
         Dim msg As String = Nothing
         WhenShown(Of DialogImport)(Sub(d)
                                        d.lbLayers.SelectedIndex = d.lbLayers.Items.IndexOf(layerName)
@@ -50,7 +35,7 @@ Public Class MonitoringTests
                                        d.OK_Button.PerformClick()
                                    End Sub)
         WhenMessage(Sub(t) msg = t)
-        Assert.True(m.MasterImport(gis, ind))
+        Assert.True(Sys.MonitoringImport())
         Return msg
     End Function
 
@@ -62,47 +47,41 @@ Public Class MonitoringTests
 
     <Fact>
     Public Sub ImportAddsThenMatchesByNumberAndByPlaceInTheWorkingGdb()
-        Dim work = IO.Path.Combine(TempDir(), "work.gdb")
-        Dim m As New MonitoringManagerClass
-        Assert.True(m.VerifyOrCreateGDB(work))
-        OnMap(Hotspots("day1", "1", 60.0, 30.0, 0, "2", 61.0, 31.0, 0),
-              Hotspots("day2", "2", 61.5, 31.5, 3, "3", 62.0, 32.0, 3),
-              Hotspots("day3", "9", 60.004, 30.0, 5))
-
-        Assert.Equal("Импортировано записей: 2 из 2", Import(m, "day1", False, False))
-        Assert.Equal("Импортировано записей: 2 из 2", Import(m, "day2", True, False))
-        Assert.Equal("Импортировано записей: 1 из 1", Import(m, "day3", True, True))
-
-        Dim again As New MonitoringManagerClass
-        Assert.True(again.OpenGDB(work))
-        Assert.True(again.IsReady)
-        Dim fires = ReadPoints(work).Fires
-        Assert.Equal({"9", "2", "3"}, fires.Select(Function(f) f.FireNumber))
-        Assert.Equal({60.004, 61.5, 62.0}, fires.Select(Function(f) f.Latitude))
-        Assert.Equal(Day, fires(0).DateFirst)
-        Assert.Equal(Day.AddHours(5), fires(0).DateLast)
-    End Sub
-
-    <Fact>
-    Public Sub ImportWithoutMonitoringLayersSaysSo()
-        OnMap()
-        Dim msg As String = Nothing
+        Start()
+        Dim work = IO.Path.Combine(TempDir(), "work.gdb"), msg As String = Nothing
+        Assert.True(Sys.Monitoring.VerifyOrCreateGDB(work))
+        ' a map without monitoring layers: the job says so
         WhenMessage(Sub(t) msg = t)
-        Assert.False(New MonitoringManagerClass().MasterImport(gis, ind))
+        Assert.False(Sys.MonitoringImport())
         Assert.Equal("Отсутствуют слои для импорта", msg)
+
+        Map.AddLayer(Fires("day1", "1", 60.0, 30.0, 0, "2", 61.0, 31.0, 0))
+        Map.AddLayer(Fires("day2", "2", 61.5, 31.5, 3, "3", 62.0, 32.0, 3))
+        Map.AddLayer(Fires("day3", "9", 60.004, 30.0, 5))
+        Assert.Equal("Импортировано записей: 2 из 2", Import("day1", False, False))
+        Assert.Equal("Импортировано записей: 2 из 2", Import("day2", True, False))
+        Assert.Equal("Импортировано записей: 1 из 1", Import("day3", True, True))
+
+        Dim fs = ReadPoints(work).Fires
+        Assert.Equal({"9", "2", "3"}, fs.Select(Function(f) f.FireNumber))
+        Assert.Equal({60.004, 61.5, 62.0}, fs.Select(Function(f) f.Latitude))
+        Assert.Equal(Day, fs(0).DateFirst)
+        Assert.Equal(Day.AddHours(5), fs(0).DateLast)
     End Sub
 
     <Fact>
-    Public Sub ExtractionCopiesTheFiresOfTheRangeIntoANewGdb()
+    Public Sub ExtractionCopiesTheFiresOfTheRangeIntoANewGdbAndShowsThem()
+        Dim w = Start()
         Dim dir = TempDir(), work = IO.Path.Combine(dir, "work.gdb"), outGdb = IO.Path.Combine(dir, "archive.gdb")
-        Assert.True(New MonitoringManagerClass().VerifyOrCreateGDB(work))
+        Assert.True(Sys.Monitoring.VerifyOrCreateGDB(work))
         Dim fp = OpenGdb(work).OpenFeatureClass("FirePoint")
         For d = 0 To 3
             AddFeature(fp, Pt(30 + d, 60, SR(4326)), "FireNumber", CStr(d), "InfoSource", "Сервис FIRMS", "Latitude", 60.0, "Longitude", 30.0 + d, "DateFirst", Day.AddDays(d), "DateLast", Day.AddDays(d), "Active", 1)
         Next
-        OnMap()
-        Dim m As New MonitoringManagerClass
-        Assert.True(m.OpenGDB(work))
+        Assert.True(Sys.Monitoring.OpenGDB(work))
+        ' the user cancels: nothing extracted
+        WhenShown(Of DialogVision)(Sub(v) v.Cancel_Button.PerformClick())
+        Assert.False(Sys.MonitoringVision())
 
         WhenShown(Of DialogVision)(Sub(v)
                                        v.ckPoint.Checked = True
@@ -114,30 +93,40 @@ Public Class MonitoringTests
                                        g.PathBox.Text = outGdb
                                        g.OkButton.PerformClick()
                                    End Sub)
-        Dim res = m.MasterVision(ind, New SSetting)
+        Assert.True(Sys.MonitoringVision())
 
-        Dim mr = Assert.Single(res)
+        Dim mr = CType(w.cbMonitoringLayer.SelectedItem.Tag, IMonitoringResult)
+        Assert.Same(mr.LayerFire, Assert.Single(Drawn()))
         Assert.True(mr.IsPoint)
         Assert.Equal({"1", "2"}, mr.Fires.Select(Function(f) f.FireNumber))
         Assert.Equal({Day.AddDays(1), Day.AddDays(2)}, mr.Fires.Select(Function(f) f.FireDate))
         Assert.Equal(2, OpenGdb(outGdb).OpenFeatureClass("FirePoint").FeatureCount(Nothing))
     End Sub
 
+    ' A polygon layer on the map, as the window finds it: its fires in order, each read by FireClass.
     <Fact>
-    Public Sub MonitoringResultReadsALayersFiresInOrder()
-        Dim m = SR(3395)
-        Dim fc = NewClass(NewGdb(TempDir(), "p.gdb"), "zones", esriGeometryType.esriGeometryPolygon, m, "FireNumber:s", "Source:s", "Latitude:d", "Longitude:d", "FireDate:t")
-        AddFeature(fc, Square(111319.49, 0, 1000, m), "FireNumber", "7", "Source", "x", "Latitude", 0.0, "Longitude", 0.0, "FireDate", Day)
-        AddFeature(fc, Square(111319.49, 0, 500, m), "FireNumber", "3", "Source", "x", "Latitude", 5.0, "Longitude", 6.0, "FireDate", Day)
-        Dim mr As IMonitoringResult = New MonitoringResultClass
-        Assert.True(mr.OpenFromLayer(Layer(fc, "zones")))
+    Public Sub AMonitoringLayersFiresAreReadInOrderWithTheirPlaceAndDescription()
+        Start()
+        Dim m = SR(3395), c = Pt(30, 60, SR(4326))
+        c.Project(m)
+        Dim fc = NewClass(NewGdb(TempDir(), "p.gdb"), "zones", esriGeometryType.esriGeometryPolygon, m, "FireNumber:s", "Source:s", "Latitude:d", "Longitude:d", "FireDate:t", "Temperat:d")
+        AddFeature(fc, Square(c.X, c.Y, 1000, m), "FireNumber", "7", "Source", "Сервис FIRMS", "Latitude", 0.0, "Longitude", 0.0, "FireDate", Day, "Temperat", 35.5)
+        AddFeature(fc, Square(c.X, c.Y, 500, m), "FireNumber", "3", "Source", "x", "Latitude", 5.0, "Longitude", 6.0, "FireDate", Day, "Temperat", 20.0)
+        Map.AddLayer(Layer(fc, "zones"))
+        Dim mr = Assert.Single(Sys.DefineMonitoringResult())
         Assert.False(mr.IsPoint)
         mr.ReadData()
 
         Assert.True(mr.IsRead)
         Assert.Equal({"7", "3"}, mr.Fires.Select(Function(f) f.FireNumber))
-        Assert.Equal(1.0, mr.Fires(0).Longitude, 4)
+        Dim f7 = mr.Fires(0)
+        Assert.Equal({60.0, 30.0}, {Math.Round(f7.Latitude, 4), Math.Round(f7.Longitude, 4)})
         Assert.Equal(5.0, mr.Fires(1).Latitude)
         Assert.Equal(2000.0, mr.GetExtentClass().Width, 6)
+        Assert.Equal(35.5, f7.Temperature)
+        Assert.Equal("7 01.07.2024 10:00", f7.NumberDate)
+        Assert.Contains("Источник информации: Сервис FIRMS", f7.FireDescription)
+        Assert.Contains("Температура: 36 'С", f7.FireDescription)
+        Assert.DoesNotContain("Спутник", f7.FireDescription)
     End Sub
 End Class

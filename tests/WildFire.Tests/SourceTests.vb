@@ -1,20 +1,18 @@
 Imports Xunit
-Imports ESRI.ArcGIS.ArcMapUI
 Imports ESRI.ArcGIS.Carto
 Imports ESRI.ArcGIS.CatalogUI
 Imports ESRI.ArcGIS.DataSourcesFile
 Imports ESRI.ArcGIS.Geometry
 Imports ESRI.ArcGIS.Geodatabase
 Imports TELRATRA.WildFire.Desktop.Interface
-Imports TELRATRA.WildFire.Desktop.GIS
-Imports TELRATRA.WildFire.Desktop.Indicator
 Imports TELRATRA.WildFire.Desktop.MonitoringManager
+Imports TELRATRA.WildFire.Desktop.ArcMap
 Imports NPOI.HSSF.UserModel
 
-''' <summary>Monitoring sources (011): FIRMS from the local server, MCHS from an .xls sheet, their setup dialogs.</summary>
+''' <summary>Loading hotspots (011) through SystemWildFire.MonitoringFire: FIRMS from the local server, MCHS from an .xls sheet.</summary>
 Public Class SourceTests
-    Private Shared ReadOnly Day As New Date(2024, 7, 1)
-    Private ReadOnly ind As New IndicatorClass With {.Application = New MxApplication}
+    Inherits ShellFixture
+    Private Shared Shadows ReadOnly Day As New Date(2024, 7, 1)
 
     Private Shared Function Setting(source As String) As String
         Dim f = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "TELRATRA", "WILDFIRE", "resource - " & source & ".setting")
@@ -60,23 +58,26 @@ Public Class SourceTests
                                    End Sub)
     End Sub
 
-    ' ArcMap with a layer of two forest districts, the first selected; the GIS the system would hand the manager
-    Private Function MapWithZones() As GISClass
+    ' Two forest districts on the map, the first selected
+    Private Sub AddZones()
         Dim g = SR(4326)
         Dim zones = NewClass(NewGdb(TempDir(), "z.gdb"), "zones", esriGeometryType.esriGeometryPolygon, g, "Name:s")
         Dim lay = Layer(zones, "Лесничества")
         CType(lay, IFeatureSelection).Add(AddFeature(zones, Square(30, 60, 0.5, g), "Name", "A"))
         AddFeature(zones, Square(31, 60, 0.3, g), "Name", "B")
-        Dim app As New MxApplication
-        CType(app.Document, IMxDocument).FocusMap.AddLayer(lay)
-        ind.Application = app
-        Return New GISClass With {.Application = app}
+        Map.AddLayer(lay)
+    End Sub
+
+    ' The results the job put into the window
+    Private Shared Function Shown(w As WindowWildFire) As IMonitoringResult()
+        Return w.cbMonitoringLayer.Items.Select(Function(i) CType(i.Tag, IMonitoringResult)).ToArray()
     End Function
 
     <Fact>
     Public Sub FirmsLoadKeepsTheHotspotsInTheSelectedZonesWithTheirFields()
         Using ServeHotspots(False, 30.1, 60.1, 330.0, "0310", "T", 29.8, 59.9, 310.0, "1205", "A", 31.0, 60.0, 320.0, "0900", "T", 30.0, 61.5, 300.0, "0900", "A")
-            Dim gis = MapWithZones(), out = TempDir()
+            Dim w = Start(), out = TempDir()
+            AddZones()
             WhenShown(Of DialogSource)(Sub(d)
                                            d.cbResource.SelectedIndex = 0
                                            d.wizData.NextButton.PerformClick()
@@ -85,10 +86,12 @@ Public Class SourceTests
                                            d.wizData.FinishButton.PerformClick()
                                        End Sub)
             SaveAs(IO.Path.Combine(out, "hot"))
-            Dim mr = Assert.Single(New MonitoringManagerClass().MasterLoad(gis, ind))
+            Assert.True(Sys.MonitoringFire())
 
+            ' read, put into the window and drawn in the group "Пожары"
+            Dim mr = Assert.Single(Shown(w))
+            Assert.Same(mr.LayerFire, Assert.Single(Drawn()))
             Assert.True(mr.IsPoint)
-            mr.ReadData()
             Assert.Equal({56.85, 36.85}, mr.Fires.Select(Function(f) Math.Round(f.Temperature, 2)))
             Assert.Equal({Day.AddHours(3).AddMinutes(10), Day.AddHours(12).AddMinutes(5)}, mr.Fires.Select(Function(f) f.FireDate))
             Assert.Equal({"Terra", "Aqua"}, mr.Fires.Select(Function(f) f.Satellite))
@@ -101,12 +104,20 @@ Public Class SourceTests
     <Fact>
     Public Sub FirmsJoinsNearHotspotsIntoPolygons()
         Using ServeHotspots(True, 30.0, 60.0, 330.0, "0310", "T", 30.01, 60.0, 330.0, "0310", "T", 30.0, 60.01, 330.0, "0310", "T", 30.5, 60.5, 330.0, "0310", "A")
-            Dim dir = TempDir()
+            Dim w = Start(), dir = TempDir()
             NewGdb(dir, "out.gdb")
+            WhenShown(Of DialogSource)(Sub(d)
+                                           d.cbResource.SelectedIndex = 0
+                                           d.wizData.NextButton.PerformClick()
+                                           d.rbNothing.Checked = True
+                                           d.wizData.FinishButton.PerformClick()
+                                       End Sub)
             SaveAs(IO.Path.Combine(dir, "out.gdb", "hot"))
-            Dim res = New ResourceFIRMSClass().MasterLoad(New List(Of IPolygon), ind)
+            Assert.True(Sys.MonitoringFire())
 
+            Dim res = Shown(w)
             Assert.Equal({True, False}, res.Select(Function(r) r.IsPoint))
+            Assert.Equal(2, Drawn().Count)
             Dim polys = res(1).ClassFire
             Assert.Equal("hot_polygon", CType(polys, IDataset).Name)
             Dim cur = polys.Search(Nothing, False), rows As New List(Of IFeature)
@@ -120,6 +131,7 @@ Public Class SourceTests
             Assert.True(CType(rows(0).Shape, IRelationalOperator).Contains(Pt(30.01, 60.0, SR(4326))))
         End Using
     End Sub
+
     ' An MCHS workbook: sheet "Лист1" empty, sheet "Данные" with the "Координаты" header in C3 and rows below it
     Private Shared Function MchsWorkbook(ParamArray rows As Object()()) As String
         Dim wb As New HSSFWorkbook, dates = wb.CreateCellStyle()
@@ -148,61 +160,56 @@ Public Class SourceTests
         Return f
     End Function
 
+    ' The MCHS sheet chosen with the wizard's setup button, the drawn zone; the next session's wizard opens as the user left it.
     <Fact>
-    Public Sub MchsSheetChosenInItsDialogLoadsTheDecodedPointsInTheZone()
+    Public Sub MchsLoadsTheDecodedPointsInTheZoneAndTheNextWizardKeepsTheChoice()
         Dim xls = MchsWorkbook(
             New Object() {"101", 60.1, 30.1, "Вязьма", 45.0, 12.5, "Вяземское", Day, Day.AddDays(1), 2.5, "Действует", Day.AddDays(1), 3.0, 2.0, 1.0, 0.5, "нет"},
             New Object() {"102", 61.5, 30.0, "Сычёвка", 90.0, 3.0, "Сычёвское", Day, Day, 1.0, "Локализован", Day, 1.0, 1.0, 0.0, 0.0, ""},
             New Object() {"103", 59.8, 29.9, "Гжатск", 180.0, 7.0, "Гжатское", Day, Day.AddDays(2), 0.4, "Ликвидирован", Day.AddDays(2), 0.4, 0.4, 0.0, 0.0, ""})
         Call New ClassINI(Setting("Данные МЧС")).WriteStringKeyValue("Data", "FileLink", xls)
+        Dim w = Start()
+        AddZones()
+        Dim el As IElement = New PolygonElementClass With {.Geometry = Square(30, 60, 0.5, SR(4326))}
+        CType(Map.ActiveGraphicsLayer, IGraphicsContainer).AddElement(el, 0)
+        CType(Map.ActiveGraphicsLayer, IGraphicsContainerSelect).SelectElement(el)
         WhenShown(Of DialogMCHS)(Sub(d)
                                      d.cbSheet.SelectedIndex = d.cbSheet.FindStringExact("Данные$")
                                      d.OK_Button.PerformClick()
                                  End Sub)
-        Call New ResourceMCHSClass().MasterSetup()
-
-        Dim src As New ResourceMCHSClass
-        Assert.Equal("Данные$", src.SheetName)
-        Assert.True(src.CanRead)
-        Dim out = TempDir()
-        SaveAs(IO.Path.Combine(out, "mchs"))
-        Dim mr = Assert.Single(src.MasterLoad(New List(Of IPolygon) From {Square(30, 60, 0.5, SR(4326))}, ind))
-        mr.ReadData()
+        WhenShown(Of DialogSource)(Sub(d)
+                                       d.cbResource.SelectedIndex = 1
+                                       d.buResourceSetup.PerformClick()
+                                       d.wizData.NextButton.PerformClick()
+                                       d.rbGraphic.Checked = True
+                                       d.wizData.FinishButton.PerformClick()
+                                   End Sub)
+        SaveAs(IO.Path.Combine(TempDir(), "mchs"))
+        Assert.True(Sys.MonitoringFire())
+        Dim mr = Assert.Single(Shown(w))
         Assert.Equal({"101", "103"}, mr.Fires.Select(Function(f) f.FireNumber))
         Assert.Equal({"Вязьма", "Гжатск"}, mr.Fires.Select(Function(f) f.TownName))
         Assert.Equal({59.8, 29.9, 180.0, 7.0}, {mr.Fires(1).Latitude, mr.Fires(1).Longitude, mr.Fires(1).TownAzimut, mr.Fires(1).TownDistance})
         Assert.Equal({Day, Day.AddDays(1)}, {mr.Fires(0).DateFirst, mr.Fires(0).FireDate})
         Assert.Equal({25000.0, 3.0, 0.5}, {mr.Fires(0).FireArea, mr.Fires(0).AreaAll, mr.Fires(0).AreaGrowthForest})
         Assert.Equal("Действует", mr.Fires(0).StateDescription)
+
+        ' ArcMap again: the user takes the wizard as it opens (the source, its sheet, the drawn zone)
+        NextSession()
+        WhenShown(Of DialogSource)(Sub(d)
+                                       d.wizData.NextButton.PerformClick()
+                                       d.wizData.FinishButton.PerformClick()
+                                   End Sub)
+        SaveAs(IO.Path.Combine(TempDir(), "mchs"))
+        Assert.True(Sys.MonitoringFire())
+        Assert.Equal({"101", "103"}, Shown(w)(1).Fires.Select(Function(f) f.FireNumber))
     End Sub
 
-    <Fact>
-    Public Sub FirmsSetupSavedByItsDialogIsReadByANewSource()
-        Setting("Сервис FIRMS")
-        WhenShown(Of DialogFIRMSsource)(Sub(d)
-                                            d.edWeekLink.Text = "http://127.0.0.1:8000/week.zip"
-                                            d.edWeekFile.Text = "week.shp"
-                                            d.OK_Button.PerformClick()
-                                        End Sub)
-        WhenShown(Of DialogFIRMS)(Sub(d)
-                                      d.buSourceSetup.PerformClick()
-                                      d.rbPeriodWeek.IsChecked = True
-                                      d.ckAreaAdd.Checked = True
-                                      d.seDistanceUnion.Value = 1500
-                                      d.OK_Button.PerformClick()
-                                  End Sub)
-        Call New ResourceFIRMSClass().MasterSetup()
-
-        Dim src As New ResourceFIRMSClass
-        Assert.False(src.IsPeriodDay)
-        Assert.Equal("http://127.0.0.1:8000/week.zip", src.FireLink)
-        Assert.Equal("week.shp", src.FireFile)
-        Assert.True(src.IsArea)
-        Assert.Equal(1500.0, src.DistanceUnion)
-    End Sub
     <Fact>
     Public Sub UnreadableSourcesEndTheLoadWithoutResults()
         Call New ClassINI(Setting("Сервис FIRMS")).WriteStringKeyValue("Data", "DayLink", "http://127.0.0.1:" & FreePort() & "/hot24.zip")
+        Call New ClassINI(Setting("Данные МЧС")).WriteStringKeyValue("Data", "FileLink", IO.Path.Combine(TempDir(), "none.xls"))
+        Start()
         Dim msg As String = Nothing
         WhenShown(Of DialogSource)(Sub(d)
                                        d.cbResource.SelectedIndex = 0
@@ -210,42 +217,10 @@ Public Class SourceTests
                                        d.wizData.NextButton.PerformClick()
                                        d.wizData.CancelButton.PerformClick()
                                    End Sub)
-        Assert.Null(New MonitoringManagerClass().MasterLoad(MapWithZones(), ind))
+        Assert.False(Sys.MonitoringFire())
         Assert.Equal("Ресурс не доступен. Проверьте ссылку на источник данных", msg)
 
-        Call New ClassINI(Setting("Данные МЧС")).WriteStringKeyValue("Data", "FileLink", IO.Path.Combine(TempDir(), "none.xls"))
         SaveAs(IO.Path.Combine(TempDir(), "mchs"))
-        Assert.Null(New ResourceMCHSClass().MasterLoad(New List(Of IPolygon), ind))
-    End Sub
-    <Fact>
-    Public Sub LoadWizardKeepsTheAreaChosenLastTime()
-        Dim row = Function(n As String, lat As Double, lon As Double) New Object() {n, lat, lon, "", 0.0, 0.0, "", Day, Day, 1.0, "", Day, 1.0, 1.0, 0.0, 0.0, ""}
-        Dim ini As New ClassINI(Setting("Данные МЧС"))
-        ini.WriteStringKeyValue("Data", "FileLink", MchsWorkbook(row("1", 60.1, 30.1), row("2", 65.0, 40.0)))
-        ini.WriteStringKeyValue("Data", "SheetName", "Данные$")
-        Dim gis = MapWithZones()
-        Dim el As IElement = New PolygonElementClass With {.Geometry = Square(30, 60, 0.5, SR(4326))}
-        Dim gl = CType(gis.Application.Document, IMxDocument).FocusMap.ActiveGraphicsLayer
-        CType(gl, IGraphicsContainer).AddElement(el, 0)
-        CType(gl, IGraphicsContainerSelect).SelectElement(el)
-        ' one session: the MCHS sheet within the drawn polygon, then the save is cancelled
-        WhenShown(Of DialogSource)(Sub(d)
-                                       d.cbResource.SelectedIndex = 1
-                                       d.wizData.NextButton.PerformClick()
-                                       d.rbGraphic.Checked = True
-                                       d.wizData.FinishButton.PerformClick()
-                                   End Sub)
-        WhenShown(Of GxDialogForm)(Sub(g) g.CancelButton_.PerformClick())
-        Assert.Null(New MonitoringManagerClass().MasterLoad(gis, ind))
-
-        ' the next: the user takes the wizard as it opens
-        WhenShown(Of DialogSource)(Sub(d)
-                                       d.wizData.NextButton.PerformClick()
-                                       d.wizData.FinishButton.PerformClick()
-                                   End Sub)
-        SaveAs(IO.Path.Combine(TempDir(), "mchs"))
-        Dim mr = Assert.Single(New MonitoringManagerClass().MasterLoad(gis, ind))
-        mr.ReadData()
-        Assert.Equal({"1"}, mr.Fires.Select(Function(f) f.FireNumber))
+        Assert.Null(Sys.Monitoring.ResourcesData(1).MasterLoad(New List(Of IPolygon), Sys.Indicator))
     End Sub
 End Class

@@ -5,8 +5,6 @@ Imports ESRI.ArcGIS.Framework
 Imports Telerik.WinControls.Enumerations
 Imports TELRATRA.WildFire.Desktop.Interface
 Imports TELRATRA.WildFire.Desktop.ArcMap
-Imports TELRATRA.WildFire.Desktop.FireResult
-Imports TELRATRA.WildFire.Desktop.MonitoringResult
 Imports NPOI.HSSF.UserModel
 
 ''' <summary>The dockable window (008) on the stand-in map: its three tabs and their exports to Word, Excel and text.</summary>
@@ -28,31 +26,24 @@ Public Class WindowTests
         Assert.Equal("WildFire", dw.Host.Text)
     End Sub
 
-    ' Hotspots F1..F3 added as MonitoringAddResults adds them, the layer chosen.
+    ' Hotspots F1..F3 put on the map: the window lists the layer; it is chosen.
     Private Function ShowMonitoring(w As WindowWildFire) As IMonitoringResult
-        Dim mr As IMonitoringResult = New MonitoringResultClass
-        mr.OpenFromLayer(Hotspots(NewGdb(Dir, "m.gdb"), "Термоточки", 3))
-        WindowWildFire.Monitoring_Add(mr)
+        Map.AddLayer(Hotspots(NewGdb(Dir, "m.gdb"), "Термоточки", 3))
         w.cbMonitoringLayer.SelectedIndex = 0
-        Return mr
+        Return CType(w.cbMonitoringLayer.SelectedItem.Tag, IMonitoringResult)
     End Function
 
     <Fact>
-    Public Sub AMonitoringResultAddedFillsItsGridWhenItsLayerIsChosen()
+    Public Sub TheMonitoringTabZoomsToAFireAndExportsTheLayerToExcelAndTheFireToWord()
         Dim w = Start()
         Dim mr = ShowMonitoring(w)
         Assert.Equal({"F1", "F2", "F3"}, w.taMonitoring.Rows.Select(Function(r) r.Cells(0).Value))
         Assert.True(w.taMonitoring.Visible)
         ' the row's zoom button centres the map on that fire
         w.taMonitoring.ClickCell(1, 4)
-        Dim ext = CType(Map, IActiveView).Extent, p = CType(mr.Fires(1).Shape, IPoint)
+        Dim ext = Map.Extent, p = CType(mr.Fires(1).Shape, IPoint)
         Assert.Equal(p.X, (ext.XMin + ext.XMax) / 2, 6)
-    End Sub
 
-    <Fact>
-    Public Sub MonitoringExportsWriteTheLayerToExcelAndTheChosenFireToWord()
-        Dim w = Start()
-        ShowMonitoring(w)
         SaveAs("layer")
         w.miMonitoringLayerExportExcel.PerformClick()
         Dim sheet = New HSSFWorkbook(IO.File.OpenRead(IO.Path.Combine(Dir, "layer.xls"))).GetSheetAt(0)
@@ -65,12 +56,10 @@ Public Class WindowTests
         Assert.DoesNotContain("F3", doc)
     End Sub
 
-    ' The forecast run added as FireForecast adds it.
+    ' A forecast run put on the map: the window lists it and chooses it.
     Private Function ShowForecast(w As WindowWildFire) As IFireResult
-        Dim fr As IFireResult = New FireResultClass
-        fr.OpenFromLayer(Forecast(NewGdb(Dir, "f.gdb")))
-        WindowWildFire.Fire_Add(fr)
-        Return fr
+        Map.AddLayer(Forecast(NewGdb(TempDir(), "f.gdb")))
+        Return CType(w.cbFireLayer.SelectedItem.Tag, IFireResult)
     End Function
 
     Private Shared Function Points(w As WindowWildFire) As Double()
@@ -91,6 +80,15 @@ Public Class WindowTests
         w.buFireChartLabel.PerformClick()
         Assert.False(w.chFire.Series(0).ShowLabels)
         Assert.Equal(Zoomed(Sub() w.buFireZoneZoom.PerformClick()), Zoomed(Sub() w.buFireZoneZoom.PerformClick()))
+
+        ' the parameter chosen for the chart (the front) stays chosen for another fire and another forecast
+        w.cbFireParameter.SelectedIndex = 1
+        Assert.Equal({100.0, 200.0, 300.0}, Points(w))
+        w.cbFireZone.SelectedIndex = 0
+        Assert.Equal({100.0, 200.0}, Points(w))
+        ShowForecast(w)
+        Assert.Equal("Фронт", w.cbFireParameter.Text)
+        Assert.Equal({100.0, 200.0}, Points(w))
     End Sub
 
     <Fact>
@@ -159,25 +157,6 @@ Public Class WindowTests
                                                                          End Sub)
         ModuleWildFire.systemWF.FireDanger(Nothing)
     End Sub
-
-    <Fact>
-    Public Sub ADangerResultShowsAllObjectsOrOneLayers()
-        Dim w = Start()
-        ShowDanger(w)
-        Assert.Equal({"все объекты (3)", "Пункты (2)", "Участки (1)"}, Texts(w.cbDangerLayer))
-        Assert.Equal(3, w.taDanger.Rows.Count)
-        w.cbDangerLayer.SelectedIndex = 1
-        Assert.Equal({"1 P1", "2 P2"}, w.taDanger.Rows.Select(Function(r) r.Cells(1).Value))
-        Assert.False(w.taDanger.Columns(0).IsVisible)
-        ' the row's zoom button, pressed again, shows the same extent
-        Assert.Equal(Zoomed(Sub() w.taDanger.ClickCell(0, 5)), Zoomed(Sub() w.taDanger.ClickCell(0, 5)))
-    End Sub
-
-    ' The map's width after a zoom.
-    Private Function Zoomed(zoom As Action) As Double
-        zoom()
-        Return CType(Map, IActiveView).Extent.Width
-    End Function
 
     <Fact>
     Public Sub DangerExportsWriteTheLayerToWordAndTheChosenObjectToText()

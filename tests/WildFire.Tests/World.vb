@@ -2,6 +2,8 @@ Imports ESRI.ArcGIS.Geometry
 Imports ESRI.ArcGIS.Geodatabase
 Imports ESRI.ArcGIS.DataSourcesGDB
 Imports ESRI.ArcGIS.Carto
+Imports ESRI.ArcGIS.ArcMapUI
+Imports TELRATRA.WildFire.Desktop.ArcMap
 
 ''' <summary>
 ''' Test data made through the ArcObjects stand-in: folders, file geodatabases, classes, features.
@@ -149,3 +151,88 @@ Public Module MonoForms
                                          End Sub)
     End Sub
 End Module
+
+''' <summary>
+''' Where the program joins each job: the stand-in application with SystemWildFire joined as Extension joins it (behind
+''' the licence: the extension taken as enabled, IsReady False), the dockable window, and layers the add-in knows.
+''' </summary>
+Public MustInherit Class ShellFixture
+    Implements IDisposable
+    Protected Shared ReadOnly Day As New Date(2024, 7, 1, 10, 0, 0)
+    Protected App As MxApplication
+    Private win As ESRI.ArcGIS.Framework.DockableWindow
+
+    Protected ReadOnly Property Map As ESRI.ArcGIS.Carto.Map
+        Get
+            Return CType(App.Document, IMxDocument).FocusMap
+        End Get
+    End Property
+
+    Friend Shared ReadOnly Property Sys As ModuleWildFire.SystemWildFire
+        Get
+            Return ModuleWildFire.systemWF
+        End Get
+    End Property
+
+    ' Sources and settings are read when the system is created: a test sets its own first.
+    Friend Function Start() As WindowWildFire
+        App = New MxApplication
+        ModuleWildFire.stateExtension = ESRI.ArcGIS.esriSystem.esriExtensionState.esriESEnabled
+        ModuleWildFire.systemWF = New ModuleWildFire.SystemWildFire() With {.Application = App}
+        win = App.GetDockableWindow(New ESRI.ArcGIS.esriSystem.UIDClass With {.Value = "{a219603d-b52c-4c2d-ad33-eb118ec773c7}"})
+        win.Show(True)
+        System.Windows.Forms.Application.DoEvents()
+        Return win.Def
+    End Function
+
+    ' ArcMap started again: a new system reads what the last one saved.
+    Protected Sub NextSession()
+        Sys.Application = Nothing
+        ModuleWildFire.systemWF = New ModuleWildFire.SystemWildFire() With {.Application = App}
+    End Sub
+
+    ' The layers drawn in the group "Пожары".
+    Protected Function Drawn() As List(Of ILayer)
+        Return Map.Items.OfType(Of GroupLayer)().Single(Function(g) g.Name = "Пожары").Items
+    End Function
+
+    ' The map's width after a zoom.
+    Protected Function Zoomed(zoom As Action) As Double
+        zoom()
+        Return Map.Extent.Width
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If win IsNot Nothing Then win.Host.Dispose()
+    End Sub
+
+    Protected Shared Function Texts(cb As Telerik.WinControls.UI.CommandBarDropDownList) As String()
+        Return cb.Items.Select(Function(i) i.Text).ToArray()
+    End Function
+
+    ' Hotspots as the monitoring stores them (the fields GIS.IsMonitoringLayer asks for).
+    Protected Shared Function Hotspots(ws As IFeatureWorkspace, name As String, n As Integer) As IFeatureLayer
+        Dim g = SR(4326)
+        Dim fc = NewClass(ws, name, esriGeometryType.esriGeometryPoint, g, "FireNumber:s", "Latitude:d", "Longitude:d", "FireDate:t", "Source:s")
+        For i = 1 To n
+            AddFeature(fc, Pt(30 + i / 10, 60, g), "FireNumber", "F" & i, "Latitude", 60.0, "Longitude", 30 + i / 10, "FireDate", Day.AddHours(i), "Source", "FIRMS")
+        Next
+        Return Layer(fc, name)
+    End Function
+
+    ' A forecast run as the models store it: fire 1 with zones at 1 and 2 h, fire 2 with zones at 1, 2 and 3 h;
+    ' the front (100 m an hour) a second parameter beside the area.
+    Protected Shared Function Forecast(ws As IFeatureWorkspace) As IFeatureLayer
+        Dim m = SR(3395)
+        Dim fires = NewClass(ws, "ClassFire", esriGeometryType.esriGeometryPoint, m, "FireID:i", "FireNumber:s", "FireDate:t", "FireArea:d", "Longitude:d", "Latitude:d", "Source:s")
+        Dim zones = NewClass(ws, "ClassZone", esriGeometryType.esriGeometryPolygon, m, "FireID:i", "ZoneIndex:i", "State:i", "DateZone:t", "TotalHours:d", "ZoneArea:d", "DistFront:d")
+        For id = 1 To 2
+            AddFeature(fires, Pt(id * 5000, 0, m), "FireID", id, "FireNumber", "A" & id, "FireDate", Day, "FireArea", 100.0, "Longitude", 0.0, "Latitude", 0.0)
+            For h = 1 To id + 1
+                AddFeature(zones, Square(id * 5000, 0, 100 * h, m), "FireID", id, "ZoneIndex", h, "State", 0, "DateZone", Day.AddHours(h), "TotalHours", CDbl(h), "ZoneArea", 40000.0 * h * h, "DistFront", 100.0 * h)
+            Next
+        Next
+        AddRow(NewTable(ws, "TableData", "DName:s", "DValue:s"), "DName", "Параметр", "DValue", "DistFront;Фронт;м")
+        Return Layer(zones, "Прогноз")
+    End Function
+End Class
