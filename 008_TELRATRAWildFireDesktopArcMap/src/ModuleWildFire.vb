@@ -306,13 +306,14 @@ Module ModuleWildFire
                     fr.LayerZone = fl
                     fr.OpenFromLayer(fl)
                     fr.Name = fl.Name
-                    frs.Add(fr)
+                    ' only a complete result (its fire class and data table found) can be read
+                    If fr.IsCorrect Then frs.Add(fr)
                 Next
             End If
             DefineFireResult = frs
         End Function
         ''' <summary>
-        ''' A layer that is both a monitoring and a forecast layer is added to both windows. These
+        ''' A layer that is both a monitoring and a forecast layer is added to both windows (a forecast layer only when its result is complete). These
         ''' results are opened from the layer and are not read with ReadData.
         ''' </summary>
         Private Sub OnActiveViewEventsItemAdded(ByVal Item As Object)
@@ -331,7 +332,7 @@ Module ModuleWildFire
                     forecastResult.LayerZone = fl
                     forecastResult.OpenFromLayer(fl)
                     forecastResult.Name = fl.Name
-                    WindowWildFire.Fire_Add(forecastResult)
+                    If forecastResult.IsCorrect Then WindowWildFire.Fire_Add(forecastResult)
                 End If
             End If
         End Sub

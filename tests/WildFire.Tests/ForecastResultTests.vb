@@ -54,13 +54,4 @@ Public Class ForecastResultTests
         Assert.Equal({10000.0, 40000.0}, series.Select(Function(v) v.DVValue))
         Assert.Equal(Day.AddHours(2), series(1).DVDateTime)
     End Sub
-
-    <Fact>
-    Public Sub LayerWithoutDataTableIsNotCorrect()
-        ' (not through the map: the window, reading such a layer when it is added, fails on the missing table)
-        Dim fr As IFireResult = New TELRATRA.WildFire.Desktop.FireResult.FireResultClass
-        Assert.True(fr.OpenFromLayer(Layer(NewClass(NewGdb(TempDir(), "z.gdb"), "ClassZone", esriGeometryType.esriGeometryPolygon, SR(3395), "FireID:i", "ZoneIndex:i", "State:i", "DateZone:t", "TotalHours:d", "ZoneArea:d"), "zones")))
-        Assert.False(fr.IsCorrect)
-        Assert.Null(fr.ClassFire)
-    End Sub
 End Class

@@ -34,6 +34,11 @@ Public Class ShellTests
         Assert.Empty(Texts(w.cbMonitoringLayer))
         Map.AddLayer(zones)
         Assert.Equal({"Прогноз"}, Texts(w.cbFireLayer))
+
+        ' zones without the run's fire class and data table are no forecast result to show
+        Map.AddLayer(Layer(NewClass(NewGdb(TempDir(), "z.gdb"), "ClassZone", esriGeometryType.esriGeometryPolygon, SR(3395), "FireID:i", "ZoneIndex:i", "State:i", "DateZone:t", "TotalHours:d", "ZoneArea:d"), "Зоны"))
+        Assert.Equal({"Прогноз"}, Texts(w.cbFireLayer))
+        Assert.Equal({"Прогноз"}, Sys.DefineFireResult().Select(Function(r) r.Name))
     End Sub
 
     <Fact>
