@@ -105,9 +105,14 @@ Public Module World
     ''' controls and presses its button. Call before the code that shows the dialog.
     ''' </summary>
     Public Sub WhenShown(Of T As Windows.Forms.Form)(act As Action(Of T))
+        WhenFormShown(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
+    End Sub
+
+    ''' <summary>Once a visible form that fits is open, act runs on it (a timer of the dialog's own message loop).</summary>
+    Public Sub WhenFormShown(fits As Func(Of Windows.Forms.Form, Boolean), act As Action(Of Windows.Forms.Form))
         Dim tm As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
-                                Dim f = Windows.Forms.Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                Dim f = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(x) x.Visible AndAlso fits(x))
                                 If f Is Nothing Then Return
                                 tm.Stop()
                                 tm.Dispose()
@@ -124,15 +129,7 @@ End Module
 ''' <summary>Mono's own modal forms (file dialog, message box), found by type name: like WhenShown.</summary>
 Public Module MonoForms
     Public Sub WhenShownNamed(typeName As String, act As Action(Of Windows.Forms.Form))
-        Dim tm As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = typeName)
-                                If f Is Nothing Then Return
-                                tm.Stop()
-                                tm.Dispose()
-                                act(f)
-                            End Sub
-        tm.Start()
+        WhenFormShown(Function(f) f.GetType().Name = typeName, act)
     End Sub
 
     ''' <summary>A file dialog: the user types the file name and presses Save/Open.</summary>
