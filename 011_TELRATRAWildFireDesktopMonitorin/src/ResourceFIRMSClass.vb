@@ -351,6 +351,7 @@ Public Class ResourceFIRMSClass
         If dlgSaveOut.DoModalSave(0) Then
             Dim outItem As IGxObject = dlgSaveOut.FinalLocation
             If TypeOf outItem Is GxShapefileDataset Then LayerClassType = 0
+            If TypeOf outItem Is GxFolder Then LayerClassType = 0
             If TypeOf outItem Is GxDatabase Then LayerClassType = 1
             catalogResult = outItem.FullName
             nameResult = dlgSaveOut.Name

@@ -237,6 +237,7 @@ Public Class ResourceMCHSClass
 
             'Определения типа выходного объекта
             If TypeOf objName Is GxShapefileDataset Then LayerClassType = 0
+            If TypeOf objName Is GxFolder Then LayerClassType = 0
             If TypeOf objName Is GxDatabase Then LayerClassType = 1
 
             catalogResult = objName.FullName

@@ -205,6 +205,40 @@ Public Class SourceTests
         Assert.Equal({"101", "103"}, Shown(w)(1).Fires.Select(Function(f) f.FireNumber))
     End Sub
 
+    ' Each source saved to a geodatabase, then to a folder: the folder's shapefile holds the second load's hotspots.
+    <Fact>
+    Public Sub ALoadSavedToAFolderAfterOneToAGeodatabaseKeepsItsHotspots()
+        Dim xls = MchsWorkbook(New Object() {"101", 60.1, 30.1, "Вязьма", 45.0, 12.5, "Вяземское", Day, Day, 2.5, "Действует", Day, 3.0, 2.0, 1.0, 0.5, ""})
+        Dim ini As New ClassINI(Setting("Данные МЧС"))
+        ini.WriteStringKeyValue("Data", "FileLink", xls)
+        ini.WriteStringKeyValue("Data", "SheetName", "Данные$")
+        Using ServeHotspots(False, 30.1, 60.1, 330.0, "0310", "T", 29.8, 59.9, 310.0, "1205", "A")
+            Dim w = Start(), dir = TempDir()
+            NewGdb(dir, "out.gdb")
+            For Each place In {IO.Path.Combine(dir, "out.gdb"), dir}
+                ' the FIRMS download unpacks into a folder named after the second
+                Threading.Thread.Sleep(1000 - Now.Millisecond)
+                For Each source In {0, 1}
+                    WhenShown(Of DialogSource)(Sub(d)
+                                                   d.cbResource.SelectedIndex = source
+                                                   d.wizData.NextButton.PerformClick()
+                                                   d.rbNothing.Checked = True
+                                                   d.wizData.FinishButton.PerformClick()
+                                               End Sub)
+                    SaveAs(IO.Path.Combine(place, "hot" & source))
+                    ' a load that finds nothing says so in a message box
+                    Dim msg As String = Nothing, tm = WhenMessage(Sub(t) msg = t)
+                    Assert.True(Sys.MonitoringFire())
+                    tm.Dispose()
+                    Assert.Null(msg)
+                Next
+            Next
+            Assert.Equal(4, Shown(w).Length)
+            Dim shp = CType(New ShapefileWorkspaceFactoryClass().OpenFromFile(dir, 0), IFeatureWorkspace)
+            Assert.Equal({2, 1}, {0, 1}.Select(Function(s) shp.OpenFeatureClass("hot" & s).FeatureCount(Nothing)))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub UnreadableSourcesEndTheLoadWithoutResults()
         Call New ClassINI(Setting("Сервис FIRMS")).WriteStringKeyValue("Data", "DayLink", "http://127.0.0.1:" & FreePort() & "/hot24.zip")

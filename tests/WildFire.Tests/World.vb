@@ -108,8 +108,8 @@ Public Module World
         WhenFormShown(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
     End Sub
 
-    ''' <summary>Once a visible form that fits is open, act runs on it (a timer of the dialog's own message loop).</summary>
-    Public Sub WhenFormShown(fits As Func(Of Windows.Forms.Form, Boolean), act As Action(Of Windows.Forms.Form))
+    ''' <summary>Once a visible form that fits is open, act runs on it (a timer of the dialog's own message loop; disposing it stops the wait).</summary>
+    Public Function WhenFormShown(fits As Func(Of Windows.Forms.Form, Boolean), act As Action(Of Windows.Forms.Form)) As Windows.Forms.Timer
         Dim tm As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 Dim f = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(x) x.Visible AndAlso fits(x))
@@ -119,7 +119,8 @@ Public Module World
                                 act(f)
                             End Sub
         tm.Start()
-    End Sub
+        Return tm
+    End Function
 
     Public Function Layer(fc As IFeatureClass, name As String) As IFeatureLayer
         Return New FeatureLayerClass With {.FeatureClass = fc, .Name = name}
@@ -128,9 +129,9 @@ End Module
 
 ''' <summary>Mono's own modal forms (file dialog, message box), found by type name: like WhenShown.</summary>
 Public Module MonoForms
-    Public Sub WhenShownNamed(typeName As String, act As Action(Of Windows.Forms.Form))
-        WhenFormShown(Function(f) f.GetType().Name = typeName, act)
-    End Sub
+    Public Function WhenShownNamed(typeName As String, act As Action(Of Windows.Forms.Form)) As Windows.Forms.Timer
+        Return WhenFormShown(Function(f) f.GetType().Name = typeName, act)
+    End Function
 
     ''' <summary>A file dialog: the user types the file name and presses Save/Open.</summary>
     Public Sub WhenFileDialogShown(fileName As String)
@@ -141,12 +142,12 @@ Public Module MonoForms
     End Sub
 
     ''' <summary>A message box: its text goes to act, then it is closed as OK would.</summary>
-    Public Sub WhenMessage(act As Action(Of String))
-        WhenShownNamed("MessageBoxForm", Sub(f)
+    Public Function WhenMessage(act As Action(Of String)) As Windows.Forms.Timer
+        Return WhenShownNamed("MessageBoxForm", Sub(f)
                                              act(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                                              f.Close()
                                          End Sub)
-    End Sub
+    End Function
 End Module
 
 ''' <summary>
