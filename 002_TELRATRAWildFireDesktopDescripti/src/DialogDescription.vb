@@ -43,7 +43,7 @@ Public Class DialogDescription
         ' This check comes first because launch errors below are swallowed; without it a missing
         ' file would give no feedback.
         If Not File.Exists(sPath) Then
-            MessageBox.Show("Не найден файл '" & nameDocument & "' в каталоге '" & CatalogSystem & subCatalog & "'")
+            MessageBox.Show("Не найден файл '" & nameDocument & "' в каталоге '" & CatalogSystem & "\" & subCatalog & "'")
             Return
         End If
         Try
