@@ -192,7 +192,7 @@ Public Class FireClass
                     dict.Add(New DictionaryClass("Дата посл. наблюдения", Format(DateLast, "dd-MMM-yyyy"), ""))
                 End If
                 If FireArea <> -9999 Then
-                    dict.Add(New DictionaryClass("Площадь регистрация", Format(FireArea, "N0"), "ГА"))
+                    dict.Add(New DictionaryClass("Площадь регистрация", Format(FireArea / 10000, "N0"), "ГА"))
                 End If
                 If StateDescription <> "" Then
                     dict.Add(New DictionaryClass("Состояние", StateDescription, ""))

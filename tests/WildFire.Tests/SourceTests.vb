@@ -192,6 +192,7 @@ Public Class SourceTests
         Assert.Equal({59.8, 29.9, 180.0, 7.0}, {mr.Fires(1).Latitude, mr.Fires(1).Longitude, mr.Fires(1).TownAzimut, mr.Fires(1).TownDistance})
         Assert.Equal({Day, Day.AddDays(1)}, {mr.Fires(0).DateFirst, mr.Fires(0).FireDate})
         Assert.Equal({25000.0, 3.0, 0.5}, {mr.Fires(0).FireArea, mr.Fires(0).AreaAll, mr.Fires(0).AreaGrowthForest})
+        Assert.Equal("3", mr.Fires(0).Dictionary.First(Function(d) d.Key = "Площадь регистрация").Value)
         Assert.Equal("Действует", mr.Fires(0).StateDescription)
 
         ' ArcMap again: the user takes the wizard as it opens (the source, its sheet, the drawn zone)
