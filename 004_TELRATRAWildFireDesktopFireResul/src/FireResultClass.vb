@@ -298,10 +298,10 @@ Public Class FireResultClass
                 ' never split or end a zone.
                 If fire Is Nothing Then GoTo NEXT_Feature
                 Dim index As Integer = esriFeature.Value(esriFeature.Fields.FindField("ZoneIndex"))
-                ' A feature with the same ZoneIndex as the last zone opened is stored as a
-                ' state of that zone, not as a new zone, so this depends on the cursor
-                ' returning each zone's rows together, with the zone row first.
-                If index <> indexIN Then
+                ' A feature with the same FireID and ZoneIndex as the last zone opened is
+                ' stored as a state of that zone, not as a new zone, so this depends on the
+                ' cursor returning each zone's rows together, with the zone row first.
+                If index <> indexIN OrElse (zone1 IsNot Nothing AndAlso zone1.FireID <> fireID) Then
                     '   это новая зона
                     zone1 = New FireZoneClass
                     zone1.Shape = esriFeature.Shape
