@@ -63,7 +63,7 @@ Public NotInheritable Class CommandFireForecast
         MyBase.m_caption = My.Resources.GlobalStrings.CommandFireForecastCaption
         MyBase.m_message = My.Resources.GlobalStrings.CommandFireForecastMessage
         MyBase.m_toolTip = My.Resources.GlobalStrings.CommandFireForecastTooltip
-        MyBase.m_name = "WildFire.ArcMap.CommandForecastFlood" 'uniquely identify the command
+        MyBase.m_name = "WildFire.ArcMap.CommandFireForecast" 'uniquely identify the command
         Try
             'get the bitmap for the command
             Dim bitmapResourceName As String = "CommandFireForecast.png"
