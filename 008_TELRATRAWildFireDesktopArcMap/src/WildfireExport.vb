@@ -173,12 +173,12 @@ Module WildfireExport
         Dim TxtFile As New System.IO.StreamWriter(ExportFileName, False)
 
 
-        ' Fires must not be empty. This read is outside the Try, so a failure here reaches the
-        ' caller after the file is created.
-        Dim tmpFire As IFire = mr.Fires(0)
         Dim strLayer As String
 
         Try
+            ' Fires must not be empty. This read is inside the Try, so the file is still closed
+            ' if it fails.
+            Dim tmpFire As IFire = mr.Fires(0)
 
 
             strLayer = ""
@@ -553,11 +553,11 @@ Module WildfireExport
     Public Sub ForecastLayerExportText(ByVal fr As IFireResult, ByVal ExportFileName As String)
         Dim TxtFile As New System.IO.StreamWriter(ExportFileName, False)
 
-        ' Fires must not be empty. This read happens before the Try.
-        Dim tmpFire As IFire = fr.Fires(0)
         Dim strLayer As String
 
         Try
+            ' Fires must not be empty. This read happens inside the Try.
+            Dim tmpFire As IFire = fr.Fires(0)
 
             TxtFile.WriteLine("--------------------------")
             TxtFile.WriteLine("Пожары")
@@ -585,9 +585,9 @@ Module WildfireExport
             TxtFile.WriteLine("Зоны")
             TxtFile.WriteLine("------")
 
-            ' After the loop above, tmpFire holds the last fire. The zone header is therefore
-            ' taken from that fire's first zone, with bare keys, while the fire header uses
-            ' KeyUnit.
+            ' The zone header is taken from the first fire's first zone, with bare keys, while
+            ' the fire header uses KeyUnit.
+            tmpFire = fr.Fires(0)
             strLayer = "№ пожара" & vbTab
             For Each tzones As ITrioDictionary In tmpFire.Zones(0).Parameters
                 strLayer = strLayer & tzones.Key & vbTab
@@ -1074,11 +1074,11 @@ Module WildfireExport
     Public Sub DangerLayerExportText(ByVal dr As IDangerResult, ByVal ExportFileName As String)
         Dim TxtFile As New System.IO.StreamWriter(ExportFileName, False)
 
-        ' Objects must not be empty. This read is outside the Try.
-        Dim tmpFire As IFireObject = dr.Objects(0)
         Dim strLayer As String
 
         Try
+            ' Objects must not be empty. This read is inside the Try.
+            Dim tmpFire As IFireObject = dr.Objects(0)
 
             strLayer = ""
             For Each tDic As ITrioDictionary In tmpFire.Parameters
