@@ -203,10 +203,10 @@ Partial Public Class WindowWildFire
     ''' </summary>
     Private Sub Module_Verify()
         If systemWF Is Nothing Then
-            viewFire.Visible = False
+            viewWildfire.Visible = False
             barTask.Visible = False
         Else
-            viewFire.Visible = True
+            viewWildfire.Visible = True
             barTask.Visible = True
         End If
 
