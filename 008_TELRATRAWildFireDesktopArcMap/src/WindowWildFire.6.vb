@@ -88,6 +88,7 @@ Partial Public Class WindowWildFire
     Private Sub buDangerLayerSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buDangerLayerSelect.Click
 
         Dim S As IEnumerable(Of IFireObject) = taDanger.DataSource
+        If S Is Nothing Then Exit Sub
         Dim fl As IFeatureLayer
 
         ' Features are added to each layer's existing selection, so anything already selected
