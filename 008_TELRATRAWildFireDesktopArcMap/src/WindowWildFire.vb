@@ -39,6 +39,8 @@ Public Class WindowWildFire
     Dim m_current_fire_id As Integer
     'Пожар, для вывода результатов
     Dim m_calculated_fire_id As Integer
+    'Пожар, для которого выполняется экспорт
+    Dim m_export_fire_id As Integer
 
     Public computation_result As fire_result_collection
 
@@ -99,19 +101,19 @@ Public Class WindowWildFire
     End Function
 
 #Region "Экспорт данных"
-    Private Sub ExportToTxt()
+    Private Sub ExportToTxt(ByVal p_grid As Telerik.WinControls.UI.RadGridView)
         Dim t_text As String = ""
         Dim t_row_line As String
         ' Output is tab-separated with CRLF after each row. Cells 0 to Count-2 are followed by a
         ' tab, and the last cell ends the line. Example: 5 columns give 4 tabs per row. Command
-        ' cells come out as empty text. This always reads taFire, whichever menu item called it.
-        For i As Integer = 0 To Me.taFire.Rows.Count - 1
+        ' cells come out as empty text.
+        For i As Integer = 0 To p_grid.Rows.Count - 1
             t_row_line = ""
             ' The last column is written after the loop so the row does not end in a tab.
-            For c As Integer = 0 To Me.taFire.Columns.Count - 2
-                t_row_line = t_row_line & Convert.ToString(Me.taFire.Rows(i).Cells(c).Value) & ControlChars.Tab
+            For c As Integer = 0 To p_grid.Columns.Count - 2
+                t_row_line = t_row_line & Convert.ToString(p_grid.Rows(i).Cells(c).Value) & ControlChars.Tab
             Next
-            t_row_line = t_row_line & Convert.ToString(Me.taFire.Rows(i).Cells(Me.taFire.Columns.Count - 1).Value)
+            t_row_line = t_row_line & Convert.ToString(p_grid.Rows(i).Cells(p_grid.Columns.Count - 1).Value)
             t_text = t_text & t_row_line & ControlChars.CrLf
         Next
         Utility.ClipboardMonitor.SetText(t_text)
@@ -127,6 +129,7 @@ Public Class WindowWildFire
             ' handler clears the mark.
             If Not t_result Is Nothing AndAlso CType(t_result, cls_computation_result).computation_state.state = SharedComputationValue.state_result AndAlso Not cls_computation_result.IsExportThread(m_calculated_fire_id) Then
                 cls_computation_result.SetExportThread(m_calculated_fire_id)
+                m_export_fire_id = m_calculated_fire_id
                 m_export_word_thread.RunWorkerAsync(t_result)
             End If
         End If
@@ -317,7 +320,7 @@ Public Class WindowWildFire
     Private Sub m_export_word_thread_completed(ByVal sender As System.Object, ByVal e As ComponentModel.RunWorkerCompletedEventArgs) Handles m_export_word_thread.RunWorkerCompleted
         ' Runs after every export, whether it succeeded or failed, so the same fire can be
         ' exported again.
-        cls_computation_result.RemoveExportThread(m_calculated_fire_id)
+        cls_computation_result.RemoveExportThread(m_export_fire_id)
 
         If e.Error Is Nothing Then
 
@@ -335,9 +338,9 @@ Public Class WindowWildFire
 #Region "Обработка событий по кнопкам меню"
 
     Private Sub buMonitoringLayerZoom_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buMonitoringLayerZoom.Click
-        ' Needs at least one monitoring id. With an empty list, m_monitoring_ids(0) throws
-        ' ArgumentOutOfRangeException. The same holds for the other monitoring handlers that read
-        ' index 0.
+        ' Does nothing without a monitoring id. The same holds for the other monitoring handlers
+        ' that read index 0.
+        If Me.m_monitoring_ids.Count = 0 Then Return
         Dim t_result As IBllResult = monitoring.Item(Me.m_monitoring_ids(0))
 
         If Not t_result Is Nothing Then
@@ -452,6 +455,7 @@ Public Class WindowWildFire
 #Region "Мониторинг"
 
     Private Sub miMonitoringExportWord_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miMonitoringExportWord.Click
+        If Me.m_monitoring_ids.Count = 0 Then Return
         Dim t_result As IBllResult = monitoring.Item(Me.m_monitoring_ids(0))
         ExportToWord(t_result)
     End Sub
@@ -465,10 +469,11 @@ Public Class WindowWildFire
     End Sub
 
     Private Sub miMonitoringCopyBuffer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miMonitoringCopyBuffer.Click
-        ExportToTxt()
+        ExportToTxt(Me.taMonitoring)
     End Sub
 
     Private Sub miMonitoringFlash_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miMonitoringFlash.Click
+        If Me.m_monitoring_ids.Count = 0 Then Return
         Dim t_result As IBllResult = monitoring.Item(Me.m_monitoring_ids(0))
 
         If Not t_result Is Nothing Then
@@ -482,6 +487,7 @@ Public Class WindowWildFire
     End Sub
 
     Private Sub miMonitoringPan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miMonitoringPan.Click
+        If Me.m_monitoring_ids.Count = 0 Then Return
         Dim t_result As IBllResult = monitoring.Item(Me.m_monitoring_ids(0))
         If Not t_result Is Nothing Then
             Dim m_state As ESRI.ArcGIS.esriSystem.IStepProgressor = My.ArcMap.Application.StatusBar.ProgressBar
@@ -538,7 +544,7 @@ Public Class WindowWildFire
     End Sub
 
     Private Sub miFireCopyBuffer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miFireCopyBuffer.Click
-        ExportToTxt()
+        ExportToTxt(Me.taFire)
     End Sub
 
 #End Region
