@@ -172,14 +172,14 @@ Partial Public Class DialogCalculator
 
   Private Sub PrepareFire(ByVal GIS As IGIS, ByVal mr As IMonitoringResult)
     сbFireLayer.Items.Clear()
-    If FeatureLayers.Count = 0 Then
-      Exit Sub
-    End If
-
     geomGraphicFire = GIS.DefineGraphic(True, True, True)
     If Not (geomGraphicFire Is Nothing) Then
       ' The area editor is disabled for a polygon, because its area comes from the shape itself.
       seFireGraphicArea.Enabled = Not TypeOf (geomGraphicFire) Is IPolygon
+    End If
+
+    If FeatureLayers.Count = 0 Then
+      Exit Sub
     End If
 
     Dim ind = -1
