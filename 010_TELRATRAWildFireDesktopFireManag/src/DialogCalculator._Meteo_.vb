@@ -244,6 +244,7 @@ Partial Public Class DialogCalculator
         ' (6.5,6.5) before being rotated about (26,26).
         mx.Scale(0.25, 0.25)
         e.Graphics.Transform = mx
+        mx.Dispose()
         e.Graphics.DrawImage(PictureBox1.Image, center)
     End Sub
 
@@ -337,7 +338,7 @@ Partial Public Class DialogCalculator
         ' The date checkbox and combo are both disabled when the layer has no date fields.
         ' MeteoLayerFieldDate then depends only on the combo's SelectedIndex.
         ckMeteoLayerDatetime.Enabled = MeteoDateFields.Count > 0
-        cbMeteoLayerDateTime.Enabled = MeteoDateFields.Count > 0
+        cbMeteoLayerDateTime.Enabled = ckMeteoLayerDatetime.Checked And ckMeteoLayerDatetime.Enabled
         ' Clearing runs even when the new layer has no date fields, so date fields from the
         ' previously selected layer never remain selectable.
         cbMeteoLayerDateTime.Items.Clear()
