@@ -35,6 +35,7 @@ Public Class DialogMeteo
         myMatrix.RotateAt(FullTurnAngle + 45, pointPivot)
         myMatrix.Scale(0.25F, 0.25F)
         e.Graphics.Transform = myMatrix
+        myMatrix.Dispose()
         ' PictureBox1 stays hidden and only supplies the arrow image.
         e.Graphics.DrawImage(PictureBox1.Image, pointPivot)
     End Sub
