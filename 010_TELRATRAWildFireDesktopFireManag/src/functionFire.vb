@@ -178,7 +178,7 @@ Module functionFire
         '
         fieldsEdit = New Fields
         fieldsEdit.AddField(Field_AddOID)
-        fieldsEdit.AddField(Field_New("LDatetime", "Дата/время", esriFieldType.esriFieldTypeDate, 50, ""))
+        fieldsEdit.AddField(Field_New("LDatetime", "Дата/время", esriFieldType.esriFieldTypeDate, 50, Nothing))
         fieldsEdit.AddField(Field_New("LType", "Тип сообщения", esriFieldType.esriFieldTypeString, 20, ""))
         fieldsEdit.AddField(Field_New("LMessage", "Сообщение", esriFieldType.esriFieldTypeString, 250, ""))
         '
