@@ -69,6 +69,7 @@ Public Class DialogMCHS
 
         Finally
 
+            If featureWorkspace IsNot Nothing Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(featureWorkspace)
             featureWorkspace = Nothing
 
         End Try
