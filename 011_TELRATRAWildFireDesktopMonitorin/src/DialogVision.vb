@@ -60,10 +60,12 @@ Public Class DialogVision
         Dim dtMaximum As Double
         Dim dtMinimum As Double
 
-        Dim StatisticsResultsPoint As IStatisticsResults = GetStatisticData(fcPoint)
-        Dim StatisticsResultsPolygon As IStatisticsResults = GetStatisticData(fcPolygon)
+        Dim StatisticsResultsPoint As IStatisticsResults = If(ckPoint.Enabled Or Not ckPolygon.Enabled, GetStatisticData(fcPoint), Nothing)
+        Dim StatisticsResultsPolygon As IStatisticsResults = If(ckPolygon.Enabled Or Not ckPoint.Enabled, GetStatisticData(fcPolygon), Nothing)
+        If StatisticsResultsPoint Is Nothing Then StatisticsResultsPoint = StatisticsResultsPolygon
+        If StatisticsResultsPolygon Is Nothing Then StatisticsResultsPolygon = StatisticsResultsPoint
 
-        ' The valid range spans both layers: the earlier minimum and the later maximum of the two.
+        ' The valid range spans the layers with features: the earlier minimum and the later maximum.
         dtMinimum = If(StatisticsResultsPoint.Minimum < StatisticsResultsPolygon.Minimum, StatisticsResultsPoint.Minimum, StatisticsResultsPolygon.Minimum)
         dtMaximum = If(StatisticsResultsPoint.Maximum > StatisticsResultsPolygon.Maximum, StatisticsResultsPoint.Maximum, StatisticsResultsPolygon.Maximum)
 
@@ -99,6 +101,8 @@ Public Class DialogVision
         datStats.Cursor = cursor
 
         Dim results As IStatisticsResults = datStats.Statistics
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(datStats)
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(cursor)
         Return results
     End Function
 
@@ -240,7 +244,7 @@ Public Class DialogVision
     ''' 2014.10.01 does not.
     ''' </summary>
     Private Sub VerifyOK()
-        Dim bFeature = ckPoint.Checked Or ckPolygon.Checked
+        Dim bFeature = IsPoint Or IsPolygon
         Dim bDate = Not (DateMinimum > dtpEnd.Value Or DateMaximum < dtpBegin.Value)
 
         OK_Button.Enabled = bFeature And bDate

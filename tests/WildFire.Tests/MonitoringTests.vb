@@ -83,7 +83,9 @@ Public Class MonitoringTests
         WhenShown(Of DialogVision)(Sub(v) v.Cancel_Button.PerformClick())
         Assert.False(Sys.MonitoringVision())
 
+        Dim period As String = Nothing
         WhenShown(Of DialogVision)(Sub(v)
+                                       period = v.laPeriod.Text
                                        v.ckPoint.Checked = True
                                        v.dtpBegin.Value = Day.AddDays(1)
                                        v.dtpEnd.Value = Day.AddDays(2)
@@ -94,6 +96,8 @@ Public Class MonitoringTests
                                        g.OkButton.PerformClick()
                                    End Sub)
         Assert.True(Sys.MonitoringVision())
+        ' the range of the dated fires: the empty polygon class adds none
+        Assert.Equal(Format(Day, "yyyy.MM.dd") & " - " & Format(Day.AddDays(3), "yyyy.MM.dd"), period)
 
         Dim mr = CType(w.cbMonitoringLayer.SelectedItem.Tag, IMonitoringResult)
         Assert.Same(mr.LayerFire, Assert.Single(Drawn()))
