@@ -385,6 +385,7 @@ Public Class ResourceMCHSClass
             ' False.
             bResult = True
         Catch ex As Exception
+            If appExcel IsNot Nothing Then appExcel.Quit()
             appExcel = Nothing
         End Try
 
