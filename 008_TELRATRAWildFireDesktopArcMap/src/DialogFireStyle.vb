@@ -41,12 +41,14 @@ Public Class DialogFireStyle
     End Sub
 
     ''' <summary>
-    ''' Closing is cancelled and the form only hidden, so this instance keeps its choices and can be
-    ''' shown again. The Close() calls in OK and Cancel also end up here.
+    ''' A user's close is cancelled and the form only hidden, so this instance keeps its choices and
+    ''' can be shown again. The Close() calls in OK and Cancel also end up here.
     ''' </summary>
     Private Sub DialogMonitoringStyle_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        e.Cancel = True
-        Me.Hide()
+        If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
     End Sub
 
 End Class

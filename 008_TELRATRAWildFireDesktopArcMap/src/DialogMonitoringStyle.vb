@@ -35,11 +35,13 @@ Public Class DialogMonitoringStyle
     End Sub
 
     ''' <summary>
-    ''' Closing is always cancelled and the form only hidden, so one instance is reused and Prepare
+    ''' A user's close is cancelled and the form only hidden, so one instance is reused and Prepare
     ''' must run before each showing.
     ''' </summary>
     Private Sub DialogMonitoringStyle_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        e.Cancel = True
-        Me.Hide()
+        If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
     End Sub
 End Class
