@@ -44,7 +44,7 @@ Public Class DialogFireStyle
     ''' A user's close is cancelled and the form only hidden, so this instance keeps its choices and
     ''' can be shown again. The Close() calls in OK and Cancel also end up here.
     ''' </summary>
-    Private Sub DialogMonitoringStyle_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub DialogFireStyle_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
             e.Cancel = True
             Me.Hide()
