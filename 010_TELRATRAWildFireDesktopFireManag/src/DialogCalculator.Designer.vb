@@ -33,7 +33,7 @@ Partial Class DialogCalculator
         Me.cbFireLayerArea = New Telerik.WinControls.UI.RadDropDownList()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.laRiverGraphicName = New System.Windows.Forms.Label()
-        Me.сbFireLayer = New Telerik.WinControls.UI.RadDropDownList()
+        Me.cbFireLayer = New Telerik.WinControls.UI.RadDropDownList()
         Me.gbFireGraphic = New Telerik.WinControls.UI.RadGroupBox()
         Me.dtpFireGraphicDate = New Telerik.WinControls.UI.RadDateTimePicker()
         Me.Label4 = New System.Windows.Forms.Label()
@@ -158,7 +158,7 @@ Partial Class DialogCalculator
         CType(Me.seFireLayerArea, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ckFireSelect, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.cbFireLayerArea, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.сbFireLayer, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cbFireLayer, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.gbFireGraphic, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.gbFireGraphic.SuspendLayout()
         CType(Me.dtpFireGraphicDate, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -325,7 +325,7 @@ Partial Class DialogCalculator
         Me.gbFireLayer.Controls.Add(Me.cbFireLayerArea)
         Me.gbFireLayer.Controls.Add(Me.Label1)
         Me.gbFireLayer.Controls.Add(Me.laRiverGraphicName)
-        Me.gbFireLayer.Controls.Add(Me.сbFireLayer)
+        Me.gbFireLayer.Controls.Add(Me.cbFireLayer)
         Me.gbFireLayer.GroupBoxStyle = Telerik.WinControls.UI.RadGroupBoxStyle.Office
         Me.gbFireLayer.HeaderText = "Данные о пожарах"
         Me.gbFireLayer.Location = New System.Drawing.Point(10, 45)
@@ -422,15 +422,15 @@ Partial Class DialogCalculator
         Me.laRiverGraphicName.TabIndex = 68
         Me.laRiverGraphicName.Text = "Слой"
         '
-        'сbFireLayer
+        'cbFireLayer
         '
-        Me.сbFireLayer.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
-        Me.сbFireLayer.Location = New System.Drawing.Point(52, 26)
-        Me.сbFireLayer.Name = "сbFireLayer"
-        Me.сbFireLayer.Size = New System.Drawing.Size(255, 20)
-        Me.сbFireLayer.TabIndex = 67
-        Me.сbFireLayer.Text = "RadDropDownList8"
-        Me.сbFireLayer.ThemeName = "Office2010Silver"
+        Me.cbFireLayer.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        Me.cbFireLayer.Location = New System.Drawing.Point(52, 26)
+        Me.cbFireLayer.Name = "cbFireLayer"
+        Me.cbFireLayer.Size = New System.Drawing.Size(255, 20)
+        Me.cbFireLayer.TabIndex = 67
+        Me.cbFireLayer.Text = "RadDropDownList8"
+        Me.cbFireLayer.ThemeName = "Office2010Silver"
         '
         'gbFireGraphic
         '
@@ -1667,7 +1667,7 @@ Partial Class DialogCalculator
         CType(Me.seFireLayerArea, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.ckFireSelect, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.cbFireLayerArea, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.сbFireLayer, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cbFireLayer, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.gbFireGraphic, System.ComponentModel.ISupportInitialize).EndInit()
         Me.gbFireGraphic.ResumeLayout(False)
         Me.gbFireGraphic.PerformLayout()

@@ -19,7 +19,7 @@ Partial Class DialogCalculator
     Friend WithEvents cbFireLayerArea As Telerik.WinControls.UI.RadDropDownList
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents laRiverGraphicName As System.Windows.Forms.Label
-    Friend WithEvents сbFireLayer As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents cbFireLayer As Telerik.WinControls.UI.RadDropDownList
     Friend WithEvents ckFireSelect As Telerik.WinControls.UI.RadCheckBox
     Friend WithEvents rbFireLayer As System.Windows.Forms.RadioButton
     Friend WithEvents rbFireGraphic As System.Windows.Forms.RadioButton

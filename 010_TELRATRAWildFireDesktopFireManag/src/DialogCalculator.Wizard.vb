@@ -171,7 +171,7 @@ Partial Public Class DialogCalculator
   End Function
 
   Private Sub PrepareFire(ByVal GIS As IGIS, ByVal mr As IMonitoringResult)
-    сbFireLayer.Items.Clear()
+    cbFireLayer.Items.Clear()
     geomGraphicFire = GIS.DefineGraphic(True, True, True)
     If Not (geomGraphicFire Is Nothing) Then
       ' The area editor is disabled for a polygon, because its area comes from the shape itself.
@@ -197,16 +197,16 @@ Partial Public Class DialogCalculator
       If fLay.FeatureClass.ShapeType = esriGeometryType.esriGeometryPolygon Then
         dli.Image = imLayer.Images(2)
       End If
-      сbFireLayer.Items.Add(dli)
+      cbFireLayer.Items.Add(dli)
       ' With a monitoring result, its fire layer is selected and layer mode is forced. Otherwise
       ' the layer last used by name is restored. With no match, the first layer is chosen.
       If mr Is Nothing Then
         If fLay.Name = lastFire Then
-          ind = сbFireLayer.Items.Count - 1
+          ind = cbFireLayer.Items.Count - 1
         End If
       Else
         If fLay.Equals(mr.LayerFire) Then
-          ind = сbFireLayer.Items.Count - 1
+          ind = cbFireLayer.Items.Count - 1
         End If
       End If
     Next
@@ -214,9 +214,9 @@ Partial Public Class DialogCalculator
       rbFireLayer.Checked = True
     End If
     If ind <> - 1 Then
-      сbFireLayer.SelectedIndex = ind
+      cbFireLayer.SelectedIndex = ind
     Else
-      сbFireLayer.SelectedIndex = 0
+      cbFireLayer.SelectedIndex = 0
     End If
   End Sub
 
@@ -444,12 +444,12 @@ Partial Public Class DialogCalculator
   End Property
   Public ReadOnly Property SelectedFireLayer As IFeatureLayer
     Get
-      If сbFireLayer.SelectedIndex = -1 Then
+      If cbFireLayer.SelectedIndex = -1 Then
         Return Nothing
       End If
       ' The combo items are built from FeatureLayers in the same order, so the index maps
       ' directly.
-      Return FeatureLayers(сbFireLayer.SelectedIndex)
+      Return FeatureLayers(cbFireLayer.SelectedIndex)
     End Get
   End Property
 
@@ -471,7 +471,7 @@ Partial Public Class DialogCalculator
         End If
         ' The combo items before the trailing "постоянно для всех" item line up one-to-one with
         ' FireAreaFields, because both are built from the same list in
-        ' сbFireLayer_SelectedIndexChanged.
+        ' cbFireLayer_SelectedIndexChanged.
         Return FireAreaFields(cbFireLayerArea.SelectedIndex)
       End Get
 
@@ -558,7 +558,7 @@ Partial Public Class DialogCalculator
     gbFireLayer.Visible = Not rbFireGraphic.Checked
   End Sub
 
-  Private Sub сbFireLayer_SelectedIndexChanged(ByVal sender As Object, ByVal e As Telerik.WinControls.UI.Data.PositionChangedEventArgs) Handles сbFireLayer.SelectedIndexChanged
+  Private Sub cbFireLayer_SelectedIndexChanged(ByVal sender As Object, ByVal e As Telerik.WinControls.UI.Data.PositionChangedEventArgs) Handles cbFireLayer.SelectedIndexChanged
     If (SelectedFireLayer Is Nothing) Then
       Exit Sub
     End If

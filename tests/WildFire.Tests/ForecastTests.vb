@@ -35,7 +35,7 @@ Public MustInherit Class ForecastFixture
                                            End If
                                            d.wizData.NextButton.PerformClick()
                                            d.rbFireLayer.Checked = True
-                                           d.сbFireLayer.SelectedIndex = d.FeatureLayers.FindIndex(Function(l) l.Name = "Очаги")
+                                           d.cbFireLayer.SelectedIndex = d.FeatureLayers.FindIndex(Function(l) l.Name = "Очаги")
                                            d.cbFireLayerArea.SelectedIndex = d.cbFireLayerArea.Items.Count - 1
                                            d.seFireLayerArea.Value = 40000
                                            d.cbFireLayerDate.SelectedIndex = 0
