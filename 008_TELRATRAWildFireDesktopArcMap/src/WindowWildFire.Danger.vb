@@ -109,15 +109,15 @@ Partial Public Class WindowWildFire
     End Sub
 
     Private Sub miDangerLayerExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerLayerExportWord.Click
-        DangerLayerExport(1)
+        DangerLayerExport(EExport.eWord)
     End Sub
 
     Private Sub miDangerLayerExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerLayerExportExcel.Click
-        DangerLayerExport(2)
+        DangerLayerExport(EExport.eExcel)
     End Sub
 
     Private Sub miDangerLayerExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerLayerExportText.Click
-        DangerLayerExport(3)
+        DangerLayerExport(EExport.eText)
     End Sub
 
     Private Sub taDanger_CellFormatting(ByVal sender As Object, ByVal e As Telerik.WinControls.UI.CellFormattingEventArgs) Handles taDanger.CellFormatting
@@ -195,15 +195,15 @@ Partial Public Class WindowWildFire
     End Sub
 
     Private Sub miDangerExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerExportWord.Click
-        DangerObjectExport(1)
+        DangerObjectExport(EExport.eWord)
     End Sub
 
     Private Sub miDangerExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerExportExcel.Click
-        DangerObjectExport(2)
+        DangerObjectExport(EExport.eExcel)
     End Sub
 
     Private Sub miDangerExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerExportText.Click
-        DangerObjectExport(3)
+        DangerObjectExport(EExport.eText)
     End Sub
 
     Private Sub miDangerCopyBuffer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDangerCopyBuffer.Click

@@ -57,13 +57,13 @@ Partial Public Class WindowWildFire
 
     End Sub
     Private Sub miMonitoringExportWord_Click(sender As System.Object, e As System.EventArgs) Handles miMonitoringExportWord.Click
-        MonitoringFireExport(1)
+        MonitoringFireExport(EExport.eWord)
     End Sub
     Private Sub miMonitoringExportExcel_Click(sender As System.Object, e As System.EventArgs) Handles miMonitoringExportExcel.Click
-        MonitoringFireExport(2)
+        MonitoringFireExport(EExport.eExcel)
     End Sub
     Private Sub miMonitoringExportText_Click(sender As System.Object, e As System.EventArgs) Handles miMonitoringExportText.Click
-        MonitoringFireExport(3)
+        MonitoringFireExport(EExport.eText)
     End Sub
 
 
@@ -456,15 +456,15 @@ Partial Public Class WindowWildFire
     End Sub
 
     Private Sub miFireLayerExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireLayerExportWord.Click
-        ForecastLayerExport(1)
+        ForecastLayerExport(EExport.eWord)
     End Sub
 
     Private Sub miFireLayerExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireLayerExportExcel.Click
-        ForecastLayerExport(2)
+        ForecastLayerExport(EExport.eExcel)
     End Sub
 
     Private Sub miFireLayerExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireLayerExportText.Click
-        ForecastLayerExport(3)
+        ForecastLayerExport(EExport.eText)
     End Sub
 
     Private Sub buFireZoneZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buFireZoneZoom.Click
@@ -484,14 +484,14 @@ Partial Public Class WindowWildFire
 
     Private Sub miFireZoneExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireZoneExportWord.Click
 
-        ForecastFireExport(1)
+        ForecastFireExport(EExport.eWord)
 
     End Sub
     Private Sub miFireZoneExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireZoneExportExcel.Click
-        ForecastFireExport(2)
+        ForecastFireExport(EExport.eExcel)
     End Sub
     Private Sub miFireZoneExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireZoneExportText.Click
-        ForecastFireExport(3)
+        ForecastFireExport(EExport.eText)
     End Sub
 
     Private Sub taFire_CellFormatting(ByVal sender As System.Object, ByVal e As CellFormattingEventArgs) Handles taFire.CellFormatting
@@ -544,13 +544,13 @@ Partial Public Class WindowWildFire
     End Sub
 
     Private Sub miForecastExportWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireExportWord.Click
-        ForecastZoneExport(1)
+        ForecastZoneExport(EExport.eWord)
     End Sub
     Private Sub miForecastExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireExportExcel.Click
-        ForecastZoneExport(2)
+        ForecastZoneExport(EExport.eExcel)
     End Sub
     Private Sub miForecastExportText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireExportText.Click
-        ForecastZoneExport(3)
+        ForecastZoneExport(EExport.eText)
     End Sub
 
     Private Sub miForecastCopyBuffer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireCopyBuffer.Click
