@@ -510,7 +510,7 @@ Partial Public Class WindowWildFire
     End Sub
     Private Sub miForecastFlash_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miFireFlash.Click
 
-        If FireSelectedSource Is Nothing Then Exit Sub
+        If ForecastSelectedZone Is Nothing Then Exit Sub
 
         Dim shp As IGeometry = ForecastSelectedZone.Shape
         If Not shp.SpatialReference Is Nothing Then
