@@ -292,6 +292,7 @@ Public Class ResourceFIRMSClass
 
         ' Формируем классобъекты в файловой геобазе
         fcPointData = CreateDestinationPointData()
+        If fcPointData Is Nothing Then Exit Function
 
         ' Выбираем объекты отвечающие условию
         Indicator.ShowMessage("Выборка данных")
@@ -309,6 +310,7 @@ Public Class ResourceFIRMSClass
             ' The polygon class is created even when no cluster qualifies, so the result always
             ' carries a polygon layer, possibly empty.
             fcPolygonData = CreateDestinationPolygonData()
+            If fcPolygonData Is Nothing Then Exit Function
 
             ' Записываем полигональные данные
             Indicator.ShowMessage("Запись полигональных данных")

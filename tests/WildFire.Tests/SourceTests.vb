@@ -98,6 +98,19 @@ Public Class SourceTests
             Assert.Equal({60.1, 59.9}, mr.Fires.Select(Function(f) f.Latitude))
             Call New ShapefileWorkspaceFactoryClass().OpenFromFile(out, 0)
             Assert.True(IO.File.Exists(IO.Path.Combine(out, "hot.shp")))
+
+            ' a second load under the same name cannot create its class: it ends with no result and no message
+            Threading.Thread.Sleep(1000 - Now.Millisecond)
+            WhenShown(Of DialogSource)(Sub(d)
+                                           d.wizData.NextButton.PerformClick()
+                                           d.wizData.FinishButton.PerformClick()
+                                       End Sub)
+            SaveAs(IO.Path.Combine(out, "hot"))
+            Dim msg As String = Nothing, tm = WhenMessage(Sub(t) msg = t)
+            Assert.False(Sys.MonitoringFire())
+            tm.Dispose()
+            Assert.Null(msg)
+            Assert.Single(Shown(w))
         End Using
     End Sub
 
