@@ -609,6 +609,7 @@ MyEnd:
             td.Value(8) = 1
             td.Store()
         End If
+        System.Runtime.InteropServices.Marshal.FinalReleaseComObject(cur)
     End Sub
 
     Private Sub ImportFire_UpdatePointRecordNear(ByVal classDest As IFeatureClass, ByVal filt As IQueryFilter, ByVal f As IFire, ByVal changeGeometry As Boolean)
@@ -656,6 +657,7 @@ MyEnd:
             td.Value(8) = 1
             td.Store()
         End If
+        System.Runtime.InteropServices.Marshal.FinalReleaseComObject(cur)
     End Sub
 
     Private Sub ImportFire_UpdatePolygonRecordNear(ByVal classDest As IFeatureClass, ByVal filt As IQueryFilter, ByVal f As IFire, ByVal typeUpdate As Short)
@@ -734,6 +736,8 @@ MyEnd:
             End If
             fi = cur.NextFeature()
         Loop
+
+        System.Runtime.InteropServices.Marshal.FinalReleaseComObject(cur)
 
         Return OID
     End Function
